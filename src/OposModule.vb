@@ -1,0 +1,618 @@
+Option Strict Off
+Option Explicit On 
+
+Imports System.Windows.Forms
+Imports Microsoft.PointOfService
+
+Module OposModule
+
+    Public oposPrnCoVerFullString As Object
+    Public oposPrnCoVerMyString As Object
+    Public oposDrwCoVerFullString As Object
+    Public oposDrwCoVerMyString As Object
+    Public oposDspCoVerFullString As Object
+    Public oposDspCoVerMyString As Object
+
+    Public oposPrnDevDescriptionFullString As Object
+    Public oposPrnDevDescriptionMyString As Object
+    Public oposDrwDevDescriptionFullString As Object
+    Public oposDrwDevDescriptionMyString As Object
+    Public oposDspDevDescriptionFullString As Object
+    Public oposDspDevDescriptionMyString As Object
+
+    Public fMsgOpen As Boolean
+    Public fOposOpen As Boolean
+    Public fOposDrawerOpen As Boolean
+    Public fOposEventsOpen As Boolean
+    Public fOposPrinterOpen As Boolean
+    Public fOposLDisplayOpen As Boolean
+
+    Public fOposPropOpen As Boolean
+    Public fOposResultsOpen As Boolean
+
+    Public UnloadFlag As Short
+    Public intCancelPrintFlag As Short, intCancelWaitFlag As Short
+
+    Public PrintStation As PrinterStation
+
+    Public lngClaimTimeOut As Integer
+
+    Public InfoSetBitmapMode As String
+    Public StrUseNVRAM As String
+    Public StrWriteTimeOut As String
+
+    Public fMainForm As fMain
+    Public printingQty As Integer
+    Public textLength As Integer
+    Public strBarcodeData As String
+    Public lngSymbology As Integer
+    Public lngTextPosition As Integer
+    Public lngBarcodeAlignment As Integer
+    Public lngRotation As Integer
+    Public intPrnNameListCount As Short
+    Public intDrwNameListCount As Short
+    Public intDspNameListCount As Short
+
+#Region " API Definitions"
+    Public Declare Function GetOpenFileName Lib "comdlg32.dll" Alias "GetOpenFileNameA" (ByRef pOpenfilename As OPENFILENAME) As Integer
+    Public Declare Function GetSaveFileName Lib "comdlg32.dll" Alias "GetSaveFileNameA" (ByRef lpofn As OPENFILENAME) As Integer
+
+    Public Structure OPENFILENAME
+        Dim lStructSize As Integer
+        Dim hwndOwner As Integer
+        Dim hInstance As Integer
+        Dim lpstrFilter As String
+        Dim lpstrCustomFilter As String
+        Dim nMaxCustFilter As Integer
+        Dim nFilterIndex As Integer
+        Dim lpstrFile As String
+        Dim nMaxFile As Integer
+        Dim lpstrFileTitle As String
+        Dim nMaxFileTitle As Integer
+        Dim lpstrInitialDir As String
+        Dim lpstrTitle As String
+        Dim Flags As Integer
+        Dim nFileOffset As Short
+        Dim nFileExtension As Short
+        Dim lpstrDefExt As String
+        Dim lCustData As Integer
+        Dim lpfnHook As Integer
+        Dim lpTemplateName As String
+    End Structure
+
+    '  Flags for API functions
+    Public Const OFN_ALLOWMULTISELECT As Short = &H200s
+    Public Const OFN_CREATEPROMPT As Short = &H2000s
+    Public Const OFN_FILEMUSTEXIST As Short = &H1000s
+    Public Const OFN_HIDEREADONLY As Short = &H4s
+    Public Const OFN_NOCHANGEDIR As Short = &H8s
+    Public Const OFN_NOREADONLYRETURN As Short = &H8000s
+    Public Const OFN_NOVALIDATE As Short = &H100s
+    Public Const OFN_OVERWRITEPROMPT As Short = &H2s
+    Public Const OFN_PATHMUSTEXIST As Short = &H800s
+    Public Const OFN_READONLY As Short = &H1s
+    Public Const OFN_SHOWHELP As Short = &H10s
+
+    ' Registry Functions
+    Public Const KEY_QUERY_VALUE As Short = &H1s
+    Public Const KEY_SET_VALUE As Short = &H2s
+    Public Const KEY_ENUMERATE_SUB_KEYS As Short = &H8s
+    Public Const HKEY_CLASSES_ROOT As Integer = &H80000000
+    Public Const HKEY_CURRENT_USER As Integer = &H80000001
+    Public Const HKEY_LOCAL_MACHINE As Integer = &H80000002
+
+    Public Const ERROR_NO_MORE_ITEMS As Short = 259
+    Public Const MAX_PATH As Short = 260
+#End Region
+
+    Public strDataPath As String
+
+    '======================== CommonDialog 関連 ==================================
+    Public Function OpenFileDialog(ByRef nFilter As String, ByRef nDir As String, ByRef nTitle As String) As Integer
+        Dim opf As New System.Windows.Forms.OpenFileDialog
+        '区切り文字を置き換える
+        nFilter = nFilter.Replace(ControlChars.NullChar, "|")
+        If nFilter.LastIndexOf("|") = nFilter.Length - 1 Then
+            nFilter = nFilter.Substring(0, nFilter.Length - 1)
+        End If
+
+        opf.FileName = ""
+        opf.InitialDirectory = nDir
+        ' RestoreDirectory puts the process current directory back after the dialog closes.
+        opf.RestoreDirectory = True
+        opf.Filter = nFilter
+        opf.Title = nTitle
+
+        ' Returns 0 on Cancel and 1 otherwise. Only a non-Cancel result updates strDataPath.
+        If opf.ShowDialog() = DialogResult.Cancel Then
+            OpenFileDialog = 0
+        Else
+            strDataPath = opf.FileName
+            OpenFileDialog = 1
+        End If
+
+    End Function
+
+    Public Function SaveFileDialog(ByRef nFilter As String, ByRef nDir As String, ByRef nTitle As String) As Integer
+        Dim sv As New System.Windows.Forms.SaveFileDialog
+        '区切り文字を置き換える
+        nFilter = nFilter.Replace(ControlChars.NullChar, "|")
+        If nFilter.LastIndexOf("|") = nFilter.Length - 1 Then
+            nFilter = nFilter.Substring(0, nFilter.Length - 1)
+        End If
+
+        sv.FileName = ""
+        sv.InitialDirectory = nDir
+        sv.RestoreDirectory = True
+        sv.Filter = nFilter
+        sv.Title = nTitle
+
+        If sv.ShowDialog() = DialogResult.Cancel Then
+            SaveFileDialog = 0
+        Else
+            strDataPath = sv.FileName
+            SaveFileDialog = 1
+        End If
+    End Function
+
+    '===================== レジストリ関連 ======================
+    Public Sub GetSetBitmapMode(ByRef ValueName As String)
+        Dim intSelectIndex As Short
+        intSelectIndex = fMainForm.frmOposPrinter.cmbDeviceName(0).SelectedIndex
+        Dim strSelectPrn As String
+        strSelectPrn = fMainForm.frmOposPrinter.dicPrinterlist(intSelectIndex)
+        Dim posPrn As PosPrinter
+
+        If fMainForm.frmOposPrinter.dicPrinter.Count <= 0 Or fMainForm.frmOposPrinter.dicPrinter.ContainsKey(strSelectPrn) Then
+            posPrn = fMainForm.frmOposPrinter.dicPrinter.Item(strSelectPrn)
+
+            ' Any failure (missing registry value, file, table or row) is swallowed. StrUseNVRAM
+            ' then keeps whatever it held before, so the mode shown can come from an earlier call.
+            Try
+                'レジストリキーを開いてからデータを取得する
+                Dim Key As String
+                Dim RegKey As Microsoft.Win32.RegistryKey
+                ' The POS for .NET registry key holds the path of its XML configuration file in
+                ' the value "Configuration".
+                Key = PosExplorer.PosRegistryKey
+                RegKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(Key)
+
+                'パラメーターシートのファイル名を取得
+                Dim ParaFileName As String = CStr(RegKey.GetValue("Configuration"))
+                RegKey.Close()
+
+                'パラメーターシートのファイルをオープン
+                Dim ds As New DataSet
+                Dim dt1 As DataTable, dt2 As DataTable, dt3 As DataTable
+                Dim dr1() As DataRow, dr2() As DataRow, dr3() As DataRow
+                ds.ReadXml(ParaFileName)
+
+                'ServiceObject_Idを求める
+                dt3 = ds.Tables("ServiceObject")
+                ' The selected entry is comma-separated: field 2 is the service object name and
+                ' field 0 is the hardware path. These locate the ServiceObject row, then the
+                ' Device row, then the Property row.
+                dr3 = dt3.Select("Type = 'PosPrinter' And Name = '" & strSelectPrn.Split(",")(2) & "'")
+                Dim ServiceObject_Id As Integer = CInt(dr3(0).Item("ServiceObject_Id"))
+
+                'Device_Idを求める
+                dt1 = ds.Tables("Device")
+                dr1 = dt1.Select("ServiceObject_Id = " & ServiceObject_Id.ToString & " And HardwarePath = '" & strSelectPrn.Split(",")(0) & "'")
+                Dim Device_Id As Integer = CInt(dr1(0).Item("Device_Id"))
+
+                'プロパティのValueを求める
+                dt2 = ds.Tables("Property")
+                dr2 = dt2.Select("Device_Id = " & Device_Id.ToString & " And Name = '" & ValueName & "'")
+                StrUseNVRAM = CStr(dr2(0).Item("Value"))
+            Catch
+
+            End Try
+
+        End If
+
+        ' Whatever ValueName was, its value lands in StrUseNVRAM, and only "000" and "001" are
+        ' recognised.
+        If StrUseNVRAM = "000" Then
+            InfoSetBitmapMode = "Raster bit image mode"
+        ElseIf StrUseNVRAM = "001" Then
+            InfoSetBitmapMode = "NV bit image mode"
+        Else
+            InfoSetBitmapMode = "---"
+        End If
+    End Sub
+
+    Public Sub LoadResStrings(ByRef frm As Form)
+        Dim intCount As Integer
+        Dim i As Integer
+        'フォーム文字列をロード
+        frm.Text = My.Resources.ResourceManager.GetString("str" & CShort(frm.Tag))
+
+        'コントロールをロード
+        Dim objFontName As Object = frm.Font
+
+        Dim strControlName As String
+        Dim HeaderText As Short
+        Dim OwnerCtl As Control
+
+        ' Only the form's direct child controls are visited; controls inside containers keep their
+        ' text and font.
+        For Each OwnerCtl In frm.Controls
+            OwnerCtl.Font = objFontName
+            ' TypeName gives the runtime class name, so a class derived from Label or Button falls
+            ' to Case Else.
+            strControlName = TypeName(OwnerCtl)
+
+            Select Case strControlName
+                Case "Label"
+                    ' Labels, ListView columns and the form itself take the resource number from
+                    ' Tag. Menus, tab pages and toolbar tooltips take it from their current text.
+                    ' A value that cannot convert to Short throws.
+                    OwnerCtl.Text = My.Resources.ResourceManager.GetString("str" & CShort(OwnerCtl.Tag))
+
+                Case "MenuStrip"
+                    Dim objMenu As MenuStrip = CType(OwnerCtl, System.Windows.Forms.MenuStrip)
+                    Dim objMenuSub As ToolStripMenuItem
+                    For Each objMenuSub In objMenu.Items
+                        objMenuSub.Text = My.Resources.ResourceManager.GetString("str" & CShort(objMenuSub.Text))
+                        'サブメニューのロード 
+                        For i = 0 To objMenuSub.DropDownItems.Count - 1
+                            If objMenuSub.DropDownItems(i).GetType().Name <> "ToolStripSeparator" Then
+                                'メニュー項目
+                                Dim objMebuInItem As ToolStripMenuItem = CType(objMenuSub.DropDownItems(i), ToolStripMenuItem)
+                                If objMebuInItem.DropDownItems.Count >= 1 Then
+                                    Dim intCnt As Integer
+                                    ' Third-level items are translated before their parent item's
+                                    ' own text is replaced.
+                                    For intCnt = 0 To objMebuInItem.DropDownItems.Count - 1
+                                        If objMebuInItem.DropDownItems(intCnt).GetType().Name <> "ToolStripSeparator" Then
+                                            objMebuInItem.DropDownItems(intCnt).Text = My.Resources.ResourceManager.GetString("str" & CShort(objMebuInItem.DropDownItems(intCnt).Text))
+                                        End If
+                                    Next
+                                End If
+                                objMenuSub.DropDownItems(i).Text = My.Resources.ResourceManager.GetString("str" & CShort(objMenuSub.DropDownItems(i).Text))
+                            End If
+                        Next i
+                    Next
+
+                Case "TabControl"
+                    Dim objTabControl As TabControl = CType(OwnerCtl, TabControl)
+                    Dim tp As TabPage
+                    For Each tp In objTabControl.TabPages
+                        tp.Text = My.Resources.ResourceManager.GetString("str" & CShort(tp.Text))
+                        tp.ToolTipText = My.Resources.ResourceManager.GetString("str" & CShort(tp.ToolTipText))
+                    Next
+
+
+                Case "ToolStrip"
+                    Dim objToolBar As ToolStrip = CType(OwnerCtl, ToolStrip)
+                    intCount = objToolBar.Items.Count
+                    For i = 0 To intCount - 1
+                        If objToolBar.Items.Item(i).GetType().Name = "ToolStripButton" Then
+                            'ツールバーボタンのロード
+                            Dim objToolBarItem As ToolStripButton = CType(objToolBar.Items(i), ToolStripButton)
+                            objToolBarItem.ToolTipText = My.Resources.ResourceManager.GetString("str" & CShort(objToolBarItem.ToolTipText))
+                        End If
+                    Next i
+                Case "ListView"
+                    Dim objListView As ListView = CType(OwnerCtl, ListView)
+                    Dim li As ColumnHeader
+                    For Each li In objListView.Columns
+                        li.Text = My.Resources.ResourceManager.GetString("str" & CShort(li.Tag))
+                    Next
+                Case "Button"
+                    HeaderText = 0
+                    ' Val returns 0 for a missing or non-numeric Tag, and such controls keep their
+                    ' text.
+                    HeaderText = Val(OwnerCtl.Tag)
+                    If HeaderText > 0 Then
+                        OwnerCtl.Text = My.Resources.ResourceManager.GetString("str" & CStr(HeaderText))
+                    End If
+                Case "ListBox"
+                    HeaderText = 0
+                    HeaderText = Val(OwnerCtl.Tag)
+                    If HeaderText > 0 Then
+                        OwnerCtl.Text = My.Resources.ResourceManager.GetString("str" & CStr(HeaderText))
+                    End If
+                Case Else
+                    HeaderText = 0
+                    HeaderText = Val(OwnerCtl.Tag)
+                    If HeaderText > 0 Then
+                        OwnerCtl.Text = My.Resources.ResourceManager.GetString("str" & CStr(HeaderText))
+                    End If
+            End Select
+        Next
+
+
+    End Sub
+
+    '============ 起動処理 ======================
+    <STAThread()> _
+    Public Sub Main(ByVal CmdArgs() As String)
+        Dim waitTime As Integer = 0
+        ' With zero, Wait returns at once.
+        Wait(waitTime)
+        fMainForm = New SamplePro.fMain
+        ' Only the first argument is checked, case-insensitively; "/f" or "/F" starts full-screen.
+        If CmdArgs.Length > 0 AndAlso CmdArgs(0).ToUpper().CompareTo("/F") = 0 Then
+            fMainForm.OptionMode = EnumMode.FullScreen
+        End If
+        Application.Run(fMainForm)
+    End Sub
+
+    '========= Wait関数 ============
+    Public Sub Wait(ByRef PauseTime As Integer)
+        If 0 = PauseTime Then Return
+
+        Dim cnt As Integer = CInt(Timer())
+        ' Timer counts seconds since midnight, and CInt rounds the start to a whole second. The
+        ' real pause can be up to half a second off: starting at 100.4 s with 500 ms ends at 100.5
+        ' s (0.1 s), while 100.6 s rounds to 101 and ends at 101.5 s (0.9 s).
+        Do While Timer < cnt + PauseTime / 1000.0#
+
+            ' DoEvents keeps the forms responsive during the pause, so CancelPrint can run and set
+            ' intCancelWaitFlag. The flag is not reset here, so once set it cuts short every later
+            ' Wait.
+            System.Windows.Forms.Application.DoEvents()
+            If intCancelWaitFlag = 1 Then Exit Do
+        Loop
+    End Sub
+
+    '=================== メインFORMの関数 =======================
+
+    '============== Shift_JISの文字列の長さ =============
+    Public Function LenMbcs(ByVal Str_Renamed As String) As Object
+        Dim enc As System.Text.Encoding
+
+        'Shift JIS (コードページ932)
+        enc = System.Text.Encoding.GetEncoding(932)
+
+        ' This gives the byte count in Shift_JIS (code page 932): one byte per ASCII character and
+        ' two per full-width Japanese character, so "ab" plus one kanji counts 4.
+        LenMbcs = enc.GetByteCount(Str_Renamed)
+    End Function
+
+
+    'txtPrint Shift_JISのバイト数表示
+    Public Sub TxtPrint_LenMbcs()
+        Dim strText As String
+        strText = fMainForm.frmOposPrinter.txtPrint.Text
+        textLength = CInt(LenMbcs(strText))
+        fMainForm.sbStatusBar.Items(0).Text = "InputData: " & Str(textLength) & " byte"
+    End Sub
+
+    Public Sub CheckKeyCode(ByRef KeyCode As Short)
+        ' Only digits and Backspace (8) pass. Any other key beeps and is zeroed through the ByRef
+        ' argument, which the caller must apply.
+        If KeyCode < Convert.ToInt16("0"c) OrElse KeyCode > Convert.ToInt16("9"c) Then
+            If KeyCode <> 8 Then
+                Beep()
+                KeyCode = 0
+            End If
+        End If
+    End Sub
+
+    '================== fOposProp FORMの関数 ======================
+    ' プロパティーリストのデバイス名解析
+
+    Public Sub PropItemSearch(ByRef strDeviceClassName As String, ByRef strSearch As String)
+        Dim searchStart As Short, strSearchLen As Short
+        Dim i As Short
+        Dim strCategory As String
+        Dim strListItem As String
+        Dim strCategoryList As String
+        strSearchLen = Len(strSearch)
+
+        Select Case strDeviceClassName
+            Case "PRN"
+                strCategoryList = "[ OPOS PRINTER PROPERTIES ]"
+            Case "DRW"
+                strCategoryList = "[ OPOS CHASH DRAWER PROPERTIES ]"
+            Case "DSP"
+                strCategoryList = "[ OPOS LINE DISPLAY PROPERTIES ]"
+            Case Else
+                Return 'カテゴリリストが無い場合はプロパティ分析をしない
+        End Select
+
+        For i = 0 To fMainForm.frmOposProp.lstProperties.Items.Count - 1
+            strCategory = Compatibility.VB6.Support.GetItemString(fMainForm.frmOposProp.lstProperties, i)
+            ' The header must match the list text exactly. If it is not found, searchStart stays 0
+            ' and the search runs from the top of the list.
+            If strCategoryList = strCategory Then
+                searchStart = i
+                Exit For
+            End If
+        Next i
+
+        For i = searchStart To fMainForm.frmOposProp.lstProperties.Items.Count - 1
+            strListItem = Compatibility.VB6.Support.GetItemString(fMainForm.frmOposProp.lstProperties, i)
+            ' This is a prefix match, so only the first item after the header that starts with
+            ' strSearch is selected.
+            strCategory = Left(strListItem, strSearchLen)
+            If strSearch = strCategory Then
+                fMainForm.frmOposProp.lstProperties.SetSelected(i, True)
+                Exit For
+            End If
+        Next i
+    End Sub
+
+    'デバイス名を判別して開始行を変数に代入
+    Public Sub PropDevNameSerch()
+        Dim i As Short, strCategory As String
+        For i = 0 To fMainForm.frmOposProp.lstProperties.Items.Count - 1
+            strCategory = Compatibility.VB6.Support.GetItemString(fMainForm.frmOposProp.lstProperties, i)
+            ' If a header occurs more than once, its last index wins. A missing header leaves the
+            ' previous count unchanged.
+            If strCategory = "[ POSPRINTER PROPERTIES ]" Then
+                intPrnNameListCount = i
+            ElseIf strCategory = "[ CHASHDRAWER PROPERTIES ]" Then
+                intDrwNameListCount = i
+            ElseIf strCategory = "[ LINEDISPLAY PROPERTIES ]" Then
+                intDspNameListCount = i
+            End If
+        Next i
+    End Sub
+
+    Public Sub EditlstProperties(ByRef ListCount As Short, ByRef ListText As String)
+        Dim strDevice As String
+        Dim intEndChars As Short
+        Dim StrName As String = ""
+        Dim StrValue As String = ""
+        Dim StrComment As String = ""
+        Dim strResult As String
+        If ListText = "" Then Return
+        ' A row is classed by its position against the header rows found by PropDevNameSerch. Rows
+        ' strictly between the printer and drawer headers are PRN, rows after the drawer header
+        ' are DRW, and everything else, including the header rows themselves, is DSP.
+        If ListCount < intDrwNameListCount And ListCount > intPrnNameListCount Then
+            strDevice = "PRN"
+        ElseIf ListCount > intDrwNameListCount Then
+            strDevice = "DRW"
+        Else
+            strDevice = "DSP"
+        End If
+
+        Dim strIn As String
+        intEndChars = Len(ListText)
+        Dim i As Short
+        For i = 1 To intEndChars
+
+            ' Rows are expected as "Name : Value". The name drops the two characters " :", and the
+            ' value skips the character after the colon plus one more leading space. For example,
+            ' "DeviceEnabled : True" gives "DeviceEnabled" and "True".
+            strIn = Left(ListText, i)
+            If Right(strIn, 1) = ":" Then
+                StrName = Left(strIn, Len(strIn) - 2)
+                StrValue = Right(ListText, Len(ListText) - Len(strIn) - 1)
+                If Left(StrValue, 1) = " " Then
+                    StrValue = Right(StrValue, Len(StrValue) - 1)
+                End If
+                Exit For
+            Else
+                ' A row with no colon is not a property and is left unedited.
+                If i = Len(ListText) Then Exit Sub
+            End If
+
+        Next i
+
+        ' A VB Case never falls through, so the empty Cases below accept the property with no hint
+        ' and keep its current value as the default. Only cases with a body clear the default and
+        ' show a resource hint. The second MapCharacterSet case is never reached.
+        Select Case StrName
+            Case "RotateSpecial"
+                StrComment = My.Resources.str2040
+                StrValue = ""
+            Case "MapMode"
+                StrComment = My.Resources.str2042
+                StrValue = ""
+            Case "PowerNotify"
+                StrComment = My.Resources.str2043
+                StrValue = ""
+            Case "AsyncMode"
+            Case "BinaryConversion"
+            Case "CharacterSet"
+            Case "DeviceEnabled"
+            Case "FlagWhenIdle"
+            Case "FreezeEvents"
+            Case "MapCharacterSet"
+            Case "RecLetterQuality"
+            Case "JrnLetterQuality"
+            Case "SlpLetterQuality"
+            Case "RecLineChars"
+            Case "JrnLineChars"
+            Case "SlpLineChars"
+            Case "RecLineHeight"
+            Case "JrnLineHeight"
+            Case "SlpLineHeight"
+            Case "RecLineSpacing"
+            Case "JrnLineSpacing"
+            Case "SlpLineSpacing"
+            Case "RecCurrentCartridge"
+            Case "JrnCurrentCartridge"
+            Case "SlpCurrentCartridge"
+            Case "CartridgeNotify"
+                StrComment = My.Resources.str2043
+                StrValue = ""
+            Case "PageModeHorizontalPosition"
+            Case "PageModePrintArea"
+                StrComment = My.Resources.str2053
+                StrValue = ""
+            Case "PageModePrintDirection"
+                StrComment = My.Resources.str2054
+                StrValue = ""
+            Case "PageModeStation"
+                StrComment = My.Resources.str2055
+                StrValue = ""
+            Case "PageModeVerticalPosition"
+            Case "BlinkRate"
+            Case "DeviceBrightness"
+            Case "MapCharacterSet"
+            Case "CurrentWindow"
+            Case "CursorRow"
+            Case "CursorColumn"
+            Case "CursorType"
+                StrComment = My.Resources.str2048
+                StrValue = ""
+            Case "CursorUpdate"
+            Case "MarqueeType"
+                StrComment = My.Resources.str2049
+                StrValue = ""
+            Case "MarqueeFormat"
+                StrComment = My.Resources.str2050
+                StrValue = ""
+            Case "MarqueeUnitWait"
+            Case "MarqueeRepeatWait"
+            Case "InterCharacterWait"
+            Case "ScreenMode"
+            ' Any property not listed is refused with a message and cannot be edited.
+            Case Else
+                MsgBox(StrName & vbCrLf & vbCrLf & My.Resources.str2038, MsgBoxStyle.Information, My.Resources.str2037)
+                Exit Sub
+        End Select
+
+        strResult = InputBox(StrName & vbCrLf & vbCrLf & StrComment, My.Resources.str2037, StrValue, -1, -1)
+        ' InputBox returns an empty string both on Cancel and for empty input, so nothing is
+        ' written in either case.
+        If strResult <> "" Then
+            WRITE_OPOS_PROPERTY(strDevice, StrName, strResult)
+        End If
+
+    End Sub
+
+    Public Sub ShowProgressForm(ByRef boolVisible As Boolean, Optional ByRef lngProgressMinValue As Integer = 0, Optional ByRef lngProgressMaxValue As Integer = 0, Optional ByRef lngProgressValue As Integer = 0, Optional ByRef strCaption1 As String = "", Optional ByRef strCaption2 As String = "")
+        If boolVisible = True Then
+            With fMainForm.frmMsg
+                .ProgressBar.Enabled = True
+                ' Minimum and Maximum are set before Value because WinForms throws if Value lies
+                ' outside the range. With all defaults the range is 0 to 0 and the value is 0.
+                .ProgressBar.Minimum = lngProgressMinValue
+                .ProgressBar.Maximum = lngProgressMaxValue
+                .Show()
+                .lblCaption1.Text = strCaption1
+                .lblCaption2.Text = strCaption2
+                .ProgressBar.Value = lngProgressValue
+            End With
+        ElseIf boolVisible = False Then
+            With fMainForm.frmMsg
+                .Show()  '　誤って×ボタンを押すとまずいのでHideの前にShow
+                .lblCaption1.Text = strCaption1
+                .lblCaption2.Text = strCaption2
+                Dim i As Integer = 500
+                ' This pause is subject to Wait's whole-second rounding and ends early once
+                ' intCancelWaitFlag is set.
+                Wait(i) 'ユーザーの目に見えるように 0.5秒表示する
+                .ProgressBar.Enabled = False
+                .Hide() 'ProgressBar の非表示
+            End With
+        End If
+    End Sub
+
+    Public Sub CancelPrint()
+        ' Both flags are set so that running print loops stop and any Wait returns at once.
+        ' Nothing here clears them again.
+        intCancelPrintFlag = 1
+        intCancelWaitFlag = 1
+        OposPrinterClearOutput.OPOS_PRINTER_CLEAROUTPUT()
+        ResultsListNewIndex()
+    End Sub
+
+End Module
