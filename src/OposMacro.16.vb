@@ -119,24 +119,6 @@ Partial Module OposMacro
 
     End Sub
 
-    Public Structure MacroDataType
-        Dim ObjectType As String              '//Macro ObjectType
-        Dim ProcessName As String              '//Macro ProcessName
-        ''' <summary>
-        ''' Upper bound 20 gives 21 elements (0 to 20). Call Initialize before use, because the
-        ''' array is Nothing in a new structure.
-        ''' </summary>
-        <VBFixedArray(20)> Public aData() As String               '//Macro Data
-        Public Sub Initialize()
-            ReDim aData(20)
-        End Sub
-    End Structure
-    Public Structure BarcodeType
-        Dim TypeName_Renamed As String         '// Barcode Type Display String
-        Dim TypeCode As Short                  '// Barcode Type Number 
-        Dim TypeSymbol As String               '// Barcode Type Symbol 
-    End Structure
-
     Public Structure MacroFileType
         Dim FileName As String                '//Macro File Name
         Dim FilePath As String                '//Macro File Path 

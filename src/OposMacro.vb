@@ -35,9 +35,6 @@ Partial Module OposMacro
     ''' </summary>
     Public BarcodeData(30) As BarcodeType
 
-    Public Structure PropertyDataType
-        Dim Name As String
-    End Structure
     ''' <summary>
     ''' 131 entries, indexes 0 to 130.
     ''' </summary>
@@ -45,9 +42,6 @@ Partial Module OposMacro
     Public DrawerPropertyData(30) As PropertyDataType
 
     Public StatusData As StatusDataType
-    Public Structure StatusDataType
-        Dim State As Integer
-    End Structure
 
     Public MacroData() As MacroDataType
     ''' <summary>
@@ -69,9 +63,6 @@ Partial Module OposMacro
     End Structure
 
     Public MacroFile() As MacroFileType
-    Public Structure MacroFileType
-        Dim Value As String
-    End Structure
 
 #End Region
 

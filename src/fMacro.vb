@@ -1,0 +1,3 @@
+Friend Class fMacro
+    Inherits System.Windows.Forms.Form
+End Class
