@@ -208,6 +208,8 @@ Partial Module OposMacro
             ElseIf MacroData(MacroIndex).ProcessName = "ScreenMode" Then
                 Mac_ScreenMode(MacroData(MacroIndex).aData(0))
 
+            ElseIf MacroData(MacroIndex).ProcessName = "ClearDescriptors" Then
+                Mac_ClearDescriptors()
             ElseIf MacroData(MacroIndex).ProcessName = "ClearText" Then
                 Mac_ClearText()
             ElseIf MacroData(MacroIndex).ProcessName = "CreateWindow" Then

@@ -370,7 +370,7 @@ Partial Module OposMacro
 
             ''OPOSクラス + デバイス名一覧取得
             ldindex = fMainForm.frmOposLDisplay.cmbDeviceName(2).SelectedIndex
-            ldname = fMainForm.frmOposDrawer.dicDrawerlist(ldindex)
+            ldname = fMainForm.frmOposLDisplay.diclDisplaylist(ldindex)
             If fMainForm.frmOposLDisplay.diclDisplay.Count <= 0 Or fMainForm.frmOposLDisplay.diclDisplay.ContainsKey(ldname) = False Then
                 fMainForm.LinedisplayDic(ldname)
                 fMainForm.errCodeDic()

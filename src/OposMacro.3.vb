@@ -408,7 +408,7 @@ Partial Module OposMacro
 
         ElseIf Trim(mac_ObjectType) = "LDisplay" Then
             mac_Index_LDS = fMainForm.frmOposLDisplay.cmbDeviceName(2).SelectedIndex
-            mac_deviceName_LDS = fMainForm.frmOposDrawer.dicDrawerlist(mac_Index_LDS)
+            mac_deviceName_LDS = fMainForm.frmOposLDisplay.diclDisplaylist(mac_Index_LDS)
             '辞書にデータがない、または辞書に含まれていない場合に再作成を行う
             If fMainForm.frmOposLDisplay.diclDisplay.Count <= 0 Or _
                fMainForm.frmOposLDisplay.diclDisplay.ContainsKey(mac_deviceName_LDS) = False Then
@@ -578,7 +578,7 @@ Partial Module OposMacro
 
         ElseIf Trim(mac_ObjectType) = "LDisplay" Then
             mac_Index_LDS = fMainForm.frmOposLDisplay.cmbDeviceName(2).SelectedIndex
-            mac_deviceName_LDS = fMainForm.frmOposDrawer.dicDrawerlist(mac_Index_LDS)
+            mac_deviceName_LDS = fMainForm.frmOposLDisplay.diclDisplaylist(mac_Index_LDS)
             '辞書にデータがない、または辞書に含まれていない場合に再作成を行う
             If fMainForm.frmOposLDisplay.diclDisplay.Count <= 0 Or _
                fMainForm.frmOposLDisplay.diclDisplay.ContainsKey(mac_deviceName_LDS) = False Then

@@ -78,7 +78,7 @@ Partial Module OposMacro
             comOposLog.ex_code = fMainForm.dicErrCode(1).ResultCodeExtended
         ElseIf Trim(mac_ObjectType) = "LDisplay" Then
             displayIndex = fMainForm.frmOposLDisplay.cmbDeviceName(2).SelectedIndex
-            ldKey = fMainForm.frmOposDrawer.dicDrawerlist(displayIndex)
+            ldKey = fMainForm.frmOposLDisplay.diclDisplaylist(displayIndex)
             If 0 >= fMainForm.frmOposLDisplay.diclDisplay.Count Or Not fMainForm.frmOposLDisplay.diclDisplay.ContainsKey(ldKey) Then
                 fMainForm.LinedisplayDic(ldKey)
                 fMainForm.errCodeDic()
@@ -176,7 +176,7 @@ Partial Module OposMacro
 
         ElseIf Trim(mac_ObjectType) = "LDisplay" Then
             displayIndex = fMainForm.frmOposLDisplay.cmbDeviceName(2).SelectedIndex
-            ldKey = fMainForm.frmOposDrawer.dicDrawerlist(displayIndex)
+            ldKey = fMainForm.frmOposLDisplay.diclDisplaylist(displayIndex)
 
             If 0 >= fMainForm.frmOposLDisplay.diclDisplay.Count Or Not fMainForm.frmOposLDisplay.diclDisplay.ContainsKey(ldKey) Then
                 fMainForm.LinedisplayDic(ldKey)
@@ -265,7 +265,7 @@ Partial Module OposMacro
             comOposLog.ex_code = fMainForm.dicErrCode(1).ResultCodeExtended
         ElseIf Trim(mac_ObjectType) = "LDisplay" Then
             displayIndex = fMainForm.frmOposLDisplay.cmbDeviceName(2).SelectedIndex
-            ldKey = fMainForm.frmOposDrawer.dicDrawerlist(displayIndex)
+            ldKey = fMainForm.frmOposLDisplay.diclDisplaylist(displayIndex)
             If 0 >= fMainForm.frmOposLDisplay.diclDisplay.Count Or Not fMainForm.frmOposLDisplay.diclDisplay.ContainsKey(ldKey) Then
                 fMainForm.LinedisplayDic(ldKey)
                 fMainForm.errCodeDic()
@@ -353,7 +353,7 @@ Partial Module OposMacro
             comOposLog.ex_code = fMainForm.dicErrCode(1).ResultCodeExtended
         ElseIf Trim(mac_ObjectType) = "LDisplay" Then
             displayIndex = fMainForm.frmOposLDisplay.cmbDeviceName(2).SelectedIndex
-            ldKey = fMainForm.frmOposDrawer.dicDrawerlist(displayIndex)
+            ldKey = fMainForm.frmOposLDisplay.diclDisplaylist(displayIndex)
 
             If 0 >= fMainForm.frmOposLDisplay.diclDisplay.Count Or Not fMainForm.frmOposLDisplay.diclDisplay.ContainsKey(ldKey) Then
                 fMainForm.LinedisplayDic(ldKey)
@@ -461,7 +461,7 @@ Partial Module OposMacro
             ' Line Displayの処理
         ElseIf Trim(mac_ObjectType) = "LDisplay" Then
             displayIndex = fMainForm.frmOposLDisplay.cmbDeviceName(2).SelectedIndex
-            ldKey = fMainForm.frmOposDrawer.dicDrawerlist(displayIndex)
+            ldKey = fMainForm.frmOposLDisplay.diclDisplaylist(displayIndex)
             If 0 >= fMainForm.frmOposLDisplay.diclDisplay.Count Or Not fMainForm.frmOposLDisplay.diclDisplay.ContainsKey(ldKey) Then
                 fMainForm.LinedisplayDic(ldKey)
                 fMainForm.errCodeDic()

@@ -100,7 +100,7 @@ Partial Module OposMacro
         ElseIf (Trim(mac_ObjectType) = "LDisplay") Then
             lVFdIndex = fMainForm.frmOposLDisplay.cmbDeviceName.Item(2).SelectedIndex
 
-            lVFdName = fMainForm.frmOposDrawer.dicDrawerlist.Item(lVFdIndex)
+            lVFdName = fMainForm.frmOposLDisplay.diclDisplaylist.Item(lVFdIndex)
 
             If (fMainForm.frmOposLDisplay.diclDisplay.Count <= 0 Or fMainForm.frmOposLDisplay.diclDisplay.ContainsKey(lVFdName) = False) Then
                 fMainForm.LinedisplayDic(lVFdName)
@@ -296,7 +296,7 @@ Partial Module OposMacro
         ElseIf (Trim(mac_ObjectType) = "LDisplay") Then
             PrinterIndex = fMainForm.frmOposLDisplay.cmbDeviceName.Item(2).SelectedIndex
 
-            PrinterName = fMainForm.frmOposDrawer.dicDrawerlist.Item(PrinterIndex)
+            PrinterName = fMainForm.frmOposLDisplay.diclDisplaylist.Item(PrinterIndex)
 
             If (fMainForm.frmOposLDisplay.diclDisplay.Count <= 0 Or fMainForm.frmOposLDisplay.diclDisplay.ContainsKey(PrinterName) = False) Then
                 fMainForm.LinedisplayDic(PrinterName)

@@ -343,11 +343,11 @@ Module OposModule
     Public Sub Wait(ByRef PauseTime As Integer)
         If 0 = PauseTime Then Return
 
-        Dim cnt As Integer = CInt(Timer())
+        Dim cnt As Integer = CInt(DateAndTime.Timer())
         ' Timer counts seconds since midnight, and CInt rounds the start to a whole second. The
         ' real pause can be up to half a second off: starting at 100.4 s with 500 ms ends at 100.5
         ' s (0.1 s), while 100.6 s rounds to 101 and ends at 101.5 s (0.9 s).
-        Do While Timer < cnt + PauseTime / 1000.0#
+        Do While DateAndTime.Timer < cnt + PauseTime / 1000.0#
 
             ' DoEvents keeps the forms responsive during the pause, so CancelPrint can run and set
             ' intCancelWaitFlag. The flag is not reset here, so once set it cuts short every later
@@ -604,6 +604,28 @@ Module OposModule
                 .Hide() 'ProgressBar の非表示
             End With
         End If
+    End Sub
+
+    ' Selects the last line of the Results list, through Invoke when called off its thread.
+    Public Sub ResultsListNewIndex()
+        With fMainForm.frmOposResults
+            If .InvokeRequired Then
+                .Invoke(New fOposResults.SelectResultsDelegate(AddressOf .SelectResults))
+            Else
+                .SelectResults()
+            End If
+        End With
+    End Sub
+
+    ' Selects the last line of the Events list, through Invoke when called off its thread.
+    Public Sub EventsListNewIndex()
+        With fMainForm.frmOposEvents
+            If .InvokeRequired Then
+                .Invoke(New fOposEvents.SelectEventListDelegate(AddressOf .SelectEventList))
+            Else
+                .SelectEventList()
+            End If
+        End With
     End Sub
 
     Public Sub CancelPrint()

@@ -791,18 +791,23 @@ L0:
             ' An instance is created only the first time a key is seen. Later calls with the same
             ' key return the stored device even if the combo box selection has changed.
             frmOposPrinter.dicPrinter(Index) = CType(frmOposPrinter.posExplorer.CreateInstance(frmOposPrinter.printerDevice.Item(frmOposPrinter.cmbDeviceName(0).SelectedIndex)), Microsoft.PointOfService.PosPrinter)
+            AddHandler frmOposPrinter.dicPrinter(Index).StatusUpdateEvent, AddressOf posPrinterStatusUpdateEvent
+            AddHandler frmOposPrinter.dicPrinter(Index).ErrorEvent, AddressOf posPrinterErrorEvent
+            AddHandler frmOposPrinter.dicPrinter(Index).OutputCompleteEvent, AddressOf posPrinterOutputCompleteEvent
         End If
     End Sub
 
     Public Sub cashDrawerDic(ByRef Index As String)
         If Not frmOposDrawer.dicDrawer.ContainsKey(Index) Then
             frmOposDrawer.dicDrawer(Index) = CType(frmOposDrawer.posExplorer.CreateInstance(frmOposDrawer.drawerDevice.Item(frmOposDrawer.cmbDeviceName(1).SelectedIndex)), Microsoft.PointOfService.CashDrawer)
+            AddHandler frmOposDrawer.dicDrawer(Index).StatusUpdateEvent, AddressOf csDrawerStatusUpdateEvent
         End If
     End Sub
 
     Public Sub LinedisplayDic(ByRef Index As String)
         If Not frmOposLDisplay.diclDisplay.ContainsKey(Index) Then
             frmOposLDisplay.diclDisplay(Index) = CType(frmOposLDisplay.posExplorer.CreateInstance(frmOposLDisplay.ldisplayDevice.Item(frmOposLDisplay.cmbDeviceName(2).SelectedIndex)), Microsoft.PointOfService.LineDisplay)
+            AddHandler frmOposLDisplay.diclDisplay(Index).StatusUpdateEvent, AddressOf posLDisplayStatusUpdateEvent
         End If
     End Sub
 
