@@ -879,11 +879,15 @@ L0:
         End If
 
         'If INS is on, Panel 6 is enabled
-        If Control.IsKeyLocked(Keys.Insert) Then
-            _sbStatusBar_Panel6.Enabled = True
-        Else
-            _sbStatusBar_Panel6.Enabled = False
-        End If
+        Try
+            If Control.IsKeyLocked(Keys.Insert) Then
+                _sbStatusBar_Panel6.Enabled = True
+            Else
+                _sbStatusBar_Panel6.Enabled = False
+            End If
+        Catch ex As NotSupportedException
+            ' Mono reads only the CAPS, NUM and SCROLL lock states.
+        End Try
     End Sub
 
 End Class

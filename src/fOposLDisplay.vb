@@ -1,9 +1,72 @@
+Option Strict Off
+Option Explicit On
+Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6.Support
+Imports Microsoft.PointOfService
+''' <summary>
+''' Line display panel. fMain creates it but never shows it: it holds the display list and
+''' instances that the macros and the properties window use through cmbDeviceName(2).
+''' </summary>
 Friend Class fOposLDisplay
     Inherits System.Windows.Forms.Form
-    Public cmbDeviceName(2) As ComboBox
-    Public posExplorer As Microsoft.PointOfService.PosExplorer
-    Public ldisplayDevice As Microsoft.PointOfService.DeviceCollection
+
+    Private IsInitializing As Boolean
+
+    Public posExplorer As PosExplorer
+    Public ldisplayDevice As DeviceCollection
+    ' Combo index -> "HardwarePath,HardwareId,ServiceObjectName".
     Public diclDisplaylist As New Dictionary(Of Integer, String)
-    Public diclDisplay As New Dictionary(Of String, Microsoft.PointOfService.LineDisplay)
-    Public txtDisplayText As TextBox
+    ' That string -> the display instance made by fMain.LinedisplayDic.
+    Public diclDisplay As New Dictionary(Of String, LineDisplay)
+
+    ''' <summary>
+    ''' Fills the combo and diclDisplaylist from the displays the POS layer reports and selects the
+    ''' first one. fMain.LinedisplayLstDic cannot be used here: it fills fMainForm.frmOposLDisplay,
+    ''' which does not point at this form until the constructor has returned.
+    ''' </summary>
+    Private Sub LDisplayListLoad()
+        Dim intIndex As Short
+        posExplorer = New PosExplorer
+        ldisplayDevice = posExplorer.GetDevices(DeviceType.LineDisplay)
+        intIndex = 0
+        For Each document As DeviceInfo In ldisplayDevice
+            diclDisplaylist(intIndex) = document.HardwarePath & "," & document.HardwareId & "," & document.ServiceObjectName
+            _cmbDeviceName_2.Items.Add(document.ServiceObjectName)
+            intIndex = intIndex + 1
+        Next
+        If _cmbDeviceName_2.Items.Count > 0 Then
+            _cmbDeviceName_2.SelectedIndex = 0
+        End If
+    End Sub
+
+    Private Sub fOposLDisplay_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
+        LoadResStrings(Me)
+        Me.Width = VB6.TwipsToPixelsX(5310)
+        Me.Height = VB6.TwipsToPixelsY(1600)
+        OposModule.fOposLDisplayOpen = True
+    End Sub
+
+    Private Sub fOposLDisplay_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
+        If IsInitializing Then Exit Sub
+        OposModule.fMainForm.sbStatusBar.Items(0).Text = Me.Text
+        ' Cut, Copy and Paste work on the text box and the device combo (fMain's Edit handlers).
+        OposModule.fMainForm.mnuEditCopy.Enabled = True
+        OposModule.fMainForm.mnuEditCut.Enabled = True
+        OposModule.fMainForm.mnuEditPaste.Enabled = True
+        OposModule.fMainForm.tbToolBar.Items(0).Enabled = True
+        OposModule.fMainForm.tbToolBar.Items(1).Enabled = True
+        OposModule.fMainForm.tbToolBar.Items(2).Enabled = True
+        CType(OposModule.fMainForm.tbToolBar.Items(4), System.Windows.Forms.ToolStripButton).Checked = False
+        CType(OposModule.fMainForm.tbToolBar.Items(5), System.Windows.Forms.ToolStripButton).Checked = False
+        CType(OposModule.fMainForm.tbToolBar.Items(6), System.Windows.Forms.ToolStripButton).Checked = False
+        OposModule.fMainForm.tbToolBar.Items(4).Enabled = False
+        OposModule.fMainForm.tbToolBar.Items(5).Enabled = False
+        OposModule.fMainForm.tbToolBar.Items(6).Enabled = False
+        OposModule.fMainForm.mnuEditBold.Enabled = False
+        OposModule.fMainForm.mnuEditItalic.Enabled = False
+        OposModule.fMainForm.mnuEditUnderline.Enabled = False
+    End Sub
+
+    Private Sub fOposLDisplay_FormClosed(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        OposModule.fOposLDisplayOpen = False
+    End Sub
 End Class

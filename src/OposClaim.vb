@@ -1,0 +1,39 @@
+Option Strict Off
+Option Explicit On
+Imports Microsoft.PointOfService
+
+Module OposClaim
+    '----------------------------------------
+    'PRN Device
+    '----------------------------------------
+    Public Sub OPOS_PRINTER_CLAIM()
+        Dim objPrinter As PosPrinter = SelectedPrinter()
+        Try
+            fMainForm.dicErrCode.Item(0).ResultCode = ErrorCode.Success
+            fMainForm.dicErrCode.Item(0).ResultCodeExtended = 0
+            ' Tools > ClaimTimeOut sets the time-out, in milliseconds.
+            objPrinter.Claim(lngClaimTimeOut)
+        Catch ex As PosControlException
+            fMainForm.dicErrCode.Item(0).ResultCode = ex.ErrorCode
+            fMainForm.dicErrCode.Item(0).ResultCodeExtended = ex.ErrorCodeExtended
+        End Try
+        OposResult("PRN", "PrinterClaim", fMainForm.dicErrCode.Item(0).ResultCode, 1)
+    End Sub
+
+    '----------------------------------------
+    'DRW Device
+    '----------------------------------------
+    Public Sub OPOS_DRAWER_CLAIM()
+        Dim objCashDrawer As CashDrawer = SelectedDrawer()
+        Try
+            fMainForm.dicErrCode.Item(1).ResultCode = ErrorCode.Success
+            fMainForm.dicErrCode.Item(1).ResultCodeExtended = 0
+            objCashDrawer.Claim(lngClaimTimeOut)
+        Catch ex As PosControlException
+            fMainForm.dicErrCode.Item(1).ResultCode = ex.ErrorCode
+            fMainForm.dicErrCode.Item(1).ResultCodeExtended = ex.ErrorCodeExtended
+        End Try
+        OposResult("DRW", "DrawerClaim", fMainForm.dicErrCode.Item(1).ResultCode, 1)
+    End Sub
+
+End Module
