@@ -3,7 +3,7 @@ Option Explicit On
 Imports System.Threading
 
 ' Runs test code on one thread that owns every window, as the program's own message loop would.
-Public Module UiThread
+Friend Module UiThread
     Private m_ctlInvoker As Control
 
     Public Sub Run(ByVal actTest As Action)

@@ -558,27 +558,37 @@ Namespace Microsoft.PointOfService
         ' station cannot print is Illegal (printing keeps it as readable text)
         Private Function Render(ByVal station As PrinterStation, ByVal data As String, ByVal blnValidate As Boolean) As String
             CheckStation(station, "Present")
-            Dim strTag As String = "[" & StationTag(station) & "] "
             Dim sb As New StringBuilder
             Dim strLines() As String = If(data, "").Replace(vbCrLf, vbLf).Replace(vbCr, vbLf).Split(ControlChars.Lf)
             ' A final line end closes the last line rather than opening another
             Dim intCount As Integer = strLines.Length
             If strLines(intCount - 1) = "" Then intCount -= 1
             For i As Integer = 0 To intCount - 1
-                Dim sbAfter As New StringBuilder
                 Dim colMatches As MatchCollection = rxEscape.Matches(strLines(i))
-                For Each m As Match In colMatches
-                    sbAfter.Append(EscapeAction(station, m, blnValidate))
-                Next
                 If blnValidate And colMatches.Count < strLines(i).Split(ChrW(27)).Length - 1 Then
                     Throw Illegal("Incomplete escape sequence in: " & strLines(i).Replace(ChrW(27), "ESC"))
                 End If
-                If Not blnValidate Then
-                    sb.Append(strTag).Append(strLines(i).Replace(ChrW(27), "ESC")).Append(vbCrLf).Append(sbAfter.ToString())
-                    IncrementStatistic(StationName(station) & "LinePrintedCount")
+                ' The line goes on paper up to each sequence that moves paper or prints something
+                ' (feed, cut, bitmap, logo), then that output, then the rest of the line
+                Dim intStart As Integer = 0
+                For Each m As Match In colMatches
+                    Dim strAction As String = EscapeAction(station, m, blnValidate)
+                    If strAction <> "" Then
+                        sb.Append(PaperLine(station, strLines(i).Substring(intStart, m.Index + m.Length - intStart))).Append(strAction)
+                        intStart = m.Index + m.Length
+                    End If
+                Next
+                If Not blnValidate And (intStart = 0 Or intStart < strLines(i).Length) Then
+                    sb.Append(PaperLine(station, strLines(i).Substring(intStart)))
                 End If
             Next
             Return sb.ToString()
+        End Function
+
+        ' One printed line: station mark and the text with ESC written readable
+        Private Function PaperLine(ByVal station As PrinterStation, ByVal strText As String) As String
+            IncrementStatistic(StationName(station) & "LinePrintedCount")
+            Return "[" & StationTag(station) & "] " & strText.Replace(ChrW(27), "ESC") & vbCrLf
         End Function
 
         ' What one escape sequence adds to the paper after its line: feeds, cuts, stamp, bitmap, logo
