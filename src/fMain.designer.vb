@@ -504,8 +504,6 @@
 		Me.mnuDrawerFreezeEventsTrue.Text = "2018"
 		Me.mnuToolsBar2.Name = "mnuToolsBar2"
 		Me.mnuToolsBar2.Size = New System.Drawing.Size(91, 6)
-		Me.mnuValidateData.Checked = True
-		Me.mnuValidateData.CheckState = System.Windows.Forms.CheckState.Checked
 		Me.mnuValidateData.Name = "mnuValidateData"
 		Me.mnuValidateData.Size = New System.Drawing.Size(94, 22)
 		Me.mnuValidateData.Text = "2044"
