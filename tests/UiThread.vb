@@ -52,8 +52,34 @@ Friend Module UiThread
         Return SamplePro.fMainForm
     End Function
 
+    ' Closes the devices the test opened (their claims outlive the window) and the main window.
     Public Sub CloseMain()
-        If SamplePro.fMainForm IsNot Nothing AndAlso Not SamplePro.fMainForm.IsDisposed Then SamplePro.fMainForm.Close()
+        Dim lstDevices As New List(Of Microsoft.PointOfService.PosCommon)
+        With SamplePro.fMainForm
+            lstDevices.AddRange(.frmOposPrinter.dicPrinter.Values)
+            lstDevices.AddRange(.frmOposDrawer.dicDrawer.Values)
+            lstDevices.AddRange(.frmOposLDisplay.diclDisplay.Values)
+        End With
+        For Each objDevice As Microsoft.PointOfService.PosCommon In lstDevices
+            Try
+                objDevice.Close()
+            Catch ex As Microsoft.PointOfService.PosControlException
+            End Try
+        Next
+        If Not SamplePro.fMainForm.IsDisposed Then SamplePro.fMainForm.Close()
         Pump(50)
     End Sub
+
+    ' Text of the device file that stands for the device's hardware.
+    Public Function DeviceFile(ByVal strHardwarePath As String) As String
+        Dim strFile As String = IO.Path.Combine(Environment.GetEnvironmentVariable("POS_STANDIN_DIR"), strHardwarePath & ".txt")
+        Return If(IO.File.Exists(strFile), IO.File.ReadAllText(strFile), "")
+    End Function
+
+    ' The last line of the Results window.
+    Public Function LastResult() As String
+        With SamplePro.fMainForm.frmOposResults.Results
+            Return CStr(.Items(.Items.Count - 1))
+        End With
+    End Function
 End Module

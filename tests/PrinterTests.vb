@@ -1,0 +1,54 @@
+Option Strict Off
+Option Explicit On
+
+' Job 2: the printer control panel.
+Public Class PrinterTests
+    <Fact>
+    Public Sub PanelOpensClaimsEnablesAndPrintsCopiesWithStyleAndAlignment()
+        UiThread.Run(Sub()
+                         Dim frm As SamplePro.fMain = UiThread.StartMain()
+                         Try
+                             With frm.frmOposPrinter
+                                 .cmdOpen.PerformClick()
+                                 .cmdClaim.PerformClick()
+                                 .cmdEnable.PerformClick()
+                                 Assert.Contains("OposSuccess", UiThread.LastResult())
+                                 .txtPrint.Text = "Line one" & vbCrLf & "Line two"
+                                 .chkBold.Checked = True
+                                 .optCentering.Checked = True
+                                 .txtColumn.Text = "2"
+                                 .cmdPrint.PerformClick()
+                                 Assert.True(frm.mnuEditBold.Checked And frm.mnuEditCenter.Checked)
+                                 Assert.Contains("PrintNormal-> OposSuccess", UiThread.LastResult())
+                                 .cmdEscCut.PerformClick()
+                                 Dim strPaper As String = UiThread.DeviceFile("StandInPrinter1")
+                                 Assert.Equal(2, (strPaper.Length - strPaper.Replace("ESC|bCESC|cALine one", "").Length) \ "ESC|bCESC|cALine one".Length)
+                                 Assert.Contains("ESC|fP", strPaper)
+
+                                 ' Validate Data sends the same data to ValidateData, not to the paper.
+                                 frm.mnuValidateData.PerformClick()
+                                 .cmdPrint.PerformClick()
+                                 Assert.Contains("ValidateData-> OposSuccess", UiThread.LastResult())
+                                 Assert.Equal(strPaper, UiThread.DeviceFile("StandInPrinter1"))
+                             End With
+                         Finally
+                             UiThread.CloseMain()
+                         End Try
+                     End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PrintingOnAClosedPrinterListsOposEClosed()
+        UiThread.Run(Sub()
+                         Dim frm As SamplePro.fMain = UiThread.StartMain()
+                         Try
+                             frm.frmOposPrinter.txtPrint.Text = "x"
+                             frm.frmOposPrinter.cmdPrint.PerformClick()
+                             Assert.Contains("OposEClosed[ 101]", UiThread.LastResult())
+                             Assert.Equal("", UiThread.DeviceFile("StandInPrinter1"))
+                         Finally
+                             UiThread.CloseMain()
+                         End Try
+                     End Sub)
+    End Sub
+End Class
