@@ -51,4 +51,27 @@ Public Class PrinterTests
                          End Try
                      End Sub)
     End Sub
+
+    <Fact>
+    Public Sub AsyncPrintReturnsAtOnceAndListsOutputComplete()
+        UiThread.Run(Sub()
+                         Dim frm As SamplePro.fMain = UiThread.StartMain()
+                         Try
+                             With frm.frmOposPrinter
+                                 .cmdOpen.PerformClick()
+                                 .cmdClaim.PerformClick()
+                                 .cmdEnable.PerformClick()
+                                 ._Async_1.PerformClick()
+                                 Assert.True(.Async(1).Checked)
+                                 .txtPrint.Text = "async"
+                                 .cmdPrint.PerformClick()
+                                 UiThread.Pump(1000)
+                             End With
+                             Assert.Contains("OutputCompleteEvent-> OutputID=", String.Join(vbLf, frm.frmOposEvents.EventList.Items.Cast(Of Object)))
+                             Assert.Contains("async", UiThread.DeviceFile("StandInPrinter1"))
+                         Finally
+                             UiThread.CloseMain()
+                         End Try
+                     End Sub)
+    End Sub
 End Class
