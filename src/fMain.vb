@@ -140,6 +140,13 @@ Friend Class fMain
             End With
         End If
 
+        ' Mono does not activate children while this frame is still loading, so each child shown
+        ' above keeps the control it selected, and a click on it later raises no Activated.
+        ' Making each the frame's active control in turn, the printer last, clears them.
+        For Each frmChild As Form In Me.MdiChildren
+            If frmChild.Visible Then Me.ActiveControl = frmChild
+        Next
+        Me.ActiveControl = frmOposPrinter
         frmOposPrinter.Activate()
         frmOposPrinter._cmbDeviceName_0.Focus()
 
