@@ -7,16 +7,7 @@ Module OposDrawerOpenDrawer
     'DRW Device
     '----------------------------------------
     Public Sub OPOS_DRAWER_OPENDRAWER()
-        Dim objCashDrawer As Microsoft.PointOfService.CashDrawer
-        Dim strName As String
-        Dim intSelect As Short
-        intSelect = fMainForm.frmOposDrawer.cmbDeviceName(1).SelectedIndex
-        strName = fMainForm.frmOposDrawer.dicDrawerlist(intSelect)
-        If fMainForm.frmOposDrawer.dicDrawer.Count <= 0 Or Not fMainForm.frmOposDrawer.dicDrawer.ContainsKey(strName) Then
-            fMainForm.cashDrawerDic(strName)
-            fMainForm.errCodeDic()
-        End If
-        objCashDrawer = fMainForm.frmOposDrawer.dicDrawer.Item(strName)
+        Dim objCashDrawer As CashDrawer = SelectedDrawer()
         Try
             fMainForm.dicErrCode.Item(1).ResultCode = ErrorCode.Success
             fMainForm.dicErrCode.Item(1).ResultCodeExtended = 0
@@ -34,16 +25,7 @@ Module OposDrawerOpenDrawer
         Const lngBeepFrequency As Integer = 800
         Const lngBeepDuration As Integer = 100
         Const lngBeepDelay As Integer = 1000
-        Dim objCashDrawer As Microsoft.PointOfService.CashDrawer
-        Dim strName As String
-        Dim intSelect As Short
-        intSelect = fMainForm.frmOposDrawer.cmbDeviceName(1).SelectedIndex
-        strName = fMainForm.frmOposDrawer.dicDrawerlist(intSelect)
-        If fMainForm.frmOposDrawer.dicDrawer.Count <= 0 Or Not fMainForm.frmOposDrawer.dicDrawer.ContainsKey(strName) Then
-            fMainForm.cashDrawerDic(strName)
-            fMainForm.errCodeDic()
-        End If
-        objCashDrawer = fMainForm.frmOposDrawer.dicDrawer.Item(strName)
+        Dim objCashDrawer As CashDrawer = SelectedDrawer()
         Try
             fMainForm.dicErrCode.Item(1).ResultCode = ErrorCode.Success
             fMainForm.dicErrCode.Item(1).ResultCodeExtended = 0

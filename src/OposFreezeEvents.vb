@@ -6,22 +6,7 @@ Module OposFreezeEvents
     'PRN Device
     '----------------------------------------
     Public Sub OPOS_PRINTER_FREEZEEVENTS_RW(ByRef blnFreez As Boolean)
-        Dim intDevice As Short
-        Dim strLogicalName As String
-        Dim objPOSPrinter As Microsoft.PointOfService.PosPrinter
-
-        intDevice = CShort(fMainForm.frmOposPrinter.cmbDeviceName(0).SelectedIndex)
-        strLogicalName = fMainForm.frmOposPrinter.dicPrinterlist(intDevice)
-
-        '=== デバイス連結 ===
-        If (0 < fMainForm.frmOposPrinter.dicPrinter.Count) And _
-            fMainForm.frmOposPrinter.dicPrinter.ContainsKey(strLogicalName) = True Then
-            objPOSPrinter = fMainForm.frmOposPrinter.dicPrinter(strLogicalName)
-        Else
-            fMainForm.posPrinterDic(strLogicalName)
-            fMainForm.errCodeDic()
-            objPOSPrinter = fMainForm.frmOposPrinter.dicPrinter(strLogicalName)
-        End If
+        Dim objPOSPrinter As Microsoft.PointOfService.PosPrinter = SelectedPrinter()
 
         Try
             fMainForm.dicErrCode(0).ResultCode = 0
@@ -39,22 +24,7 @@ Module OposFreezeEvents
     'DRW Device
     '----------------------------------------
     Public Sub OPOS_DRAWER_FREEZEEVENTS_RW(ByRef blnFreez As Boolean)
-        Dim intDevice As Short
-        Dim strLogicalName As String
-        Dim objCashDrawer As Microsoft.PointOfService.CashDrawer
-
-        intDevice = CShort(fMainForm.frmOposDrawer.cmbDeviceName(1).SelectedIndex)
-        strLogicalName = fMainForm.frmOposDrawer.dicDrawerlist(intDevice)
-
-        '=== デバイス連結 ===
-        If (0 < fMainForm.frmOposDrawer.dicDrawer.Count) And _
-            fMainForm.frmOposDrawer.dicDrawer.ContainsKey(strLogicalName) = True Then
-            objCashDrawer = fMainForm.frmOposDrawer.dicDrawer(strLogicalName)
-        Else
-            fMainForm.cashDrawerDic(strLogicalName)
-            fMainForm.errCodeDic()
-            objCashDrawer = fMainForm.frmOposDrawer.dicDrawer(strLogicalName)
-        End If
+        Dim objCashDrawer As Microsoft.PointOfService.CashDrawer = SelectedDrawer()
 
         Try
             fMainForm.dicErrCode(1).ResultCode = 0

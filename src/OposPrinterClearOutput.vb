@@ -4,16 +4,7 @@ Imports Microsoft.PointOfService
 
 Module OposPrinterClearOutput
     Public Sub OPOS_PRINTER_CLEAROUTPUT()
-        Dim intSelect As Short
-        Dim objPrinter As Microsoft.PointOfService.PosPrinter
-        Dim strName As String
-        intSelect = fMainForm.frmOposPrinter.cmbDeviceName(0).SelectedIndex
-        strName = fMainForm.frmOposPrinter.dicPrinterlist(intSelect)
-        If fMainForm.frmOposPrinter.dicPrinter.Count <= 0 Or Not fMainForm.frmOposPrinter.dicPrinter.ContainsKey(strName) Then
-            fMainForm.posPrinterDic(strName)
-            fMainForm.errCodeDic()
-        End If
-        objPrinter = fMainForm.frmOposPrinter.dicPrinter.Item(strName)
+        Dim objPrinter As PosPrinter = SelectedPrinter()
         Try
             fMainForm.dicErrCode.Item(0).ResultCode = ErrorCode.Success
             fMainForm.dicErrCode.Item(0).ResultCodeExtended = 0

@@ -19,19 +19,17 @@ Friend Class fOposDrawer
     Public dicDrawer As New Dictionary(Of String, CashDrawer)
 
     ''' <summary>
-    ''' Fills the combo and dicDrawerlist from the drawers the POS layer reports and selects the
-    ''' first one. fMain.cashDrawerLstDic cannot be used here: it fills fMainForm.frmOposDrawer,
-    ''' which does not point at this form until the constructor has returned.
+    ''' Fills the combo and, through fMain.cashDrawerLstDic, dicDrawerlist from the devices the POS layer
+    ''' reports and selects the first one. cashDrawerLstDic fills fMainForm.frmOposDrawer, so this panel is
+    ''' that one from here on.
     ''' </summary>
     Private Sub DrawerListLoad()
-        Dim intIndex As Short
         posExplorer = New PosExplorer
         drawerDevice = posExplorer.GetDevices(DeviceType.CashDrawer)
-        intIndex = 0
+        OposModule.fMainForm.frmOposDrawer = Me
+        OposModule.fMainForm.cashDrawerLstDic()
         For Each document As DeviceInfo In drawerDevice
-            dicDrawerlist(intIndex) = document.HardwarePath & "," & document.HardwareId & "," & document.ServiceObjectName
             _cmbDeviceName_1.Items.Add(document.ServiceObjectName)
-            intIndex = intIndex + 1
         Next
         If _cmbDeviceName_1.Items.Count > 0 Then
             _cmbDeviceName_1.SelectedIndex = 0

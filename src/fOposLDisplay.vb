@@ -19,19 +19,17 @@ Friend Class fOposLDisplay
     Public diclDisplay As New Dictionary(Of String, LineDisplay)
 
     ''' <summary>
-    ''' Fills the combo and diclDisplaylist from the displays the POS layer reports and selects the
-    ''' first one. fMain.LinedisplayLstDic cannot be used here: it fills fMainForm.frmOposLDisplay,
-    ''' which does not point at this form until the constructor has returned.
+    ''' Fills the combo and, through fMain.LinedisplayLstDic, diclDisplaylist from the devices the POS layer
+    ''' reports and selects the first one. LinedisplayLstDic fills fMainForm.frmOposLDisplay, so this panel is
+    ''' that one from here on.
     ''' </summary>
     Private Sub LDisplayListLoad()
-        Dim intIndex As Short
         posExplorer = New PosExplorer
         ldisplayDevice = posExplorer.GetDevices(DeviceType.LineDisplay)
-        intIndex = 0
+        OposModule.fMainForm.frmOposLDisplay = Me
+        OposModule.fMainForm.LinedisplayLstDic()
         For Each document As DeviceInfo In ldisplayDevice
-            diclDisplaylist(intIndex) = document.HardwarePath & "," & document.HardwareId & "," & document.ServiceObjectName
             _cmbDeviceName_2.Items.Add(document.ServiceObjectName)
-            intIndex = intIndex + 1
         Next
         If _cmbDeviceName_2.Items.Count > 0 Then
             _cmbDeviceName_2.SelectedIndex = 0

@@ -32,15 +32,14 @@ Friend Class fOposPrinter
         Async(1) = _Async_1
         PrintStation = PrinterStation.Receipt
 
-        ' The list is filled here rather than through fMain.posPrinterLstDic, because
-        ' fMainForm.frmOposPrinter is not yet this form while the constructor runs.
+        ' fMain.posPrinterLstDic fills dicPrinterlist of fMainForm.frmOposPrinter, so this panel
+        ' is that one from here on.
         posExplorer = New PosExplorer
         printerDevice = posExplorer.GetDevices(DeviceType.PosPrinter)
-        Dim i As Short = 0
+        OposModule.fMainForm.frmOposPrinter = Me
+        OposModule.fMainForm.posPrinterLstDic()
         For Each document As DeviceInfo In printerDevice
-            dicPrinterlist(i) = document.HardwarePath & "," & document.HardwareId & "," & document.ServiceObjectName
             _cmbDeviceName_0.Items.Add(document.ServiceObjectName)
-            i = i + 1
         Next
         If _cmbDeviceName_0.Items.Count > 0 Then
             _cmbDeviceName_0.SelectedIndex = 0
