@@ -310,7 +310,7 @@ Namespace Microsoft.PointOfService
         End Function
 
         ' Full path of this device's text file: "<HardwarePath>.txt" made file-safe
-        Public ReadOnly Property DeviceFilePath() As String
+        Private ReadOnly Property DeviceFilePath() As String
             Get
                 Dim strName As String = objInfo.HardwarePath
                 If String.IsNullOrEmpty(strName) Then strName = objInfo.ServiceObjectName
