@@ -504,7 +504,7 @@ L1:
         Dim strFilter As String
         On Error GoTo L0
 
-        strFilter = "LOG Files (*.LOG)" & vbNullChar
+        strFilter = "LOG Files (*.LOG)" & vbNullChar & "*.LOG" & vbNullChar
         ' On success the file name comes from strDataPath, and an empty name leaves logging
         ' unchanged.
         lngRetVal = OpenFileDialog(strFilter, My.Application.Info.DirectoryPath & "\LOG\", My.Resources.str2047)
