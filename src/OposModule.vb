@@ -438,10 +438,13 @@ Module OposModule
     'デバイス名を判別して開始行を変数に代入
     Public Sub PropDevNameSerch()
         Dim i As Short, strCategory As String
+        ' A header missing from the list counts as past its last row.
+        intPrnNameListCount = fMainForm.frmOposProp.lstProperties.Items.Count
+        intDrwNameListCount = intPrnNameListCount
+        intDspNameListCount = intPrnNameListCount
         For i = 0 To fMainForm.frmOposProp.lstProperties.Items.Count - 1
             strCategory = Compatibility.VB6.Support.GetItemString(fMainForm.frmOposProp.lstProperties, i)
-            ' If a header occurs more than once, its last index wins. A missing header leaves the
-            ' previous count unchanged.
+            ' If a header occurs more than once, its last index wins.
             If strCategory = "[ POSPRINTER PROPERTIES ]" Then
                 intPrnNameListCount = i
             ElseIf strCategory = "[ CHASHDRAWER PROPERTIES ]" Then
@@ -460,15 +463,15 @@ Module OposModule
         Dim StrComment As String = ""
         Dim strResult As String
         If ListText = "" Then Return
-        ' A row is classed by its position against the header rows found by PropDevNameSerch. Rows
-        ' strictly between the printer and drawer headers are PRN, rows after the drawer header
-        ' are DRW, and everything else, including the header rows themselves, is DSP.
-        If ListCount < intDrwNameListCount And ListCount > intPrnNameListCount Then
-            strDevice = "PRN"
+        ' A row is classed by the header above it in the list as it stands now: rows after the
+        ' display header are DSP, rows after the drawer header DRW, and the rest PRN.
+        Call PropDevNameSerch()
+        If ListCount > intDspNameListCount Then
+            strDevice = "DSP"
         ElseIf ListCount > intDrwNameListCount Then
             strDevice = "DRW"
         Else
-            strDevice = "DSP"
+            strDevice = "PRN"
         End If
 
         Dim strIn As String

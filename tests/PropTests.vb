@@ -3,24 +3,49 @@ Option Explicit On
 
 ' Job 5: the properties window.
 Public Class PropTests
+    ' Double-clicks the first row under strHeader that starts with strName, as a user edits it.
+    Private Shared Sub DoubleClickRow(ByVal strHeader As String, ByVal strName As String)
+        With SamplePro.fMainForm.frmOposProp.lstProperties
+            Dim lstRows As List(Of String) = .Items.Cast(Of String).ToList()
+            .ClearSelected()
+            .SelectedIndex = lstRows.FindIndex(lstRows.IndexOf(strHeader), Function(strRow) strRow.StartsWith(strName & " : "))
+            GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(SamplePro.fMainForm.frmOposProp.lstProperties, {EventArgs.Empty})
+        End With
+    End Sub
+
     <Fact>
-    Public Sub RenewShowsTheOpenPrintersValuesAndAWrittenValue()
+    Public Sub RenewShowsTheDevicesAndAnEditedRowIsWrittenToItsOwnDevice()
+        Dim strMacro As String = IO.Path.GetTempFileName()
+        IO.File.WriteAllLines(strMacro, {"LDisplay.Open(StandInDisplay)", "LDisplay.Claim(1000)", "LDisplay.DeviceEnabled = True"})
         UiThread.Run(Sub()
                          Dim frm As SamplePro.fMain = UiThread.StartMain()
+                         Dim tmrAnswer As Timer = Nothing
                          Try
                              frm.frmOposPrinter.cmdOpen.PerformClick()
                              frm.frmOposPrinter.cmdClaim.PerformClick()
+                             frm.frmOposDrawer.cmdOpen.PerformClick()
+                             frm.frmOposDrawer.cmdClaim.PerformClick()
+                             frm.frmOposDrawer.cmdEnable.PerformClick()
+                             SamplePro.Mac_MacroStart(strMacro)
                              frm.frmOposProp.cmdGetProperties.PerformClick()
                              Dim lstItems As ListBox.ObjectCollection = frm.frmOposProp.lstProperties.Items
                              Assert.Contains("Claimed : True", lstItems.Cast(Of String))
                              Assert.Contains("State : ControlState.Idle", lstItems.Cast(Of String))
-                             ' The edit of a row writes the value through WRITE_OPOS_PROPERTY.
-                             SamplePro.WRITE_OPOS_PROPERTY("PRN", "DeviceEnabled", "True")
-                             Assert.EndsWith("PrinterDeviceEnabled-> True::EC=Success", UiThread.LastResult())
-                             frm.mnuViewRefresh.PerformClick()
-                             Assert.Contains("DeviceEnabled : True", frm.frmOposProp.lstProperties.Items.Cast(Of String))
+                             ' A printer row, then a display row whose name the drawer also has.
+                             tmrAnswer = UiThread.AnswerDialogs("True")
+                             DoubleClickRow("[ POSPRINTER PROPERTIES ]", "AsyncMode")
+                             Assert.EndsWith("PrinterAsyncMode-> True::EC=Success", UiThread.LastResult())
+                             Assert.True(frm.frmOposPrinter.Async(1).Checked)
+                             Assert.Contains("AsyncMode : True", frm.frmOposProp.lstProperties.Items.Cast(Of String))
+                             tmrAnswer.Stop()
+                             tmrAnswer = UiThread.AnswerDialogs("False")
+                             DoubleClickRow("[ LINEDISPLAY PROPERTIES ]", "DeviceEnabled")
+                             Assert.EndsWith("DisplayDeviceEnabled-> False::EC=Success", UiThread.LastResult())
+                             Assert.True(frm.frmOposDrawer.dicDrawer.Values.Single().DeviceEnabled)
                          Finally
+                             If tmrAnswer IsNot Nothing Then tmrAnswer.Stop()
                              UiThread.CloseMain()
+                             IO.File.Delete(strMacro)
                          End Try
                      End Sub)
     End Sub

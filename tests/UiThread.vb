@@ -82,4 +82,34 @@ Friend Module UiThread
             Return CStr(.Items(.Items.Count - 1))
         End With
     End Function
+
+    ' Answers the dialogs a menu or list opens: a file dialog or input box gets strAnswer (Cancel when it is empty), a message box is closed.
+    Public Function AnswerDialogs(ByVal strAnswer As String) As System.Windows.Forms.Timer
+        Dim tmrAnswer As New System.Windows.Forms.Timer With {.Interval = 100}
+        AddHandler tmrAnswer.Tick, Sub()
+                                       For Each frmOpen As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                           If frmOpen.GetType().Assembly Is GetType(SamplePro.fMain).Assembly Then Continue For
+                                           Dim lstControls As New List(Of Control)
+                                           Dim queControls As New Queue(Of Control)({frmOpen})
+                                           Do While queControls.Count > 0
+                                               Dim ctlNext As Control = queControls.Dequeue()
+                                               lstControls.Add(ctlNext)
+                                               For Each ctlChild As Control In ctlNext.Controls
+                                                   queControls.Enqueue(ctlChild)
+                                               Next
+                                           Loop
+                                           Dim ctlAnswer As Control = lstControls.FirstOrDefault(Function(c) TypeOf c Is TextBox OrElse (TypeOf c Is ComboBox AndAlso CType(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDown))
+                                           If ctlAnswer Is Nothing Then
+                                               frmOpen.Close()
+                                           ElseIf strAnswer = "" Then
+                                               lstControls.OfType(Of Button).First(Function(b) b.Text = "Cancel").PerformClick()
+                                           Else
+                                               ctlAnswer.Text = strAnswer
+                                               lstControls.OfType(Of Button).First(Function(b) b.Text = "Open" OrElse b.Text = "OK").PerformClick()
+                                           End If
+                                       Next
+                                   End Sub
+        tmrAnswer.Start()
+        Return tmrAnswer
+    End Function
 End Module
