@@ -53,7 +53,7 @@ Public Class PrinterTests
     End Sub
 
     <Fact>
-    Public Sub AsyncPrintReturnsAtOnceAndListsOutputComplete()
+    Public Sub AsyncPrintListsOutputCompleteOrTheSlipEmptyErrorEvent()
         UiThread.Run(Sub()
                          Dim frm As SamplePro.fMain = UiThread.StartMain()
                          Try
@@ -68,7 +68,15 @@ Public Class PrinterTests
                                  UiThread.Pump(1000)
                              End With
                              Assert.Contains("OutputCompleteEvent-> OutputID=", String.Join(vbLf, frm.frmOposEvents.EventList.Items.Cast(Of Object)))
-                             Assert.Contains("async", UiThread.DeviceFile("StandInPrinter1"))
+                             Dim strPaper As String = UiThread.DeviceFile("StandInPrinter1")
+                             Assert.Contains("async", strPaper)
+                             ' No slip is inserted: the request is taken, its output fails with slip empty (204).
+                             frm.frmOposPrinter.optSlip.PerformClick()
+                             frm.frmOposPrinter.cmdPrint.PerformClick()
+                             Assert.Contains("OposSuccess", UiThread.LastResult())
+                             UiThread.Pump(1000)
+                             Assert.EndsWith("ErrorEvent-> OposEExtended[ 114] EX=204", CStr(frm.frmOposEvents.EventList.Items(frm.frmOposEvents.EventList.Items.Count - 1)))
+                             Assert.Equal(strPaper, UiThread.DeviceFile("StandInPrinter1"))
                          Finally
                              UiThread.CloseMain()
                          End Try

@@ -296,6 +296,13 @@ Namespace Microsoft.PointOfService
         '===================== Printing =====================
         Public Sub PrintNormal(ByVal station As PrinterStation, ByVal data As String)
             VerifyState(True, True)
+            ' No slip inserted: the slip is out of paper (extended code 204, slip empty); with
+            ' AsyncMode True the request fails only when it is processed (a Nothing job)
+            If station = PrinterStation.Slip AndAlso SlpEmpty Then
+                If Not AsyncMode Then Throw New PosControlException("The slip station is empty.", ErrorCode.Extended, 204)
+                Output(Nothing)
+                Return
+            End If
             Send(station, Render(station, data, False))
         End Sub
 
@@ -737,7 +744,7 @@ Namespace Microsoft.PointOfService
         End Function
 
         ' On paper now, or with AsyncMode True by the worker thread under a new OutputID, followed
-        ' by OutputCompleteEvent
+        ' by OutputCompleteEvent (ErrorEvent for a failed job)
         Private Sub Output(ByVal strText As String)
             If Not AsyncMode Then
                 If strText <> "" Then WriteDevice(strText)
@@ -772,6 +779,10 @@ Namespace Microsoft.PointOfService
                     If queOutput.Count = 0 OrElse queOutput.Peek().Key <> job.Key Then Continue Do
                     queOutput.Dequeue()
                 End SyncLock
+                If job.Value Is Nothing Then
+                    QueueEvent(New DeviceErrorEventArgs(ErrorCode.Extended, 204, ErrorLocus.Output, ErrorResponse.Retry))
+                    Continue Do
+                End If
                 If job.Value <> "" Then WriteDevice(job.Value)
                 QueueEvent(New OutputCompleteEventArgs(job.Key))
             Loop
