@@ -43,27 +43,6 @@ Friend Class fOposLDisplay
         OposModule.fOposLDisplayOpen = True
     End Sub
 
-    Private Sub fOposLDisplay_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
-        If IsInitializing Then Exit Sub
-        OposModule.fMainForm.sbStatusBar.Items(0).Text = Me.Text
-        ' Cut, Copy and Paste work on the text box and the device combo (fMain's Edit handlers).
-        OposModule.fMainForm.mnuEditCopy.Enabled = True
-        OposModule.fMainForm.mnuEditCut.Enabled = True
-        OposModule.fMainForm.mnuEditPaste.Enabled = True
-        OposModule.fMainForm.tbToolBar.Items(0).Enabled = True
-        OposModule.fMainForm.tbToolBar.Items(1).Enabled = True
-        OposModule.fMainForm.tbToolBar.Items(2).Enabled = True
-        CType(OposModule.fMainForm.tbToolBar.Items(4), System.Windows.Forms.ToolStripButton).Checked = False
-        CType(OposModule.fMainForm.tbToolBar.Items(5), System.Windows.Forms.ToolStripButton).Checked = False
-        CType(OposModule.fMainForm.tbToolBar.Items(6), System.Windows.Forms.ToolStripButton).Checked = False
-        OposModule.fMainForm.tbToolBar.Items(4).Enabled = False
-        OposModule.fMainForm.tbToolBar.Items(5).Enabled = False
-        OposModule.fMainForm.tbToolBar.Items(6).Enabled = False
-        OposModule.fMainForm.mnuEditBold.Enabled = False
-        OposModule.fMainForm.mnuEditItalic.Enabled = False
-        OposModule.fMainForm.mnuEditUnderline.Enabled = False
-    End Sub
-
     Private Sub fOposLDisplay_FormClosed(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         OposModule.fOposLDisplayOpen = False
     End Sub

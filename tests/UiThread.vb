@@ -21,6 +21,8 @@ Friend Module UiThread
             evtReady.WaitOne()
         End If
         Dim exFailed As Exception = Nothing
+        ' The main window saves its bounds on close; the user's saved bounds are put back afterwards.
+        Dim strSettings(,) As String = GetAllSettings("SamplePro", "Settings")
         m_ctlInvoker.Invoke(New MethodInvoker(Sub()
                                                   Try
                                                       actTest()
@@ -28,6 +30,13 @@ Friend Module UiThread
                                                       exFailed = ex
                                                   End Try
                                               End Sub))
+        If strSettings IsNot Nothing Then
+            For intRow As Integer = 0 To strSettings.GetUpperBound(0)
+                SaveSetting("SamplePro", "Settings", strSettings(intRow, 0), strSettings(intRow, 1))
+            Next
+        ElseIf GetAllSettings("SamplePro", "Settings") IsNot Nothing Then
+            DeleteSetting("SamplePro")
+        End If
         If exFailed IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(exFailed).Throw()
     End Sub
 
