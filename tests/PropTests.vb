@@ -5,12 +5,11 @@ Option Explicit On
 Public Class PropTests
     ' Double-clicks the first row under strHeader that starts with strName, as a user edits it.
     Private Shared Sub DoubleClickRow(ByVal strHeader As String, ByVal strName As String)
-        With SamplePro.fMainForm.frmOposProp.lstProperties
-            Dim lstRows As List(Of String) = .Items.Cast(Of String).ToList()
-            .ClearSelected()
-            .SelectedIndex = lstRows.FindIndex(lstRows.IndexOf(strHeader), Function(strRow) strRow.StartsWith(strName & " : "))
-            GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(SamplePro.fMainForm.frmOposProp.lstProperties, {EventArgs.Empty})
-        End With
+        Dim lstProperties As ListBox = SamplePro.fMainForm.frmOposProp.lstProperties
+        Dim lstRows As List(Of String) = lstProperties.Items.Cast(Of String).ToList()
+        lstProperties.ClearSelected()
+        lstProperties.SelectedIndex = lstRows.FindIndex(lstRows.IndexOf(strHeader), Function(strRow) strRow.StartsWith(strName & " : "))
+        GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lstProperties, {EventArgs.Empty})
     End Sub
 
     <Fact>

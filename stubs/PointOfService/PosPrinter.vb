@@ -23,6 +23,8 @@ Namespace Microsoft.PointOfService
         Private Shared ReadOnly rxEscape As New Regex("\x1B\|(!?)(\d*)([a-z]*)([A-Z])")
         ' Time the printer takes for one asynchronous print (ms)
         Private Const intPrintTime As Integer = 50
+        ' UPOS extended code of a print on an empty slip station (slip empty)
+        Private Const intSlipEmpty As Integer = 204
 
         ' Boolean capabilities by name, filled as CapOf reads them (declared before them)
         Private ReadOnly dicCaps As New Dictionary(Of String, Boolean)
@@ -296,10 +298,10 @@ Namespace Microsoft.PointOfService
         '===================== Printing =====================
         Public Sub PrintNormal(ByVal station As PrinterStation, ByVal data As String)
             VerifyState(True, True)
-            ' No slip inserted: the slip is out of paper (extended code 204, slip empty); with
-            ' AsyncMode True the request fails only when it is processed (a Nothing job)
+            ' No slip inserted: the slip is out of paper; with AsyncMode True the request fails only
+            ' when it is processed (a Nothing job)
             If station = PrinterStation.Slip AndAlso SlpEmpty Then
-                If Not AsyncMode Then Throw New PosControlException("The slip station is empty.", ErrorCode.Extended, 204)
+                If Not AsyncMode Then Throw New PosControlException("The slip station is empty.", ErrorCode.Extended, intSlipEmpty)
                 Output(Nothing)
                 Return
             End If
@@ -780,7 +782,7 @@ Namespace Microsoft.PointOfService
                     queOutput.Dequeue()
                 End SyncLock
                 If job.Value Is Nothing Then
-                    QueueEvent(New DeviceErrorEventArgs(ErrorCode.Extended, 204, ErrorLocus.Output, ErrorResponse.Retry))
+                    QueueEvent(New DeviceErrorEventArgs(ErrorCode.Extended, intSlipEmpty, ErrorLocus.Output, ErrorResponse.Retry))
                     Continue Do
                 End If
                 If job.Value <> "" Then WriteDevice(job.Value)
