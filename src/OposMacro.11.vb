@@ -653,7 +653,7 @@ Partial Module OposMacro
                     If Not (mac_Work1 = 0) Then
 
                         '----- Add a Character string up to ' " ' to Print data -----
-                        mac_Data = mac_Data + Trim$(Mid$(mac_WorkStr, mac_Work2, mac_Work1 - mac_Work2))
+                        mac_Data = mac_Data + Mid$(mac_WorkStr, mac_Work2, mac_Work1 - mac_Work2)
                         '----- Cut Out a Character string(Search '+') -----
                         mac_Work2 = mac_Work1 + 1
                         ' Text between a token and the next "+" is ignored. If there is no "+",
@@ -663,10 +663,10 @@ Partial Module OposMacro
                     Else
 
                         '----- When a Character string that has ' " ' end is found -----
-                        If (Len(mac_WorkStr) <> mac_Work2) Then
+                        If (Len(mac_WorkStr) >= mac_Work2) Then
 
                             '----- Add the last Character string to Print data -----
-                            mac_Data = mac_Data + Trim$(Mid$(mac_WorkStr, mac_Work2, Len(mac_WorkStr) - mac_Work2))
+                            mac_Data = mac_Data + Mid$(mac_WorkStr, mac_Work2, Len(mac_WorkStr) - mac_Work2 + 1)
                             mac_Work2 = mac_Work1 + 1
                         End If
                     End If
@@ -697,10 +697,9 @@ Partial Module OposMacro
                                     '------------------------------------------------------------
                                 Else
                                     ' Codes other than ESC (27), LF (10) and CR (13) are decoded
-                                    ' as a byte through the display's code page. The array has two
-                                    ' elements, and the second one, left at zero, is passed to
-                                    ' GetString as well. A code outside 0-255 makes CByte throw,
-                                    ' and nothing here catches it.
+                                    ' as a byte through the display's code page. Only the first of
+                                    ' the array's two elements is decoded. A code outside 0-255
+                                    ' makes CByte throw, and nothing here catches it.
                                     mac_Chr = New Byte((2) - 1) {}
                                     mac_Chr(0) = CByte(Val(mac_StrWork))
                                     Dim mac_Encoding As Text.Encoding
@@ -711,7 +710,7 @@ Partial Module OposMacro
                                     Catch ex As Exception
                                         mac_Encoding = Text.Encoding.GetEncoding(Text.Encoding.Default.CodePage)
                                     End Try
-                                    mac_Data = mac_Data + mac_Encoding.GetString(mac_Chr)
+                                    mac_Data = mac_Data + mac_Encoding.GetString(mac_Chr, 0, 1)
                                     '------------------------------------------------------------
                                 End If
                             End If
@@ -725,10 +724,10 @@ Partial Module OposMacro
                         Else
 
                             '----- 2Byte last -----
-                            If (Len(mac_WorkStr) <> mac_Work2) Then
+                            If (Len(mac_WorkStr) >= mac_Work2) Then
 
                                 '----- Cutout To end of character string  -----
-                                mac_StrWork = Trim$(Mid$(mac_WorkStr, mac_Work2, Len(mac_WorkStr) - mac_Work2))
+                                mac_StrWork = Trim$(Mid$(mac_WorkStr, mac_Work2, Len(mac_WorkStr) - mac_Work2 + 1))
 
                                 '----- Numeric Judgement -----
                                 If (IsNumeric(mac_StrWork)) Then

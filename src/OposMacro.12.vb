@@ -151,6 +151,7 @@ Partial Module OposMacro
                 PropertyData.PropertyCont = "Property変更時の戻り値の取得"
                 Select Case fMainForm.dicErrCode.Item(0).ResultCode
                 End Select
+                PropertyData.PropertyValue = OposErrorContents(fMainForm.dicErrCode.Item(0).ResultCode)
             Case "ResultCodeExtended", "10"
                 PropertyData.PropertyName = "ResultCodeExtended"
                 PropertyData.PropertyCont = "クラス固有のエラー情報"
@@ -342,7 +343,7 @@ Partial Module OposMacro
                         PropertyData.PropertyValue = "PTR_CART_REMOVED"
                         PropertyData.PropertyValueCont = "無し"
                     Case 2
-                        PropertyData.PropertyValue = "PTR_CART_EMPRY"
+                        PropertyData.PropertyValue = "PTR_CART_EMPTY"
                         PropertyData.PropertyValueCont = "空"
                     Case 4
                         PropertyData.PropertyValue = "PTR_CART_NEAREND"
@@ -839,7 +840,7 @@ Partial Module OposMacro
                         PropertyData.PropertyValue = "PTR_CART_REMOVED"
                         PropertyData.PropertyValueCont = "無し"
                     Case 2
-                        PropertyData.PropertyValue = "PTR_CART_EMPRY"
+                        PropertyData.PropertyValue = "PTR_CART_EMPTY"
                         PropertyData.PropertyValueCont = "空"
                     Case 4
                         PropertyData.PropertyValue = "PTR_CART_NEAREND"

@@ -170,9 +170,9 @@ Partial Module OposMacro
 				PropertyData.PropertyName = "resultcode"
 				PropertyData.PropertyCont = "Property変更時の戻り値の取得"
 				
-				' Read from the shared error lookup at key 1, not from the drawer object;
-				' PropertyValue is not set in this branch.
+				' Read from the shared error lookup at key 1, not from the drawer object.
 				iRet = fMainForm.dicErrCode(1).ResultCode
+				PropertyData.PropertyValue = OposErrorContents(iRet)
 				
 			Case "ResultCodeExtended", "9"
 				PropertyData.PropertyName = "ResultCodeExtended"

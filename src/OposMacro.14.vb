@@ -168,6 +168,7 @@ Partial Module OposMacro
                 ' プロパティの値
                 Select Case fMainForm.dicErrCode(2).ResultCode
                 End Select
+                PropertyData.PropertyValue = OposErrorContents(fMainForm.dicErrCode(2).ResultCode)
 
             ' ResultCode and ResultCodeExtended are read from the error record dicErrCode(2), not
             ' from the LineDisplay object. It uses the same index 2 as the device combo box.
@@ -278,7 +279,7 @@ Partial Module OposMacro
                 PropertyData.PropertyValue = LineDisplay.ServiceObjectVersion.ToString
             Case "DeviceDescription", "15"
                 ' プロパティ名
-                PropertyData.PropertyName = "DeviceDescription "
+                PropertyData.PropertyName = "DeviceDescription"
                 ' プロパティの説明
                 PropertyData.PropertyCont = "デバイスを識別する文字列"
                 ' プロパティの値
@@ -428,11 +429,11 @@ Partial Module OposMacro
                     Case True
                         ' プロパティの値
                         PropertyData.PropertyValue = "True"
-                        PropertyData.PropertyCont = "CustomGlyphの定義可"
+                        PropertyData.PropertyValueCont = "CustomGlyphの定義可"
                     Case False
                         ' プロパティの値
                         PropertyData.PropertyValue = "False"
-                        PropertyData.PropertyCont = "CustomGlyphの定義不可"
+                        PropertyData.PropertyValueCont = "CustomGlyphの定義不可"
                 End Select
             Case "CapDescriptors", 25
                 ' プロパティ名
@@ -444,11 +445,11 @@ Partial Module OposMacro
                     Case True
                         ' プロパティの値
                         PropertyData.PropertyValue = "True"
-                        PropertyData.PropertyCont = "サポートします"
+                        PropertyData.PropertyValueCont = "サポートします"
                     Case False
                         ' プロパティの値
                         PropertyData.PropertyValue = "False"
-                        PropertyData.PropertyCont = "サポートしません"
+                        PropertyData.PropertyValueCont = "サポートしません"
                 End Select
             Case "CapHMarquee", 26
                 ' プロパティ名
@@ -460,11 +461,11 @@ Partial Module OposMacro
                     Case True
                         ' プロパティの値
                         PropertyData.PropertyValue = "True"
-                        PropertyData.PropertyCont = "サポートします"
+                        PropertyData.PropertyValueCont = "サポートします"
                     Case False
                         ' プロパティの値
                         PropertyData.PropertyValue = "False"
-                        PropertyData.PropertyCont = "サポートしません"
+                        PropertyData.PropertyValueCont = "サポートしません"
                 End Select
             Case "CapICharWait", 27
                 ' プロパティ名
@@ -476,11 +477,11 @@ Partial Module OposMacro
                     Case True
                         ' プロパティの値
                         PropertyData.PropertyValue = "True"
-                        PropertyData.PropertyCont = "サポートします"
+                        PropertyData.PropertyValueCont = "サポートします"
                     Case False
                         ' プロパティの値
                         PropertyData.PropertyValue = "False"
-                        PropertyData.PropertyCont = "サポートしません"
+                        PropertyData.PropertyValueCont = "サポートしません"
                 End Select
             Case "CapMapCharacterSet", 28
                 ' プロパティ名
@@ -492,11 +493,11 @@ Partial Module OposMacro
                     Case True
                         ' プロパティの値
                         PropertyData.PropertyValue = "True"
-                        PropertyData.PropertyCont = "可能"
+                        PropertyData.PropertyValueCont = "可能"
                     Case False
                         ' プロパティの値
                         PropertyData.PropertyValue = "False"
-                        PropertyData.PropertyCont = "不可能"
+                        PropertyData.PropertyValueCont = "不可能"
                 End Select
             Case "CapReadBack", 29
                 ' プロパティ名
@@ -508,11 +509,11 @@ Partial Module OposMacro
                     Case 0
                         ' プロパティの値
                         PropertyData.PropertyValue = "DISP_CRB_NONE"
-                        PropertyData.PropertyCont = "サポートしません"
+                        PropertyData.PropertyValueCont = "サポートしません"
                     Case 1
                         ' プロパティの値
                         PropertyData.PropertyValue = "DISP_CRB_SINGLE"
-                        PropertyData.PropertyCont = "１度に１文字の読み取りをサポートします"
+                        PropertyData.PropertyValueCont = "１度に１文字の読み取りをサポートします"
                 End Select
             Case "CapReverse", 30
                 ' プロパティ名
@@ -524,15 +525,15 @@ Partial Module OposMacro
                     Case 0
                         ' プロパティの値
                         PropertyData.PropertyValue = "DISP_CR_NONE"
-                        PropertyData.PropertyCont = "サポートしません"
+                        PropertyData.PropertyValueCont = "サポートしません"
                     Case 1
                         ' プロパティの値
                         PropertyData.PropertyValue = "DISP_CR_REVERSEALL"
-                        PropertyData.PropertyCont = "ディスプレイ上の全ての文字が同時に反転するか、または反転しません"
+                        PropertyData.PropertyValueCont = "ディスプレイ上の全ての文字が同時に反転するか、または反転しません"
                     Case 2
                         ' プロパティの値
                         PropertyData.PropertyValue = "DISP_CR_REVERSEEACH"
-                        PropertyData.PropertyCont = "任意の文字単位に反転が可能"
+                        PropertyData.PropertyValueCont = "任意の文字単位に反転が可能"
                 End Select
             Case "CapScreenMode", 31
                 ' プロパティ名
@@ -544,11 +545,11 @@ Partial Module OposMacro
                     Case True
                         ' プロパティの値
                         PropertyData.PropertyValue = "True"
-                        PropertyData.PropertyCont = "サポートします"
+                        PropertyData.PropertyValueCont = "サポートします"
                     Case False
                         ' プロパティの値
                         PropertyData.PropertyValue = "False"
-                        PropertyData.PropertyCont = "サポートしません"
+                        PropertyData.PropertyValueCont = "サポートしません"
                 End Select
             Case "CapVMarquee", 32
                 ' プロパティ名
@@ -560,11 +561,11 @@ Partial Module OposMacro
                     Case True
                         ' プロパティの値
                         PropertyData.PropertyValue = "True"
-                        PropertyData.PropertyCont = "サポートします"
+                        PropertyData.PropertyValueCont = "サポートします"
                     Case False
                         ' プロパティの値
                         PropertyData.PropertyValue = "False"
-                        PropertyData.PropertyCont = "サポートしません"
+                        PropertyData.PropertyValueCont = "サポートしません"
                 End Select
             ' BlinkRate and the wait times below are shown as plain millisecond numbers in
             ' PropertyValue. The unit appears only in the description, so a value of 500 means
@@ -628,29 +629,29 @@ Partial Module OposMacro
                     Case 101 To 199
                         ' プロパティの値
                         PropertyData.PropertyValue = Str(LineDisplay.CharacterSet)
-                        PropertyData.PropertyCont = "Code Page、または、ASCII、WindowsANSI"
+                        PropertyData.PropertyValueCont = "Code Page、または、ASCII、WindowsANSI"
 
                     Case 400 To 990
                         ' プロパティの値
                         PropertyData.PropertyValue = Str(LineDisplay.CharacterSet)
-                        PropertyData.PropertyCont = "Code Page、または、標準の値"
+                        PropertyData.PropertyValueCont = "Code Page、または、標準の値"
                     Case 997
                         ' プロパティの値
                         PropertyData.PropertyValue = Str(LineDisplay.CharacterSet)
-                        PropertyData.PropertyCont = "Unicode(997)"
+                        PropertyData.PropertyValueCont = "Unicode(997)"
                     Case 998
                         ' プロパティの値
                         PropertyData.PropertyValue = Str(LineDisplay.CharacterSet)
-                        PropertyData.PropertyCont = "ASCII(0x20～0x7Fの間のASCII)"
+                        PropertyData.PropertyValueCont = "ASCII(0x20～0x7Fの間のASCII)"
                     Case 999
                         ' プロパティの値
                         PropertyData.PropertyValue = Str(LineDisplay.CharacterSet)
-                        PropertyData.PropertyCont = "WindowsANSI"
+                        PropertyData.PropertyValueCont = "WindowsANSI"
                     ' Everything from 1000 up lands here. So 1252 is reported as a Windows code
                     ' page, while 932 falls in the 400 to 990 range above.
                     Case Is >= 1000
                         PropertyData.PropertyValue = Str(LineDisplay.CharacterSet)
-                        PropertyData.PropertyCont = "Windows Code Page"
+                        PropertyData.PropertyValueCont = "Windows Code Page"
 
                 End Select
             Case "CharacterSetList", 40
@@ -670,11 +671,11 @@ Partial Module OposMacro
                     Case True
                         ' プロパティの値
                         PropertyData.PropertyValue = "True"
-                        PropertyData.PropertyCont = "アプケーションから渡された文字をCharacterSetプロパティで選択された文字セットにマップします"
+                        PropertyData.PropertyValueCont = "アプケーションから渡された文字をCharacterSetプロパティで選択された文字セットにマップします"
                     Case False
                         ' プロパティの値
                         PropertyData.PropertyValue = "False"
-                        PropertyData.PropertyCont = "マッピングをサポートしません"
+                        PropertyData.PropertyValueCont = "マッピングをサポートしません"
                 End Select
 
             ' CurrentWindow selects which window Rows, Columns, the cursor fields and the marquee
@@ -724,31 +725,31 @@ Partial Module OposMacro
                 Select Case CInt(LineDisplay.CursorType)
                     ' This block lists 0 and the powers of two from 2 to 32, with no case for 1,
                     ' unlike CapCursorType above. A value of 1, or a combined value such as 6,
-                    ' leaves PropertyValue and PropertyCont as passed in.
+                    ' leaves PropertyValue and PropertyValueCont as passed in.
                     Case 0
                         ' プロパティの値
                         PropertyData.PropertyValue = "DISP_CT_NONE"
-                        PropertyData.PropertyCont = "カーソルを表示しません"
+                        PropertyData.PropertyValueCont = "カーソルを表示しません"
                     Case 2
                         ' プロパティの値
                         PropertyData.PropertyValue = "DISP_CT_BLOCK"
-                        PropertyData.PropertyCont = "ブロック型のカーソルを表示します"
+                        PropertyData.PropertyValueCont = "ブロック型のカーソルを表示します"
                     Case 4
                         ' プロパティの値
                         PropertyData.PropertyValue = "DISP_CT_HALFBLOCK"
-                        PropertyData.PropertyCont = "ハーフブロック型のカーソルを表示します"
+                        PropertyData.PropertyValueCont = "ハーフブロック型のカーソルを表示します"
                     Case 8
                         ' プロパティの値
                         PropertyData.PropertyValue = "DISP_CT_UNDERLINE"
-                        PropertyData.PropertyCont = "アンダーライン型のカーソルを表示します"
+                        PropertyData.PropertyValueCont = "アンダーライン型のカーソルを表示します"
                     Case 16
                         ' プロパティの値
                         PropertyData.PropertyValue = "DISP_CT_REVERSE"
-                        PropertyData.PropertyCont = "文字反転型のカーソルを表示します"
+                        PropertyData.PropertyValueCont = "文字反転型のカーソルを表示します"
                     Case 32
                         ' プロパティの値
                         PropertyData.PropertyValue = "DISP_CT_OTHER"
-                        PropertyData.PropertyCont = "その他の型のカーソルを表示します"
+                        PropertyData.PropertyValueCont = "その他の型のカーソルを表示します"
                 End Select
             Case "CursorUpdate", 48
                 ' プロパティ名
@@ -760,11 +761,11 @@ Partial Module OposMacro
                     Case True
                         ' プロパティの値
                         PropertyData.PropertyValue = "True"
-                        PropertyData.PropertyCont = "最後の文字の次を指すよう更新"
+                        PropertyData.PropertyValueCont = "最後の文字の次を指すよう更新"
                     Case False
                         ' プロパティの値
                         PropertyData.PropertyValue = "False"
-                        PropertyData.PropertyCont = "カーソルプロパティは更新されない"
+                        PropertyData.PropertyValueCont = "カーソルプロパティは更新されない"
                 End Select
             Case "MarqueeType", 49
                 ' プロパティ名
@@ -776,29 +777,29 @@ Partial Module OposMacro
                     Case 0
                         ' プロパティの値
                         PropertyData.PropertyValue = "DISP_MT_NONE"
-                        PropertyData.PropertyCont = "スクロールしません"
+                        PropertyData.PropertyValueCont = "スクロールしません"
                     ' 5 is listed before 1 to 4. Moving it would not change the result, since each
                     ' number appears only once.
                     Case 5
                         ' プロパティの値
                         PropertyData.PropertyValue = "DISP_MT_INIT"
-                        PropertyData.PropertyCont = "マーキー初期化モード"
+                        PropertyData.PropertyValueCont = "マーキー初期化モード"
                     Case 1
                         ' プロパティの値
                         PropertyData.PropertyValue = "DISP_MT_UP"
-                        PropertyData.PropertyCont = "上方向にスクロールします"
+                        PropertyData.PropertyValueCont = "上方向にスクロールします"
                     Case 2
                         ' プロパティの値
                         PropertyData.PropertyValue = "DISP_MT_DOWN"
-                        PropertyData.PropertyCont = "下方向にスクロールします"
+                        PropertyData.PropertyValueCont = "下方向にスクロールします"
                     Case 3
                         ' プロパティの値
                         PropertyData.PropertyValue = "DISP_MT_LEFT"
-                        PropertyData.PropertyCont = "左方向にスクロールします"
+                        PropertyData.PropertyValueCont = "左方向にスクロールします"
                     Case 4
                         ' プロパティの値
                         PropertyData.PropertyValue = "DISP_MT_RIGHT"
-                        PropertyData.PropertyCont = "右方向にスクロールします"
+                        PropertyData.PropertyValueCont = "右方向にスクロールします"
                 End Select
             Case "MarqueeFormat", 50
                 ' プロパティ名
@@ -810,11 +811,11 @@ Partial Module OposMacro
                     Case 0
                         ' プロパティの値
                         PropertyData.PropertyValue = "DISP_MF_WALK"
-                        PropertyData.PropertyCont = "反対側からデータを置き進めることによりマーキーストロークが開始されます"
+                        PropertyData.PropertyValueCont = "反対側からデータを置き進めることによりマーキーストロークが開始されます"
                     Case 1
                         ' プロパティの値
                         PropertyData.PropertyValue = "DISP_MF_PLACE"
-                        PropertyData.PropertyCont = "文字を置くようにマーキーストロークを開始します"
+                        PropertyData.PropertyValueCont = "文字を置くようにマーキーストロークを開始します"
                 End Select
             Case "MarqueeUnitWait", 51
                 ' プロパティ名
@@ -849,15 +850,15 @@ Partial Module OposMacro
                     Case 0
                         ' プロパティの値
                         PropertyData.PropertyValue = "0"
-                        PropertyData.PropertyCont = "デフォルトスクリーンモード"
+                        PropertyData.PropertyValueCont = "デフォルトスクリーンモード"
                     Case 1
                         ' プロパティの値
                         PropertyData.PropertyValue = "1"
-                        PropertyData.PropertyCont = "ScreenModeListの最初のモード"
+                        PropertyData.PropertyValueCont = "ScreenModeListの最初のモード"
                     Case 2
                         ' プロパティの値
                         PropertyData.PropertyValue = "2"
-                        PropertyData.PropertyCont = "ScreenModeListの２番目のモード"
+                        PropertyData.PropertyValueCont = "ScreenModeListの２番目のモード"
                 End Select
             Case "CustomGlyphList", 55
                 ' プロパティ名
@@ -865,7 +866,7 @@ Partial Module OposMacro
                 ' プロパティの説明
                 PropertyData.PropertyCont = "Glyph定義リスト"
                 ' プロパティの値
-                PropertyData.PropertyValue = LineDisplay.CustomGlyphList.ToString
+                PropertyData.PropertyValue = String.Join(",", Array.ConvertAll(LineDisplay.CustomGlyphList, Function(r) Hex(r.StartingCharacter) & "-" & Hex(r.EndingCharacter)))
             Case "GlyphHeight", 56
                 ' プロパティ名
                 PropertyData.PropertyName = "GlyphHeight"
@@ -900,7 +901,7 @@ Partial Module OposMacro
                 ' プロパティの説明
                 PropertyData.PropertyCont = "スクリーンモード一覧"
                 ' プロパティの値
-                PropertyData.PropertyValue = LineDisplay.ScreenModeList.ToString
+                PropertyData.PropertyValue = String.Join(",", Array.ConvertAll(LineDisplay.ScreenModeList, Function(m) m.Rows & "x" & m.Columns))
 
             Case "CapStatisticsReporting", 61
                 ' プロパティ名

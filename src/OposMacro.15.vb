@@ -315,10 +315,9 @@ Partial Module OposMacro
             LogMode = 2
             comSetLogFile(Fname, LogMode)
         Else
-            ' The name is appended to the application folder with no separator added. It must
-            ' therefore start with one, as in "\macro.log", or it joins the folder's last
-            ' component.
-            LogFilePath = My.Application.Info.DirectoryPath & Fname
+            ' The name is appended to the application folder, with a separator put before it
+            ' when it has none, so "\macro.log" and "macro.log" both name the same file.
+            LogFilePath = My.Application.Info.DirectoryPath & IIf(Left(Fname, 1) = "\", "", "\") & Fname
             ' Both branches use the same mode; only the path passed differs.
             LogMode = 2
             comSetLogFile(LogFilePath, LogMode)

@@ -270,6 +270,8 @@ Partial Module OposMacro
                 fMainForm.dicErrCode(1).ResultCode = ex.ErrorCode
                 fMainForm.dicErrCode(1).ResultCodeExtended = ex.ErrorCodeExtended
             ElseIf Trim(mac_ObjectType) = "LDisplay" Then
+                fMainForm.dicErrCode(2).ResultCode = ex.ErrorCode
+                fMainForm.dicErrCode(2).ResultCodeExtended = ex.ErrorCodeExtended
             End If
         End Try
 

@@ -166,7 +166,10 @@ ErrorHandler:
             GoTo CloseFile
         End If
 
-        GoTo CallReadOnly
+        ' Any other error, such as a line with more arguments than aData holds, closes the file
+        ' and goes on to the caller.
+        FileClose(1)
+        Err.Raise(Err.Number, Err.Source, Err.Description)
     End Function
 
     'Printer Control

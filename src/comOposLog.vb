@@ -260,7 +260,7 @@ Module comOposLog
                     ResultData = ResultData & vbTab & "CursorType : " & i & vbNewLine
             End Select
             ResultData = ResultData & vbTab & "CursorUpdate" & " : " & Str(lnDisplay.CursorUpdate) & vbNewLine
-            ResultData = ResultData & vbTab & "CustomGlyphList" & " : " & lnDisplay.CustomGlyphList.ToString() & vbNewLine
+            ResultData = ResultData & vbTab & "CustomGlyphList" & " : " & String.Join(",", Array.ConvertAll(lnDisplay.CustomGlyphList, Function(r) Hex(r.StartingCharacter) & "-" & Hex(r.EndingCharacter))) & vbNewLine
             ResultData = ResultData & vbTab & "DeviceBrightness" & " : " & Str(lnDisplay.DeviceBrightness) & vbNewLine
             ResultData = ResultData & vbTab & "DeviceColumns" & " : " & Str(lnDisplay.DeviceColumns) & vbNewLine
             ResultData = ResultData & vbTab & "DeviceDescription" & " : " & lnDisplay.DeviceDescription & vbNewLine
@@ -335,7 +335,7 @@ Module comOposLog
             End Select
             ResultData = ResultData & vbTab & "Rows" & " : " & Str(lnDisplay.Rows) & vbNewLine
             ResultData = ResultData & vbTab & "ScreenMode" & " : " & Str(lnDisplay.ScreenMode) & vbNewLine
-            ResultData = ResultData & vbTab & "ScreenModeList" & " : " & lnDisplay.ScreenModeList.ToString() & vbNewLine
+            ResultData = ResultData & vbTab & "ScreenModeList" & " : " & String.Join(",", Array.ConvertAll(lnDisplay.ScreenModeList, Function(m) m.Rows & "x" & m.Columns)) & vbNewLine
             ResultData = ResultData & vbTab & "ServiceObjectDescription" & " : " & lnDisplay.ServiceObjectDescription & vbNewLine
             ResultData = ResultData & vbTab & "ServiceObjectVersion" & " : " & lnDisplay.ServiceObjectVersion.ToString() & vbNewLine
             ' State is read again here. The Closed branch can only appear if the device was closed

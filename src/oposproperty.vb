@@ -1450,7 +1450,7 @@ Label3:
                     End Select
 
                     fMainForm.frmOposProp.lstProperties.Items.Add("CursorUpdate : " & Str(LDisplay.CursorUpdate))
-                    fMainForm.frmOposProp.lstProperties.Items.Add("CustomGlyphList : " & LDisplay.CustomGlyphList.ToString())
+                    fMainForm.frmOposProp.lstProperties.Items.Add("CustomGlyphList : " & String.Join(",", Array.ConvertAll(LDisplay.CustomGlyphList, Function(r) Hex(r.StartingCharacter) & "-" & Hex(r.EndingCharacter))))
                     fMainForm.frmOposProp.lstProperties.Items.Add("DeviceBrightness : " & Str(LDisplay.DeviceBrightness))
                     fMainForm.frmOposProp.lstProperties.Items.Add("DeviceColumns : " & Str(LDisplay.DeviceColumns))
                     fMainForm.frmOposProp.lstProperties.Items.Add("DeviceDescription : " & LDisplay.DeviceDescription)
@@ -1537,7 +1537,7 @@ Label3:
 
                     fMainForm.frmOposProp.lstProperties.Items.Add("Rows : " & Str(LDisplay.Rows))
                     fMainForm.frmOposProp.lstProperties.Items.Add("ScreenMode : " & Str(LDisplay.ScreenMode))
-                    fMainForm.frmOposProp.lstProperties.Items.Add("ScreenModeList : " & LDisplay.ScreenModeList.ToString())
+                    fMainForm.frmOposProp.lstProperties.Items.Add("ScreenModeList : " & String.Join(",", Array.ConvertAll(LDisplay.ScreenModeList, Function(m) m.Rows & "x" & m.Columns)))
                     fMainForm.frmOposProp.lstProperties.Items.Add("ServiceObjectDescription : " & _
                     LDisplay.ServiceObjectDescription)
                     fMainForm.frmOposProp.lstProperties.Items.Add("ServiceObjectVersion : " & _

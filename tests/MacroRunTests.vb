@@ -40,4 +40,26 @@ Public Class MacroRunTests
                          End Try
                      End Sub)
     End Sub
+
+    <Fact>
+    Public Sub MacroLooksUpPropertiesByNameOrNumber()
+        Dim strMacro As String = IO.Path.GetTempFileName()
+        IO.File.WriteAllLines(strMacro, {"Drawer.Open(StandInDrawer)", "Drawer.LookUpProperty(ResultCode)", "LDisplay.Open(StandInDisplay)",
+            "LDisplay.LookUpProperty(CapBitmap)", "LDisplay.LookUpProperty(CustomGlyphList)", "LDisplay.LookUpProperty(60)"})
+        UiThread.Run(Sub()
+                         Dim frm As SamplePro.fMain = UiThread.StartMain()
+                         Try
+                             SamplePro.LogBuff = ""
+                             SamplePro.Mac_MacroStart(strMacro)
+                             Dim strLog As String = frm.frmMacroLog.txtMacrolog.Text
+                             Assert.Contains("Drawer_resultcode Value: OposSuccess", strLog)
+                             Assert.Contains("LDisplay_CapBitmap Value: True", strLog)
+                             Assert.Contains("LDisplay_CustomGlyphList Value: E0-EF", strLog)
+                             Assert.Contains("LDisplay_ScreenModeList Value: 2x20,4x20", strLog)
+                         Finally
+                             UiThread.CloseMain()
+                             IO.File.Delete(strMacro)
+                         End Try
+                     End Sub)
+    End Sub
 End Class

@@ -21,8 +21,20 @@ Public Class MacroTests
             End With
             Assert.Equal("OpenDrawer", SamplePro.MacroData(2).ProcessName)
             Assert.Equal("", SamplePro.MacroData(2).aData(0))
+            ' A line with more arguments than a step holds fails, and the file is read again after it.
+            Dim strLong As String = IO.Path.GetTempFileName()
+            IO.File.WriteAllText(strLong, "Printer.PrintNormal(" & String.Join(",", Enumerable.Repeat("1", 32)) & ")")
+            Assert.ThrowsAny(Of Exception)(Function() SamplePro.Mac_FileRead(strLong))
+            IO.File.Delete(strLong)
+            Assert.Equal(2S, SamplePro.Mac_FileRead(strFile))
         Finally
             IO.File.Delete(strFile)
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub PrintDataKeepsQuotedBlanksAndAddsOneCharacterACode()
+        Dim strExpression As String = """  A "" + Chr(66)"
+        Assert.Equal("  A B", SamplePro.Mac_GetPrintData(strExpression, 932))
     End Sub
 End Class

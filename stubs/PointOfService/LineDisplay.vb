@@ -93,14 +93,16 @@ Namespace Microsoft.PointOfService
         '===================== Plain settings =====================
         Public ReadOnly Property DeviceWindows As Integer = CfgInt("DeviceWindows", 4)
         Public ReadOnly Property DeviceDescriptors As Integer = CfgInt("DeviceDescriptors", 4)
-        ' Hex ranges of the codes DefineGlyph may define, e.g. "E0-EF"
-        Public ReadOnly Property CustomGlyphList As String = ConfigProperty("CustomGlyphList", "E0-EF")
+        ' The codes DefineGlyph may define, configured as hex ranges, e.g. "E0-EF"
+        Public ReadOnly Property CustomGlyphList As RangeOfCharacters() = Array.ConvertAll(ConfigProperty("CustomGlyphList", "E0-EF").Split(","c), _
+            Function(s) New RangeOfCharacters(Convert.ToInt32(s.Split("-"c)(0).Trim(), 16), Convert.ToInt32(s.Split("-"c).Last().Trim(), 16)))
         Public ReadOnly Property GlyphHeight As Integer = CfgInt("GlyphHeight", 7)
         Public ReadOnly Property GlyphWidth As Integer = CfgInt("GlyphWidth", 5)
         Public ReadOnly Property MaximumX As Integer = CfgInt("MaximumX", 160)
         Public ReadOnly Property MaximumY As Integer = CfgInt("MaximumY", 32)
-        ' Rows x columns of ScreenMode 1, 2, ...
-        Public ReadOnly Property ScreenModeList As String = ConfigProperty("ScreenModeList", "2x20,4x20")
+        ' ScreenMode 1, 2, ..., configured as rows x columns, e.g. "2x20,4x20"
+        Public ReadOnly Property ScreenModeList As DisplayScreenMode() = Array.ConvertAll(ConfigProperty("ScreenModeList", "2x20,4x20").Split(","c), _
+            Function(s) New DisplayScreenMode(CInt(s.Split("x"c)(0)), CInt(s.Split("x"c)(1))))
         Public ReadOnly Property CharacterSetList As Integer() = Array.ConvertAll(ConfigProperty("CharacterSetList", "932,997,998").Split(","c), Function(s) CInt(s.Trim()))
         Public Property MapCharacterSet As Boolean = True
         Public Property CursorUpdate As Boolean = True
@@ -119,14 +121,14 @@ Namespace Microsoft.PointOfService
         Public ReadOnly Property DeviceRows As Integer
             Get
                 If intScreenMode = 0 Then Return CfgInt("DeviceRows", 2)
-                Return CInt(ScreenModeList.Split(","c)(intScreenMode - 1).Split("x"c)(0))
+                Return ScreenModeList(intScreenMode - 1).Rows
             End Get
         End Property
 
         Public ReadOnly Property DeviceColumns As Integer
             Get
                 If intScreenMode = 0 Then Return CfgInt("DeviceColumns", 20)
-                Return CInt(ScreenModeList.Split(","c)(intScreenMode - 1).Split("x"c)(1))
+                Return ScreenModeList(intScreenMode - 1).Columns
             End Get
         End Property
 
@@ -150,7 +152,7 @@ Namespace Microsoft.PointOfService
             Set(ByVal value As Integer)
                 If Not CapScreenMode Then Throw Illegal("The display has one screen mode.")
                 If DeviceEnabled Then Throw Illegal("ScreenMode can be set only while the device is disabled.")
-                If value < 0 Or value > ScreenModeList.Split(","c).Length Then Throw Illegal("Invalid ScreenMode: " & value)
+                If value < 0 Or value > ScreenModeList.Length Then Throw Illegal("Invalid ScreenMode: " & value)
                 intScreenMode = value
                 NewScreen()
                 Show("ScreenMode " & value & ": " & DeviceRows & "x" & DeviceColumns)
@@ -325,9 +327,8 @@ Namespace Microsoft.PointOfService
             If Not CapCustomGlyph Then Throw Illegal("The display has no custom glyphs.")
             If glyph Is Nothing OrElse glyph.Length = 0 Then Throw Illegal("No glyph data.")
             Dim blnInList As Boolean = False
-            For Each strRange As String In CustomGlyphList.Split(","c)
-                Dim strEnds() As String = strRange.Trim().Split("-"c)
-                If glyphCode >= Convert.ToInt32(strEnds(0), 16) And glyphCode <= Convert.ToInt32(strEnds(strEnds.Length - 1), 16) Then blnInList = True
+            For Each rngCodes As RangeOfCharacters In CustomGlyphList
+                If glyphCode >= rngCodes.StartingCharacter And glyphCode <= rngCodes.EndingCharacter Then blnInList = True
             Next
             If Not blnInList Then Throw Illegal("The code is outside CustomGlyphList: " & Hex(glyphCode))
             dicGlyphs(glyphCode) = glyph

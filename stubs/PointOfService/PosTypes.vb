@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 ' Stand-in for POS for .NET (Microsoft.PointOfService): the exception, the event argument
-' types and Statistic.
+' types, Statistic and the line display's list entries (RangeOfCharacters, DisplayScreenMode).
 
 Namespace Microsoft.PointOfService
 
@@ -131,6 +131,28 @@ Namespace Microsoft.PointOfService
                 Return objValueNow
             End Get
         End Property
+    End Class
+
+    ' One range of character codes in LineDisplay.CustomGlyphList
+    Public Structure RangeOfCharacters
+        Public ReadOnly StartingCharacter As Integer
+        Public ReadOnly EndingCharacter As Integer
+
+        Public Sub New(ByVal startingCharacter As Integer, ByVal endingCharacter As Integer)
+            Me.StartingCharacter = startingCharacter
+            Me.EndingCharacter = endingCharacter
+        End Sub
+    End Structure
+
+    ' One entry of LineDisplay.ScreenModeList: its rows and columns
+    Public Class DisplayScreenMode
+        Public ReadOnly Rows As Integer
+        Public ReadOnly Columns As Integer
+
+        Public Sub New(ByVal intRows As Integer, ByVal intColumns As Integer)
+            Rows = intRows
+            Columns = intColumns
+        End Sub
     End Class
 
 End Namespace
