@@ -56,10 +56,10 @@ Partial Module OposMacro
 
 		' Named alignments map to -1, -2 and -3. Any other value is converted with Val and passed
 		' through unchanged.
-		If mac_PrintData(3) = "PTR_BC_LEFT" Then Alignment = -1
-		If mac_PrintData(3) = "PTR_BC_CENTER" Then Alignment = -2
-		If mac_PrintData(3) = "PTR_BC_RIGHT" Then Alignment = -3
-		If mac_PrintData(3) <> "PTR_BC_LEFT" And mac_PrintData(3) <> "PTR_BC_CENTER" And mac_PrintData(3) <> "PTR_BC_RIGHT" Then Alignment = Val(Trim(mac_PrintData(3)))
+		If mac_PrintData(3) = "PTR_BM_LEFT" Then Alignment = -1
+		If mac_PrintData(3) = "PTR_BM_CENTER" Then Alignment = -2
+		If mac_PrintData(3) = "PTR_BM_RIGHT" Then Alignment = -3
+		If mac_PrintData(3) <> "PTR_BM_LEFT" And mac_PrintData(3) <> "PTR_BM_CENTER" And mac_PrintData(3) <> "PTR_BM_RIGHT" Then Alignment = Val(Trim(mac_PrintData(3)))
 
 		Try
 			' The codes are reset before the call so that a successful call logs 0, not the
@@ -344,10 +344,10 @@ Partial Module OposMacro
                 Width = &HFFFFFFF5
             End If
 
-            If mac_PrintData(4) = "PTR_BC_LEFT" Then Alignment = -1
-            If mac_PrintData(4) = "PTR_BC_CENTER" Then Alignment = -2
-            If mac_PrintData(4) = "PTR_BC_RIGHT" Then Alignment = -3
-            If mac_PrintData(4) <> "PTR_BC_LEFT" And mac_PrintData(4) <> "PTR_BC_CENTER" And mac_PrintData(4) <> "PTR_BC_RIGHT" Then Alignment = Val(Trim(mac_PrintData(4)))
+            If mac_PrintData(4) = "PTR_BM_LEFT" Then Alignment = -1
+            If mac_PrintData(4) = "PTR_BM_CENTER" Then Alignment = -2
+            If mac_PrintData(4) = "PTR_BM_RIGHT" Then Alignment = -3
+            If mac_PrintData(4) <> "PTR_BM_LEFT" And mac_PrintData(4) <> "PTR_BM_CENTER" And mac_PrintData(4) <> "PTR_BM_RIGHT" Then Alignment = Val(Trim(mac_PrintData(4)))
 
             Try
                 fMainForm.dicErrCode(0).ResultCode = 0

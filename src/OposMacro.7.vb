@@ -357,6 +357,7 @@ Partial Module OposMacro
             fMainForm.dicErrCode(0).ResultCode = ex.ErrorCode '失敗
             fMainForm.dicErrCode(0).ResultCodeExtended = ex.ErrorCodeExtended
         End Try
+        image.Dispose()
 
         i_work = fMainForm.dicErrCode(0).ResultCode
 
