@@ -163,11 +163,12 @@ Module OposModule
         strSelectPrn = fMainForm.frmOposPrinter.dicPrinterlist(intSelectIndex)
         Dim posPrn As PosPrinter
 
-        If fMainForm.frmOposPrinter.dicPrinter.Count <= 0 Or fMainForm.frmOposPrinter.dicPrinter.ContainsKey(strSelectPrn) Then
+        StrUseNVRAM = ""
+        If fMainForm.frmOposPrinter.dicPrinter.Count > 0 And fMainForm.frmOposPrinter.dicPrinter.ContainsKey(strSelectPrn) Then
             posPrn = fMainForm.frmOposPrinter.dicPrinter.Item(strSelectPrn)
 
             ' Any failure (missing registry value, file, table or row) is swallowed. StrUseNVRAM
-            ' then keeps whatever it held before, so the mode shown can come from an earlier call.
+            ' then stays empty, so the mode shown is unknown.
             Try
                 'レジストリキーを開いてからデータを取得する
                 Dim Key As String
@@ -354,6 +355,8 @@ Module OposModule
             ' Wait.
             System.Windows.Forms.Application.DoEvents()
             If intCancelWaitFlag = 1 Then Exit Do
+            ' Timer starts again from 0 at midnight; the start moves back a day with it.
+            If DateAndTime.Timer < cnt - 1 Then cnt = cnt - 86400
         Loop
     End Sub
 
@@ -404,11 +407,11 @@ Module OposModule
 
         Select Case strDeviceClassName
             Case "PRN"
-                strCategoryList = "[ OPOS PRINTER PROPERTIES ]"
+                strCategoryList = "[ POSPRINTER PROPERTIES ]"
             Case "DRW"
-                strCategoryList = "[ OPOS CHASH DRAWER PROPERTIES ]"
+                strCategoryList = "[ CHASHDRAWER PROPERTIES ]"
             Case "DSP"
-                strCategoryList = "[ OPOS LINE DISPLAY PROPERTIES ]"
+                strCategoryList = "[ LINEDISPLAY PROPERTIES ]"
             Case Else
                 Return 'カテゴリリストが無い場合はプロパティ分析をしない
         End Select

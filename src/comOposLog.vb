@@ -79,13 +79,16 @@ Module comOposLog
 
         ' The log number itself serves as the file number for FileOpen, Print and FileClose, so
         ' numbers 1 to 10 must not be held open elsewhere through FileOpen while this runs, or the
-        ' open fails. The file is opened for append and closed again within the same call, so
-        ' earlier contents are kept and nothing stays open between writes. Print adds no line
+        ' open fails. The file is opened for append and closed again within the same call, also
+        ' when the write fails, so earlier contents are kept and nothing stays open between writes. Print adds no line
         ' break, so OutData has to carry its own. There is no handler here, so any file error
         ' reaches the caller.
         FileOpen(LogNumber, LogFileData, OpenMode.Append)
-        Print(LogNumber, OutData)
-        FileClose(LogNumber)
+        Try
+            Print(LogNumber, OutData)
+        Finally
+            FileClose(LogNumber)
+        End Try
 
     End Sub
 
@@ -255,7 +258,7 @@ Module comOposLog
                 Case DisplayCursors.Reverse
                     ResultData = ResultData & vbTab & "CursorType : DisplayCursors.Reverse" & vbNewLine
                 Case DisplayCursors.Other
-                    ResultData = ResultData & vbTab & "CursorType : DisplayCursors.DispCtNone" & vbNewLine
+                    ResultData = ResultData & vbTab & "CursorType : DisplayCursors.Other" & vbNewLine
                 Case Else
                     ResultData = ResultData & vbTab & "CursorType : " & i & vbNewLine
             End Select

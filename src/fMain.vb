@@ -30,7 +30,7 @@ Friend Class fMain
         strFileName = ""
         ' An empty file name is the same call the error path of mOpenLog uses to reset logging.
         comSetLogFile(strFileName, 1)
-        MsgBox("LogFile Clear", MsgBoxStyle.AbortRetryIgnore Or MsgBoxStyle.YesNo, "LOG FILE")
+        MsgBox("LogFile Clear", MsgBoxStyle.Information, "LOG FILE")
     End Sub
     Private Sub fMain_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
 
@@ -244,7 +244,7 @@ L1:
             ' fractional entry such as 1500.5 passes and CInt rounds it, to even on .5, giving
             ' 1500.
             If varinput >= 1 AndAlso varinput <= 2147483647 Then
-                lngClaimTimeOut = CInt(strInput)
+                lngClaimTimeOut = CInt(varinput)
             Else
                 MsgBox(My.Resources.str2014, MsgBoxStyle.Critical + MsgBoxStyle.OKOnly, My.Application.Info.DirectoryPath)
                 lngClaimTimeOut = lngInput
@@ -633,6 +633,8 @@ L0:
 
         ' Only the focused control is examined. Each control matches at most one test, and focus
         ' on any other control does nothing.
+        ' With every child window closed there is nothing to work on.
+        If ActiveMdiChild Is Nothing Then Exit Sub
         If ActiveMdiChild.ActiveControl Is frmOposPrinter.txtPrint Then
             frmOposPrinter.txtPrint.SelectedText = My.Computer.Clipboard.GetText()
         End If
@@ -660,41 +662,43 @@ L0:
         Dim i As Short
         Dim StrCopyData As String
 
+		' With every child window closed there is nothing to work on.
+		If ActiveMdiChild Is Nothing Then Exit Sub
 		If ActiveMdiChild.ActiveControl Is frmOposPrinter.txtPrint Then
             My.Computer.Clipboard.Clear()
             StrCopyData = ""
             StrCopyData = frmOposPrinter.txtPrint.SelectedText
-            My.Computer.Clipboard.SetText(StrCopyData)
+            If StrCopyData <> "" Then My.Computer.Clipboard.SetText(StrCopyData)
         End If
 		If ActiveMdiChild.ActiveControl Is frmOposPrinter.cmbDeviceName(0) Then
             My.Computer.Clipboard.Clear()
             StrCopyData = ""
             StrCopyData = frmOposPrinter.cmbDeviceName(0).SelectedText
-            My.Computer.Clipboard.SetText(StrCopyData)
+            If StrCopyData <> "" Then My.Computer.Clipboard.SetText(StrCopyData)
         End If
 		If ActiveMdiChild.ActiveControl Is frmOposPrinter.txtColumn Then
             My.Computer.Clipboard.Clear()
             StrCopyData = ""
             StrCopyData = frmOposPrinter.txtColumn.SelectedText
-            My.Computer.Clipboard.SetText(StrCopyData)
+            If StrCopyData <> "" Then My.Computer.Clipboard.SetText(StrCopyData)
         End If
         If ActiveMdiChild.ActiveControl Is frmOposDrawer.cmbDeviceName(1) Then
             My.Computer.Clipboard.Clear()
             StrCopyData = ""
             StrCopyData = frmOposDrawer.cmbDeviceName(1).SelectedText
-            My.Computer.Clipboard.SetText(StrCopyData)
+            If StrCopyData <> "" Then My.Computer.Clipboard.SetText(StrCopyData)
         End If
         If ActiveMdiChild.ActiveControl Is frmOposLDisplay.txtDisplayText Then
             My.Computer.Clipboard.Clear()
             StrCopyData = ""
             StrCopyData = frmOposLDisplay.txtDisplayText.SelectedText
-            My.Computer.Clipboard.SetText(StrCopyData)
+            If StrCopyData <> "" Then My.Computer.Clipboard.SetText(StrCopyData)
         End If
         If ActiveMdiChild.ActiveControl Is frmOposLDisplay.cmbDeviceName(2) Then
             My.Computer.Clipboard.Clear()
             StrCopyData = ""
             StrCopyData = frmOposLDisplay.cmbDeviceName(2).SelectedText
-            My.Computer.Clipboard.SetText(StrCopyData)
+            If StrCopyData <> "" Then My.Computer.Clipboard.SetText(StrCopyData)
         End If
         If ActiveMdiChild.ActiveControl Is frmOposProp.lstProperties Then
             My.Computer.Clipboard.Clear()
@@ -706,7 +710,7 @@ L0:
                     StrCopyData = StrCopyData & VB6.GetItemString(frmOposProp.lstProperties, i) & vbNewLine
                 End If
             Next
-            My.Computer.Clipboard.SetText(StrCopyData)
+            If StrCopyData <> "" Then My.Computer.Clipboard.SetText(StrCopyData)
         End If
         If ActiveMdiChild.ActiveControl Is frmOposResults.Results Then
             My.Computer.Clipboard.Clear()
@@ -716,7 +720,7 @@ L0:
                     StrCopyData = StrCopyData & VB6.GetItemString(frmOposResults.Results, i) & vbNewLine
                 End If
             Next
-            My.Computer.Clipboard.SetText(StrCopyData)
+            If StrCopyData <> "" Then My.Computer.Clipboard.SetText(StrCopyData)
         End If
         If ActiveMdiChild.ActiveControl Is frmOposEvents.EventList Then
             My.Computer.Clipboard.Clear()
@@ -726,7 +730,7 @@ L0:
                     StrCopyData = StrCopyData & VB6.GetItemString(frmOposEvents.EventList, i) & vbNewLine
                 End If
             Next
-            My.Computer.Clipboard.SetText(StrCopyData)
+            If StrCopyData <> "" Then My.Computer.Clipboard.SetText(StrCopyData)
         End If
 
     End Sub
@@ -736,28 +740,30 @@ L0:
         Dim lim As New VB6.FixedLengthString(1)
         ' The text is copied before the selection is cleared, so the clipboard holds what was
         ' removed.
+        ' With every child window closed there is nothing to work on.
+        If ActiveMdiChild Is Nothing Then Exit Sub
         If ActiveMdiChild.ActiveControl Is frmOposPrinter.txtPrint Then ' Do cut operation.
-            My.Computer.Clipboard.SetText(frmOposPrinter.txtPrint.SelectedText)
+            If frmOposPrinter.txtPrint.SelectedText <> "" Then My.Computer.Clipboard.SetText(frmOposPrinter.txtPrint.SelectedText)
             frmOposPrinter.txtPrint.SelectedText = Nothing
         End If
         If ActiveMdiChild.ActiveControl Is frmOposPrinter.cmbDeviceName(0) Then ' Do cut operation.
-            My.Computer.Clipboard.SetText(frmOposPrinter.cmbDeviceName(0).SelectedText)
+            If frmOposPrinter.cmbDeviceName(0).SelectedText <> "" Then My.Computer.Clipboard.SetText(frmOposPrinter.cmbDeviceName(0).SelectedText)
             frmOposPrinter.cmbDeviceName(0).SelectedText = Nothing
         End If
         If ActiveMdiChild.ActiveControl Is frmOposPrinter.txtColumn Then ' Do cut operation.
-            My.Computer.Clipboard.SetText(frmOposPrinter.txtColumn.SelectedText)
+            If frmOposPrinter.txtColumn.SelectedText <> "" Then My.Computer.Clipboard.SetText(frmOposPrinter.txtColumn.SelectedText)
             frmOposPrinter.txtColumn.SelectedText = Nothing
         End If
         If ActiveMdiChild.ActiveControl Is frmOposDrawer.cmbDeviceName(1) Then ' Do cut operation.
-            My.Computer.Clipboard.SetText(frmOposDrawer.cmbDeviceName(1).SelectedText)
+            If frmOposDrawer.cmbDeviceName(1).SelectedText <> "" Then My.Computer.Clipboard.SetText(frmOposDrawer.cmbDeviceName(1).SelectedText)
             frmOposDrawer.cmbDeviceName(1).SelectedText = Nothing
         End If
         If ActiveMdiChild.ActiveControl Is frmOposLDisplay.txtDisplayText Then
-            My.Computer.Clipboard.SetText(frmOposLDisplay.txtDisplayText.SelectedText)
+            If frmOposLDisplay.txtDisplayText.SelectedText <> "" Then My.Computer.Clipboard.SetText(frmOposLDisplay.txtDisplayText.SelectedText)
             frmOposLDisplay.txtDisplayText.SelectedText = Nothing
         End If
         If ActiveMdiChild.ActiveControl Is frmOposLDisplay.cmbDeviceName(2) Then ' Do cut operation.
-            My.Computer.Clipboard.SetText(frmOposLDisplay.cmbDeviceName(2).SelectedText)
+            If frmOposLDisplay.cmbDeviceName(2).SelectedText <> "" Then My.Computer.Clipboard.SetText(frmOposLDisplay.cmbDeviceName(2).SelectedText)
             frmOposLDisplay.cmbDeviceName(2).SelectedText = Nothing
         End If
     End Sub

@@ -309,7 +309,7 @@ Module OposProperty
                     ' so 1.12.0 compares greater and passes. When the test fails, the row is left
                     ' out entirely rather than shown blank, which moves every later row up by one.
                     If objPrinter.ServiceObjectVersion.CompareTo(New Version(1, 12)) >= 0 Then _
-                    fMainForm.frmOposProp.lstProperties.Items.Add("CapStatisticsReporting : " & Str(objPrinter.CapMapCharacterSet))
+                    fMainForm.frmOposProp.lstProperties.Items.Add("CapStatisticsReporting : " & Str(objPrinter.CapStatisticsReporting))
 
                     writHex = objPrinter.CapPowerReporting
                     Select Case writHex
@@ -1444,7 +1444,7 @@ Label3:
                         Case DisplayCursors.Reverse
                             fMainForm.frmOposProp.lstProperties.Items.Add("CursorType : DisplayCursors.Reverse")
                         Case DisplayCursors.Other
-                            fMainForm.frmOposProp.lstProperties.Items.Add("CursorType : DisplayCursors.DispCtNone")
+                            fMainForm.frmOposProp.lstProperties.Items.Add("CursorType : DisplayCursors.Other")
                         Case Else
                             fMainForm.frmOposProp.lstProperties.Items.Add("CursorType : " & CStr(writHex))
                     End Select

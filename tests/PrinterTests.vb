@@ -7,7 +7,12 @@ Public Class PrinterTests
     Public Sub PanelOpensClaimsEnablesAndPrintsCopiesWithStyleAndAlignment()
         UiThread.Run(Sub()
                          Dim frm As SamplePro.fMain = UiThread.StartMain()
+                         Dim tmrAnswer As Timer = UiThread.AnswerDialogs("1500 msec")
                          Try
+                             ' Tools > ClaimTimeOut takes the number an entry starts with.
+                             frm.mnuEditClaimTimeOut.PerformClick()
+                             Assert.Equal(1500, SamplePro.lngClaimTimeOut)
+                             tmrAnswer.Stop()
                              With frm.frmOposPrinter
                                  .cmdOpen.PerformClick()
                                  .cmdClaim.PerformClick()
@@ -32,6 +37,7 @@ Public Class PrinterTests
                                  Assert.Equal(strPaper, UiThread.DeviceFile("StandInPrinter1"))
                              End With
                          Finally
+                             tmrAnswer.Stop()
                              UiThread.CloseMain()
                          End Try
                      End Sub)
@@ -42,6 +48,9 @@ Public Class PrinterTests
         UiThread.Run(Sub()
                          Dim frm As SamplePro.fMain = UiThread.StartMain()
                          Try
+                             ' No printer made yet: the bitmap mode is unknown.
+                             SamplePro.GetSetBitmapMode("SetBitmapMode")
+                             Assert.Equal("---", SamplePro.InfoSetBitmapMode)
                              frm.frmOposPrinter.txtPrint.Text = "x"
                              frm.frmOposPrinter.cmdPrint.PerformClick()
                              Assert.Contains("OposEClosed[ 101]", UiThread.LastResult())

@@ -12,14 +12,22 @@ Public Class PropTests
         GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lstProperties, {EventArgs.Empty})
     End Sub
 
+    ' Gives the stand-in device a configured value before the device is made.
+    Private Shared Sub Configure(ByVal info As Microsoft.PointOfService.DeviceInfo, ByVal strName As String, ByVal strValue As String)
+        Dim dicProperties As Object = GetType(Microsoft.PointOfService.DeviceInfo).GetField("Properties", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(info)
+        dicProperties(strName) = strValue
+    End Sub
+
     <Fact>
     Public Sub RenewShowsTheDevicesAndAnEditedRowIsWrittenToItsOwnDevice()
         Dim strMacro As String = IO.Path.GetTempFileName()
-        IO.File.WriteAllLines(strMacro, {"LDisplay.Open(StandInDisplay)", "LDisplay.Claim(1000)", "LDisplay.DeviceEnabled = True"})
+        IO.File.WriteAllLines(strMacro, {"LDisplay.Open(StandInDisplay)", "LDisplay.Claim(1000)", "LDisplay.DeviceEnabled = True", "LDisplay.CursorType = DISP_CT_OTHER"})
         UiThread.Run(Sub()
                          Dim frm As SamplePro.fMain = UiThread.StartMain()
                          Dim tmrAnswer As Timer = Nothing
                          Try
+                             Configure(frm.frmOposPrinter.printerDevice.Item(0), "CapMapCharacterSet", "False")
+                             Configure(frm.frmOposLDisplay.ldisplayDevice.Item(0), "CapCursorType", "43")
                              frm.frmOposPrinter.cmdOpen.PerformClick()
                              frm.frmOposPrinter.cmdClaim.PerformClick()
                              frm.frmOposDrawer.cmdOpen.PerformClick()
@@ -30,6 +38,10 @@ Public Class PropTests
                              Dim lstItems As ListBox.ObjectCollection = frm.frmOposProp.lstProperties.Items
                              Assert.Contains("Claimed : True", lstItems.Cast(Of String))
                              Assert.Contains("State : ControlState.Idle", lstItems.Cast(Of String))
+                             Assert.Contains("CapStatisticsReporting : True", lstItems.Cast(Of String))
+                             Assert.Contains("CursorType : DisplayCursors.Other", lstItems.Cast(Of String))
+                             Assert.Contains("CustomGlyphList : E0-EF", lstItems.Cast(Of String))
+                             Assert.Contains("ScreenModeList : 2x20,4x20", lstItems.Cast(Of String))
                              ' A printer row, then a display row whose name the drawer also has.
                              tmrAnswer = UiThread.AnswerDialogs("True")
                              DoubleClickRow("[ POSPRINTER PROPERTIES ]", "AsyncMode")

@@ -45,7 +45,18 @@ Public Class WindowTests
                                  .txtPrint.Select(0, 5)
                                  frm.mnuEditCopy_Click(frm.mnuEditCopy, EventArgs.Empty)
                                  Assert.Equal("World", Clipboard.GetText())
+                                 ' Nothing selected: Cut and Copy leave the text as it is.
+                                 .txtPrint.Select(2, 0)
+                                 frm.mnuEditCut_Click(frm.mnuEditCut, EventArgs.Empty)
+                                 frm.mnuEditCopy_Click(frm.mnuEditCopy, EventArgs.Empty)
+                                 Assert.Equal("WorldHello ", .txtPrint.Text)
                              End With
+                             ' With every child window closed, Paste does nothing.
+                             For Each frmChild As Form In frm.MdiChildren
+                                 frmChild.Close()
+                             Next
+                             UiThread.Pump(50)
+                             frm.mnuEditPaste_Click(frm.mnuEditPaste, EventArgs.Empty)
                          Finally
                              UiThread.CloseMain()
                          End Try
