@@ -769,10 +769,10 @@ Partial Module OposMacro
                             Else
 
                                 '----- Judgment last 1Byte -----
-                                If (Len(mac_WorkStr) <> mac_Work2) Then
+                                If (Len(mac_WorkStr) >= mac_Work2) Then
 
                                     '----- Cutout To end of character string  -----
-                                    mac_StrWork = Trim$(Mid$(mac_WorkStr, mac_Work2, Len(mac_WorkStr) - mac_Work2))
+                                    mac_StrWork = Trim$(Mid$(mac_WorkStr, mac_Work2, Len(mac_WorkStr) - mac_Work2 + 1))
                                     If (IsNumeric(mac_StrWork)) Then
 
                                         '----- Add a Character data to the character corresponding to code -----
