@@ -866,7 +866,7 @@ Partial Module OposMacro
                 ' プロパティの説明
                 PropertyData.PropertyCont = "Glyph定義リスト"
                 ' プロパティの値
-                PropertyData.PropertyValue = String.Join(",", Array.ConvertAll(LineDisplay.CustomGlyphList, Function(r) Hex(r.StartingCharacter) & "-" & Hex(r.EndingCharacter)))
+                PropertyData.PropertyValue = OposProperty.ConvListProperty(LineDisplay.CustomGlyphList)
             Case "GlyphHeight", 56
                 ' プロパティ名
                 PropertyData.PropertyName = "GlyphHeight"
@@ -901,7 +901,7 @@ Partial Module OposMacro
                 ' プロパティの説明
                 PropertyData.PropertyCont = "スクリーンモード一覧"
                 ' プロパティの値
-                PropertyData.PropertyValue = String.Join(",", Array.ConvertAll(LineDisplay.ScreenModeList, Function(m) m.Rows & "x" & m.Columns))
+                PropertyData.PropertyValue = OposProperty.ConvListProperty(LineDisplay.ScreenModeList)
 
             Case "CapStatisticsReporting", 61
                 ' プロパティ名

@@ -263,7 +263,7 @@ Module comOposLog
                     ResultData = ResultData & vbTab & "CursorType : " & i & vbNewLine
             End Select
             ResultData = ResultData & vbTab & "CursorUpdate" & " : " & Str(lnDisplay.CursorUpdate) & vbNewLine
-            ResultData = ResultData & vbTab & "CustomGlyphList" & " : " & String.Join(",", Array.ConvertAll(lnDisplay.CustomGlyphList, Function(r) Hex(r.StartingCharacter) & "-" & Hex(r.EndingCharacter))) & vbNewLine
+            ResultData = ResultData & vbTab & "CustomGlyphList" & " : " & OposProperty.ConvListProperty(lnDisplay.CustomGlyphList) & vbNewLine
             ResultData = ResultData & vbTab & "DeviceBrightness" & " : " & Str(lnDisplay.DeviceBrightness) & vbNewLine
             ResultData = ResultData & vbTab & "DeviceColumns" & " : " & Str(lnDisplay.DeviceColumns) & vbNewLine
             ResultData = ResultData & vbTab & "DeviceDescription" & " : " & lnDisplay.DeviceDescription & vbNewLine
@@ -338,7 +338,7 @@ Module comOposLog
             End Select
             ResultData = ResultData & vbTab & "Rows" & " : " & Str(lnDisplay.Rows) & vbNewLine
             ResultData = ResultData & vbTab & "ScreenMode" & " : " & Str(lnDisplay.ScreenMode) & vbNewLine
-            ResultData = ResultData & vbTab & "ScreenModeList" & " : " & String.Join(",", Array.ConvertAll(lnDisplay.ScreenModeList, Function(m) m.Rows & "x" & m.Columns)) & vbNewLine
+            ResultData = ResultData & vbTab & "ScreenModeList" & " : " & OposProperty.ConvListProperty(lnDisplay.ScreenModeList) & vbNewLine
             ResultData = ResultData & vbTab & "ServiceObjectDescription" & " : " & lnDisplay.ServiceObjectDescription & vbNewLine
             ResultData = ResultData & vbTab & "ServiceObjectVersion" & " : " & lnDisplay.ServiceObjectVersion.ToString() & vbNewLine
             ' State is read again here. The Closed branch can only appear if the device was closed

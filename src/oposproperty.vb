@@ -1450,7 +1450,7 @@ Label3:
                     End Select
 
                     fMainForm.frmOposProp.lstProperties.Items.Add("CursorUpdate : " & Str(LDisplay.CursorUpdate))
-                    fMainForm.frmOposProp.lstProperties.Items.Add("CustomGlyphList : " & String.Join(",", Array.ConvertAll(LDisplay.CustomGlyphList, Function(r) Hex(r.StartingCharacter) & "-" & Hex(r.EndingCharacter))))
+                    fMainForm.frmOposProp.lstProperties.Items.Add("CustomGlyphList : " & ConvListProperty(LDisplay.CustomGlyphList))
                     fMainForm.frmOposProp.lstProperties.Items.Add("DeviceBrightness : " & Str(LDisplay.DeviceBrightness))
                     fMainForm.frmOposProp.lstProperties.Items.Add("DeviceColumns : " & Str(LDisplay.DeviceColumns))
                     fMainForm.frmOposProp.lstProperties.Items.Add("DeviceDescription : " & LDisplay.DeviceDescription)
@@ -1537,7 +1537,7 @@ Label3:
 
                     fMainForm.frmOposProp.lstProperties.Items.Add("Rows : " & Str(LDisplay.Rows))
                     fMainForm.frmOposProp.lstProperties.Items.Add("ScreenMode : " & Str(LDisplay.ScreenMode))
-                    fMainForm.frmOposProp.lstProperties.Items.Add("ScreenModeList : " & String.Join(",", Array.ConvertAll(LDisplay.ScreenModeList, Function(m) m.Rows & "x" & m.Columns)))
+                    fMainForm.frmOposProp.lstProperties.Items.Add("ScreenModeList : " & ConvListProperty(LDisplay.ScreenModeList))
                     fMainForm.frmOposProp.lstProperties.Items.Add("ServiceObjectDescription : " & _
                     LDisplay.ServiceObjectDescription)
                     fMainForm.frmOposProp.lstProperties.Items.Add("ServiceObjectVersion : " & _
@@ -2121,6 +2121,16 @@ EH:
         End If
 
         Return RetVal
+    End Function
+
+    ' Glyph code ranges in hex, e.g. "E0-EF,F0-F7"
+    Public Function ConvListProperty(ByVal prop() As RangeOfCharacters) As String
+        Return String.Join(",", Array.ConvertAll(prop, Function(r) Hex(r.StartingCharacter) & "-" & Hex(r.EndingCharacter)))
+    End Function
+
+    ' Screen modes as rows x columns, e.g. "2x20,4x20"
+    Public Function ConvListProperty(ByVal prop() As DisplayScreenMode) As String
+        Return String.Join(",", Array.ConvertAll(prop, Function(m) m.Rows & "x" & m.Columns))
     End Function
 
 End Module

@@ -135,19 +135,19 @@ Namespace Microsoft.PointOfService
 
     ' One range of character codes in LineDisplay.CustomGlyphList
     Public Structure RangeOfCharacters
-        Public ReadOnly StartingCharacter As Integer
-        Public ReadOnly EndingCharacter As Integer
+        Public ReadOnly Property StartingCharacter As Integer
+        Public ReadOnly Property EndingCharacter As Integer
 
-        Public Sub New(ByVal startingCharacter As Integer, ByVal endingCharacter As Integer)
-            Me.StartingCharacter = startingCharacter
-            Me.EndingCharacter = endingCharacter
+        Public Sub New(ByVal intStart As Integer, ByVal intEnd As Integer)
+            StartingCharacter = intStart
+            EndingCharacter = intEnd
         End Sub
     End Structure
 
     ' One entry of LineDisplay.ScreenModeList: its rows and columns
     Public Class DisplayScreenMode
-        Public ReadOnly Rows As Integer
-        Public ReadOnly Columns As Integer
+        Public ReadOnly Property Rows As Integer
+        Public ReadOnly Property Columns As Integer
 
         Public Sub New(ByVal intRows As Integer, ByVal intColumns As Integer)
             Rows = intRows
