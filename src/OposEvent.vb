@@ -23,11 +23,10 @@ Module OposEvent
     '----------------------------------------
     Public Sub OposDrawerStatusUpdateEvent(ByRef sender As Object, ByRef Data As Integer)
         Dim strStatus As String
-        ' CASH_SUE_DRAWERCLOSED = 0, CASH_SUE_DRAWEROPEN = 1
         Select Case Data
-            Case 0
+            Case CashDrawer.StatusClosed
                 strStatus = " (DrawerClosed)"
-            Case 1
+            Case CashDrawer.StatusOpen
                 strStatus = " (DrawerOpen)"
             Case Else
                 strStatus = ""

@@ -340,11 +340,11 @@ Partial Module OposMacro
         ' Alignment follows the same rule as the station: a known name or else a raw number
         ' through Val.
         If mac_PrintData(3) = "PTR_BM_LEFT" Then
-            alignment = Microsoft.PointOfService.BitmapAlignment.Left
+            alignment = Microsoft.PointOfService.PosPrinter.PrinterBitmapLeft
         ElseIf mac_PrintData(3) = "PTR_BM_CENTER" Then
-            alignment = Microsoft.PointOfService.BitmapAlignment.Center
+            alignment = Microsoft.PointOfService.PosPrinter.PrinterBitmapCenter
         ElseIf mac_PrintData(3) = "PTR_BM_RIGHT" Then
-            alignment = Microsoft.PointOfService.BitmapAlignment.Right
+            alignment = Microsoft.PointOfService.PosPrinter.PrinterBitmapRight
         Else
             alignment = Val(Trim(mac_PrintData(3)))
         End If

@@ -56,9 +56,9 @@ Partial Module OposMacro
 
 		' Named alignments map to -1, -2 and -3. Any other value is converted with Val and passed
 		' through unchanged.
-		If mac_PrintData(3) = "PTR_BM_LEFT" Then Alignment = -1
-		If mac_PrintData(3) = "PTR_BM_CENTER" Then Alignment = -2
-		If mac_PrintData(3) = "PTR_BM_RIGHT" Then Alignment = -3
+		If mac_PrintData(3) = "PTR_BM_LEFT" Then Alignment = PosPrinter.PrinterBitmapLeft
+		If mac_PrintData(3) = "PTR_BM_CENTER" Then Alignment = PosPrinter.PrinterBitmapCenter
+		If mac_PrintData(3) = "PTR_BM_RIGHT" Then Alignment = PosPrinter.PrinterBitmapRight
 		If mac_PrintData(3) <> "PTR_BM_LEFT" And mac_PrintData(3) <> "PTR_BM_CENTER" And mac_PrintData(3) <> "PTR_BM_RIGHT" Then Alignment = Val(Trim(mac_PrintData(3)))
 
 		Try
@@ -344,9 +344,9 @@ Partial Module OposMacro
                 Width = &HFFFFFFF5
             End If
 
-            If mac_PrintData(4) = "PTR_BM_LEFT" Then Alignment = -1
-            If mac_PrintData(4) = "PTR_BM_CENTER" Then Alignment = -2
-            If mac_PrintData(4) = "PTR_BM_RIGHT" Then Alignment = -3
+            If mac_PrintData(4) = "PTR_BM_LEFT" Then Alignment = PosPrinter.PrinterBitmapLeft
+            If mac_PrintData(4) = "PTR_BM_CENTER" Then Alignment = PosPrinter.PrinterBitmapCenter
+            If mac_PrintData(4) = "PTR_BM_RIGHT" Then Alignment = PosPrinter.PrinterBitmapRight
             If mac_PrintData(4) <> "PTR_BM_LEFT" And mac_PrintData(4) <> "PTR_BM_CENTER" And mac_PrintData(4) <> "PTR_BM_RIGHT" Then Alignment = Val(Trim(mac_PrintData(4)))
 
             Try

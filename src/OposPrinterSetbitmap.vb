@@ -26,13 +26,13 @@ Module OposPrinterSetbitmap
         ' If more than one option is checked, the later test wins, so left alignment overrides
         ' centering and right alignment.
         If fMainForm.frmOposPrinter.optRightEndAlignment.Checked = True Then
-            strAlignment = CStr(-3)
+            strAlignment = CStr(Microsoft.PointOfService.PosPrinter.PrinterBitmapRight)
         End If
         If fMainForm.frmOposPrinter.optCentering.Checked = True Then
-            strAlignment = CStr(-2)
+            strAlignment = CStr(Microsoft.PointOfService.PosPrinter.PrinterBitmapCenter)
         End If
         If fMainForm.frmOposPrinter.optLeftEndAlignment.Checked = True Then
-            strAlignment = CStr(-1)
+            strAlignment = CStr(Microsoft.PointOfService.PosPrinter.PrinterBitmapLeft)
         End If
 
         'SetBitmap(ビットマップの設定)

@@ -550,7 +550,7 @@ Module comOposLog
                     ResultData = ResultData & vbTab & "CapJrnColor : PrinterColors.Magenta" & vbNewLine
                 Case PrinterColors.Yellow
                     ResultData = ResultData & vbTab & "CapJrnColor : PrinterColors.Yellow" & vbNewLine
-                Case PrinterColors.FullColor
+                Case PrinterColors.Full
                     ResultData = ResultData & vbTab & "CapJrnColor : PrinterColors.Full" & vbNewLine
                 Case Else
                     ResultData = ResultData & vbTab & "CapJrnColor : " & CStr(i) & vbNewLine
@@ -622,7 +622,7 @@ Module comOposLog
                     ResultData = ResultData & vbTab & "CapRecColor : PrinterColors.Magenta" & vbNewLine
                 Case PrinterColors.Yellow
                     ResultData = ResultData & vbTab & "CapRecColor : PrinterColors.Yellow" & vbNewLine
-                Case PrinterColors.FullColor
+                Case PrinterColors.Full
                     ResultData = ResultData & vbTab & "CapRecColor : PrinterColors.Full" & vbNewLine
                 Case Else
                     ResultData = ResultData & vbTab & "CapRecColor : " & CStr(i) & vbNewLine
@@ -637,13 +637,13 @@ Module comOposLog
             Select Case i
                 Case PrinterMarkFeeds.None
                     ResultData = ResultData & vbTab & "CapRecMarkFeed : PrinterMarkFeeds.None" & vbNewLine
-                Case PrinterMarkFeeds.Takeup
+                Case PrinterMarkFeeds.ToTakeup
                     ResultData = ResultData & vbTab & "CapRecMarkFeed : PrinterMarkFeeds.Takeup" & vbNewLine
-                Case PrinterMarkFeeds.Cutter
+                Case PrinterMarkFeeds.ToCutter
                     ResultData = ResultData & vbTab & "CapRecMarkFeed : PrinterMarkFeeds.Cutter" & vbNewLine
-                Case PrinterMarkFeeds.CurrentTopOfForm
+                Case PrinterMarkFeeds.ToCurrentTopOfForm
                     ResultData = ResultData & vbTab & "CapRecMarkFeed : PrinterMarkFeeds.CurrentTopOfForm" & vbNewLine
-                Case PrinterMarkFeeds.NextTopOfForm
+                Case PrinterMarkFeeds.ToNextTopOfForm
                     ResultData = ResultData & vbTab & "CapRecMarkFeed : PrinterMarkFeeds.NextTopOfForm" & vbNewLine
                 Case Else
                     ResultData = ResultData & vbTab & "CapRecMarkFeed : " & CStr(i) & vbNewLine
@@ -700,7 +700,7 @@ Module comOposLog
                     ResultData = ResultData & vbTab & "CapSlpColor : PrinterColors.Magenta" & vbNewLine
                 Case PrinterColors.Yellow
                     ResultData = ResultData & vbTab & "CapSlpColor : PrinterColors.Yellow" & vbNewLine
-                Case PrinterColors.FullColor
+                Case PrinterColors.Full
                     ResultData = ResultData & vbTab & "CapSlpColor : PrinterColors.Full" & vbNewLine
                 Case Else
                     ResultData = ResultData & vbTab & "CapSlpColor : " & CStr(i) & vbNewLine

@@ -385,13 +385,13 @@ Module OposProperty
                     Select Case writHex
                         Case PrinterMarkFeeds.None
                             fMainForm.frmOposProp.lstProperties.Items.Add("CapRecMarkFeed : PrinterMarkFeeds.None")
-                        Case PrinterMarkFeeds.Takeup
+                        Case PrinterMarkFeeds.ToTakeup
                             fMainForm.frmOposProp.lstProperties.Items.Add("CapRecMarkFeed : PrinterMarkFeeds.Takeup")
-                        Case PrinterMarkFeeds.Cutter
+                        Case PrinterMarkFeeds.ToCutter
                             fMainForm.frmOposProp.lstProperties.Items.Add("CapRecMarkFeed : PrinterMarkFeeds.Cutter")
-                        Case PrinterMarkFeeds.CurrentTopOfForm
+                        Case PrinterMarkFeeds.ToCurrentTopOfForm
                             fMainForm.frmOposProp.lstProperties.Items.Add("CapRecMarkFeed : PrinterMarkFeeds.CurrentTopOfForm")
-                        Case PrinterMarkFeeds.NextTopOfForm
+                        Case PrinterMarkFeeds.ToNextTopOfForm
                             fMainForm.frmOposProp.lstProperties.Items.Add("CapRecMarkFeed : PrinterMarkFeeds.NextTopOfForm")
                         Case Else
                             fMainForm.frmOposProp.lstProperties.Items.Add("CapRecMarkFeed : " & CStr(writHex))
@@ -538,11 +538,11 @@ Module OposProperty
 
                     writHex = objPrinter.ErrorLevel
                     Select Case writHex
-                        Case ErrorLevel.None
+                        Case PrinterErrorLevel.None
                             fMainForm.frmOposProp.lstProperties.Items.Add("ErrorLevel : PrinterErrorLevel.None")
-                        Case ErrorLevel.Recoverable
+                        Case PrinterErrorLevel.Recoverable
                             fMainForm.frmOposProp.lstProperties.Items.Add("ErrorLevel : PrinterErrorLevel.Recoverable")
-                        Case ErrorLevel.Fatal
+                        Case PrinterErrorLevel.Fatal
                             fMainForm.frmOposProp.lstProperties.Items.Add("ErrorLevel : PrinterErrorLevel.Fatal")
                         Case Else
                             fMainForm.frmOposProp.lstProperties.Items.Add("ErrorLevel : " & CStr(writHex))

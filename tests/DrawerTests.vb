@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-' Jobs 3 and 4: the drawer control panel and the drawer's events.
+' The drawer control panel and the drawer's events.
 Public Class DrawerTests
     Private Shared Function EventsText() As String
         Return String.Join(vbLf, SamplePro.fMainForm.frmOposEvents.EventList.Items.Cast(Of Object))

@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-' Job 8: the log file chosen through Tools > Open Log.
+' The log file chosen through Tools > Open Log.
 Public Class LogTests
     <Fact>
     Public Sub OpenLogWritesResultsPropertiesAndEventsUntilCloseLog()

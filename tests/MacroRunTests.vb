@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-' Job 7: a macro file runs step by step against the devices and each step is logged.
+' A macro file runs step by step against the devices and each step is logged.
 Public Class MacroRunTests
     <Fact>
     Public Sub MacroRunsEveryStepOnItsDeviceAndLogsIt()

@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-' Job 2: the printer control panel.
+' The printer control panel.
 Public Class PrinterTests
     <Fact>
     Public Sub PanelOpensClaimsEnablesAndPrintsCopiesWithStyleAndAlignment()

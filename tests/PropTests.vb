@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-' Job 5: the properties window.
+' The properties window.
 Public Class PropTests
     ' Double-clicks the first row under strHeader that starts with strName, as a user edits it.
     Private Shared Sub DoubleClickRow(ByVal strHeader As String, ByVal strName As String)

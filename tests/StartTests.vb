@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6.Support
 
-' Job 1: the main window opens with its child windows where fMain_Load puts them.
+' The main window opens with its child windows where fMain_Load puts them.
 Public Class StartTests
     <Fact>
     Public Sub StartShowsTheFiveWindowsInTheirPlaces()

@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-' Jobs 6, 9, 10 and 11: the lists, the Edit menu, the View menu and the external programs.
+' The lists, the Edit menu, the View menu and the external programs.
 Public Class WindowTests
     <Fact>
     Public Sub ResultsAndEventsCopySelectedLinesAndClear()

@@ -12,8 +12,8 @@ Namespace Microsoft.PointOfService
         Inherits PosCommon
 
         ' UPOS CASH_SUE_DRAWERCLOSED / CASH_SUE_DRAWEROPEN
-        Public Const StatusDrawerClosed As Integer = 0
-        Public Const StatusDrawerOpen As Integer = 1
+        Public Const StatusClosed As Integer = 0
+        Public Const StatusOpen As Integer = 1
 
         ' How long the person at the till takes to shut the drawer (ms)
         Private Const CloseDelay As Integer = 300
@@ -50,7 +50,7 @@ Namespace Microsoft.PointOfService
             blnOpened = True
             IncrementStatistic("DrawerGoodOpenCount")
             WriteDevice(DateTime.Now.ToString("yyyy/MM/dd HH:mm:ss") & " Drawer opened")
-            QueueEvent(New StatusUpdateEventArgs(StatusDrawerOpen))
+            QueueEvent(New StatusUpdateEventArgs(StatusOpen))
         End Sub
 
         Public Sub WaitForDrawerClose(ByVal beepTimeout As Integer, ByVal beepFrequency As Integer, ByVal beepDuration As Integer, ByVal beepDelay As Integer)
@@ -62,7 +62,7 @@ Namespace Microsoft.PointOfService
             Thread.Sleep(CloseDelay)
             blnOpened = False
             WriteDevice(DateTime.Now.ToString("yyyy/MM/dd HH:mm:ss") & " Drawer closed")
-            QueueEvent(New StatusUpdateEventArgs(StatusDrawerClosed))
+            QueueEvent(New StatusUpdateEventArgs(StatusClosed))
         End Sub
 
     End Class

@@ -138,7 +138,6 @@ Namespace Microsoft.PointOfService
         Magenta = &H200
         Yellow = &H400
         Full = &H80000000
-        FullColor = &H80000000
     End Enum
 
     Public Enum PrinterErrorLevel
@@ -147,18 +146,8 @@ Namespace Microsoft.PointOfService
         Fatal = 3
     End Enum
 
-    Public Enum ErrorLevel
-        None = 1
-        Recoverable = 2
-        Fatal = 3
-    End Enum
-
     <Flags()> Public Enum PrinterMarkFeeds
         None = 0
-        Takeup = 1
-        Cutter = 2
-        CurrentTopOfForm = 4
-        NextTopOfForm = 8
         ToTakeup = 1
         ToCutter = 2
         ToCurrentTopOfForm = 4
@@ -225,12 +214,6 @@ Namespace Microsoft.PointOfService
         PrintSave = 2
         Normal = 3
         Cancel = 4
-    End Enum
-
-    Public Enum BitmapAlignment
-        Left = -1
-        Center = -2
-        Right = -3
     End Enum
 
     Public Enum BarCodeSymbology

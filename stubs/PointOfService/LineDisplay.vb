@@ -75,7 +75,7 @@ Namespace Microsoft.PointOfService
 
         '===================== Capabilities =====================
         Public ReadOnly Property CapBitmap As Boolean = CfgBool("CapBitmap", True)
-        Public ReadOnly Property CapBlink As DisplayBlink = CfgInt("CapBlink", 2)               ' Each
+        Public ReadOnly Property CapBlink As DisplayBlink = CfgInt("CapBlink", DisplayBlink.Each)
         Public ReadOnly Property CapBlinkRate As Boolean = CfgBool("CapBlinkRate", True)
         Public ReadOnly Property CapBrightness As Boolean = CfgBool("CapBrightness", True)
         Public ReadOnly Property CapCharacterSet As CharacterSetCapability = CfgInt("CapCharacterSet", CharacterSetCapability.Kanji)
@@ -85,8 +85,8 @@ Namespace Microsoft.PointOfService
         Public ReadOnly Property CapHMarquee As Boolean = CfgBool("CapHMarquee", True)
         Public ReadOnly Property CapICharWait As Boolean = CfgBool("CapICharWait", True)
         Public ReadOnly Property CapMapCharacterSet As Boolean = CfgBool("CapMapCharacterSet", True)
-        Public ReadOnly Property CapReadBack As DisplayReadBack = CfgInt("CapReadBack", 1)      ' one character
-        Public ReadOnly Property CapReverse As DisplayReverse = CfgInt("CapReverse", 2)          ' Each
+        Public ReadOnly Property CapReadBack As DisplayReadBack = CfgInt("CapReadBack", DisplayReadBack.Single)
+        Public ReadOnly Property CapReverse As DisplayReverse = CfgInt("CapReverse", DisplayReverse.Each)
         Public ReadOnly Property CapScreenMode As Boolean = CfgBool("CapScreenMode", True)
         Public ReadOnly Property CapVMarquee As Boolean = CfgBool("CapVMarquee", True)
 

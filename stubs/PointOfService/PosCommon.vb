@@ -31,7 +31,7 @@ Namespace Microsoft.PointOfService
         Private objEventLock As New Object
         Private strHealthText As String = ""
         Private powerNotifyNow As PowerNotification = PowerNotification.Disabled
-        ' Statistics: name -> value, names in insertion order, and the manufacturer ones
+        ' Statistics: name -> value, and the names in insertion order
         Private lstStatNames As New List(Of String)
         Private dicStats As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
 

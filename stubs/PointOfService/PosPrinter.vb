@@ -18,6 +18,9 @@ Namespace Microsoft.PointOfService
         Public Const CharacterSetUnicode As Integer = 997
         Public Const CharacterSetAscii As Integer = 998
         Public Const CharacterSetAnsi As Integer = 999
+        Public Const PrinterBitmapLeft As Integer = -1
+        Public Const PrinterBitmapCenter As Integer = -2
+        Public Const PrinterBitmapRight As Integer = -3
 
         ' ESC | [!] [number] [lower-case letters] upper-case letter
         Private Shared ReadOnly rxEscape As New Regex("\x1B\|(!?)(\d*)([a-z]*)([A-Z])")
