@@ -196,8 +196,8 @@ Namespace Microsoft.PointOfService
         None = 0
         Bitmap = &H1
         Barcode = &H2
-        BarcodeRotate = &H4
-        BitmapRotate = &H8
+        BitmapRotate = &H4
+        BarcodeRotate = &H8
         Opaque = &H10
     End Enum
 

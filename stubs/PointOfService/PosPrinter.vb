@@ -21,6 +21,7 @@ Namespace Microsoft.PointOfService
         Public Const PrinterBitmapLeft As Integer = -1
         Public Const PrinterBitmapCenter As Integer = -2
         Public Const PrinterBitmapRight As Integer = -3
+        Public Const PrinterBitmapAsIs As Integer = -11
 
         ' ESC | [!] [number] [lower-case letters] upper-case letter
         Private Shared ReadOnly rxEscape As New Regex("\x1B\|(!?)(\d*)([a-z]*)([A-Z])")
