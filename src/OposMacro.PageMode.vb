@@ -382,11 +382,11 @@ Partial Module OposMacro
 
         Dim i_CasDev As Short
         Dim strCasDev As String
-        Dim Cas_printer As Microsoft.PointOfService.CashDrawer
+        Dim pos_drawer As Microsoft.PointOfService.CashDrawer
 
         Dim i_LinDev As Short
         Dim strLinDev As String
-        Dim LinToiler As Microsoft.PointOfService.LineDisplay
+        Dim pos_lineDisplay As Microsoft.PointOfService.LineDisplay
 
         str_Code = ""
 
@@ -429,14 +429,14 @@ Partial Module OposMacro
                 fMainForm.cashDrawerDic(strCasDev)
                 fMainForm.errCodeDic()
             End If
-            Cas_printer = fMainForm.frmOposDrawer.dicDrawer.Item(strCasDev)
+            pos_drawer = fMainForm.frmOposDrawer.dicDrawer.Item(strCasDev)
 
             str_CodeSTR = mac_PrintData
 
             Try
                 fMainForm.dicErrCode(1).ResultCode = 0 '成功
                 fMainForm.dicErrCode(1).ResultCodeExtended = 0
-                Cas_printer.ResetStatistic(str_CodeSTR)
+                pos_drawer.ResetStatistic(str_CodeSTR)
             Catch ex As Microsoft.PointOfService.PosControlException
                 fMainForm.dicErrCode(1).ResultCode = ex.ErrorCode '失敗
                 fMainForm.dicErrCode(1).ResultCodeExtended = ex.ErrorCodeExtended
@@ -455,14 +455,14 @@ Partial Module OposMacro
                 fMainForm.LinedisplayDic(strLinDev)
                 fMainForm.errCodeDic()
             End If
-            LinToiler = fMainForm.frmOposLDisplay.diclDisplay.Item(strLinDev)
+            pos_lineDisplay = fMainForm.frmOposLDisplay.diclDisplay.Item(strLinDev)
 
             str_CodeSTR = mac_PrintData
 
             Try
                 fMainForm.dicErrCode(2).ResultCode = 0 '成功
                 fMainForm.dicErrCode(2).ResultCodeExtended = 0
-                LinToiler.ResetStatistic(str_CodeSTR)
+                pos_lineDisplay.ResetStatistic(str_CodeSTR)
             Catch ex As Microsoft.PointOfService.PosControlException
                 fMainForm.dicErrCode(2).ResultCode = ex.ErrorCode '失敗
                 fMainForm.dicErrCode(2).ResultCodeExtended = ex.ErrorCodeExtended

@@ -15,9 +15,9 @@ Partial Module OposMacro
 		Dim Alignment As Integer
 		Dim Width As Integer
 		Dim intErrorCode As Integer
-		Dim mac_name As String
+		Dim strErrDisp As String
 		Dim stationtype As PrinterStation
-		mac_name = ""
+		strErrDisp = ""
 		rcode = 0
 
         Dim prnindex As Short
@@ -73,7 +73,7 @@ Partial Module OposMacro
 		End Try
 
 		intErrorCode = fMainForm.dicErrCode(0).ResultCode
-		LogDisp("_PrintBitmap Method", mac_name, Str(intErrorCode), fMainForm.dicErrCode(0).ResultCodeExtended.ToString)
+		LogDisp("_PrintBitmap Method", strErrDisp, Str(intErrorCode), fMainForm.dicErrCode(0).ResultCodeExtended.ToString)
 
 	End Sub
 
@@ -82,9 +82,9 @@ Partial Module OposMacro
 		' Macro arguments: 0 station, 1 text that is converted by Mac_GetPrintData.
 		Dim Data As String
 		Dim intErrorCode As Integer
-		Dim mac_name As String
+		Dim strErrDisp As String
 		Dim stationtype As PrinterStation
-		mac_name = ""
+		strErrDisp = ""
 
 		Dim prnindex As Short
 		Dim prnname As String
@@ -124,7 +124,7 @@ Partial Module OposMacro
         End Try
 
 		intErrorCode = fMainForm.dicErrCode(0).ResultCode
-        LogDisp("_PrintImmediate Method", mac_name, Str(intErrorCode), fMainForm.dicErrCode(0).ResultCodeExtended.ToString)
+        LogDisp("_PrintImmediate Method", strErrDisp, Str(intErrorCode), fMainForm.dicErrCode(0).ResultCodeExtended.ToString)
 
 	End Sub
 
@@ -133,9 +133,9 @@ Partial Module OposMacro
 		' Macro arguments: 0 station, 1 text that is converted with the printer's code page.
 		Dim Data As String
 		Dim intErrorCode As Integer
-		Dim mac_name As String
+		Dim strErrDisp As String
 		Dim stationtype As PrinterStation
-		mac_name = ""
+		strErrDisp = ""
 
 		Dim prnindex As Short
 		Dim prnname As String
@@ -178,7 +178,7 @@ Partial Module OposMacro
         End Try
 
 		intErrorCode = fMainForm.dicErrCode(0).ResultCode
-        LogDisp("_PrintNormal Method", mac_name, Str(intErrorCode), fMainForm.dicErrCode(0).ResultCodeExtended.ToString)
+        LogDisp("_PrintNormal Method", strErrDisp, Str(intErrorCode), fMainForm.dicErrCode(0).ResultCodeExtended.ToString)
 
 	End Sub
 
@@ -189,9 +189,9 @@ Partial Module OposMacro
 		Dim data1 As String
 		Dim data2 As String
 		Dim intErrorCode As Integer
-		Dim mac_name As String
+		Dim strErrDisp As String
 		Dim station As PrinterStation
-		mac_name = ""
+		strErrDisp = ""
 
 		Dim prnindex As Short
 		Dim prnname As String
@@ -236,7 +236,7 @@ Partial Module OposMacro
 		End Try
 
 		intErrorCode = fMainForm.dicErrCode(0).ResultCode
-		LogDisp("_PrintTwoNormal Method", mac_name, Str(intErrorCode), fMainForm.dicErrCode(0).ResultCodeExtended.ToString)
+		LogDisp("_PrintTwoNormal Method", strErrDisp, Str(intErrorCode), fMainForm.dicErrCode(0).ResultCodeExtended.ToString)
 
 	End Sub
 
@@ -244,10 +244,10 @@ Partial Module OposMacro
 
 		' Macro arguments: 0 station, 1 rotation. Both accept either a constant name or a number.
 		Dim intErrorCode As Integer
-		Dim mac_name As String
+		Dim strErrDisp As String
 		Dim station As PrinterStation
 		Dim rotate As PrintRotation
-		mac_name = ""
+		strErrDisp = ""
 
 		Dim prnindex As Short
 		Dim prnname As String
@@ -288,7 +288,7 @@ Partial Module OposMacro
         End Try
 
 		intErrorCode = fMainForm.dicErrCode(0).ResultCode
-        LogDisp("_RotatePrint Method", mac_name, Str(intErrorCode), fMainForm.dicErrCode(0).ResultCodeExtended.ToString)
+        LogDisp("_RotatePrint Method", strErrDisp, Str(intErrorCode), fMainForm.dicErrCode(0).ResultCodeExtended.ToString)
 
 	End Sub
 
@@ -305,10 +305,10 @@ Partial Module OposMacro
 		Dim Alignment As Integer
 		Dim VAlign As Integer
 		Dim intErrorCode As Integer
-		Dim mac_name As String
+		Dim strErrDisp As String
 		Dim stationtype As PrinterStation
 		Dim bmpno As Integer
-		mac_name = ""
+		strErrDisp = ""
 		rcode = 0
 
 
@@ -416,7 +416,7 @@ Partial Module OposMacro
         End If
 		' With any other object type no device is called. The log then shows code 0 and whatever
 		' ex_code last held.
-		LogDisp(mac_ObjectType & "_SetBitmap Method", mac_name, Str(intErrorCode), Str(comOposLog.ex_code))
+		LogDisp(mac_ObjectType & "_SetBitmap Method", strErrDisp, Str(intErrorCode), Str(comOposLog.ex_code))
 
 	End Sub
 
@@ -426,9 +426,9 @@ Partial Module OposMacro
 		' page.
 		Dim Data As String
 		Dim intErrorCode As Integer
-		Dim mac_name As String
-		Dim rotate As PrinterLogoLocation
-		mac_name = ""
+		Dim strErrDisp As String
+		Dim location As PrinterLogoLocation
+		strErrDisp = ""
 		Dim prnindex As Short
 		Dim prnname As String
 		Dim pos_prn As PosPrinter
@@ -440,11 +440,11 @@ Partial Module OposMacro
 		End If
 		pos_prn = fMainForm.frmOposPrinter.dicPrinter(prnname)
 
-		If mac_PrintData(0) = "PTR_L_TOP" Then rotate = PrinterLogoLocation.Top
-		If mac_PrintData(0) = "PTR_L_BOTTOM" Then rotate = PrinterLogoLocation.Bottom
+		If mac_PrintData(0) = "PTR_L_TOP" Then location = PrinterLogoLocation.Top
+		If mac_PrintData(0) = "PTR_L_BOTTOM" Then location = PrinterLogoLocation.Bottom
 		' Any other location token is converted with Val, so text that cannot be parsed becomes 0.
 		If mac_PrintData(0) <> "PTR_L_TOP" And mac_PrintData(0) <> "PTR_L_BOTTOM" Then
-			rotate = CType(Val(Trim(mac_PrintData(0))), PrinterLogoLocation)
+			location = CType(Val(Trim(mac_PrintData(0))), PrinterLogoLocation)
 		End If
 
 		Dim encode As Integer = Encoding.Default.CodePage
@@ -463,14 +463,14 @@ Partial Module OposMacro
         Try
             fMainForm.dicErrCode(0).ResultCode = 0
             fMainForm.dicErrCode(0).ResultCodeExtended = 0
-            pos_prn.SetLogo(rotate, Data)
+            pos_prn.SetLogo(location, Data)
         Catch ex As PosControlException
             fMainForm.dicErrCode(0).ResultCode = ex.ErrorCode
             fMainForm.dicErrCode(0).ResultCodeExtended = ex.ErrorCodeExtended
         End Try
 
 		intErrorCode = fMainForm.dicErrCode(0).ResultCode
-        LogDisp("_SetLogo Method", mac_name, Str(intErrorCode), fMainForm.dicErrCode(0).ResultCodeExtended.ToString)
+        LogDisp("_SetLogo Method", strErrDisp, Str(intErrorCode), fMainForm.dicErrCode(0).ResultCodeExtended.ToString)
 
 
 	End Sub

@@ -25,7 +25,7 @@ Partial Module OposMacro
 		Dim lVFdIndex As Short
 		Dim lVFdName As String
 
-		Dim triger As Integer
+		Dim intPowerNotify As Integer
 
 		Dim tmpStr As String = ""
 
@@ -33,14 +33,14 @@ Partial Module OposMacro
         ' Names must match exactly, untrimmed. Other text goes to Val, which reads leading digits
         ' and ignores the rest: " 1x" gives 1 and "abc" or an empty value gives 0.
         If (mac_bData = "OPOS_PN_DISABLED") Then
-            triger = 0
+            intPowerNotify = 0
         ElseIf (mac_bData = "OPOS_PN_ENABLED") Then
-            triger = 1
+            intPowerNotify = 1
         Else
             ' Val returns a Double that Option Strict Off converts to Integer with banker's
             ' rounding: "2.5" gives 2 and "3.5" gives 4. A value past the Integer range raises an
             ' OverflowException, which the Catch below does not handle.
-            triger = Val(Trim(mac_bData))
+            intPowerNotify = Val(Trim(mac_bData))
         End If
 
 
@@ -63,7 +63,7 @@ Partial Module OposMacro
             Try
                 fMainForm.dicErrCode(0).ResultCode = ErrorCode.Success
                 fMainForm.dicErrCode(0).ResultCodeExtended = 0
-                tmpPOSPrinter.PowerNotify = triger
+                tmpPOSPrinter.PowerNotify = intPowerNotify
             Catch ex As PosControlException
                 fMainForm.dicErrCode(0).ResultCode = ex.ErrorCode
                 fMainForm.dicErrCode(0).ResultCodeExtended = ex.ErrorCodeExtended
@@ -89,7 +89,7 @@ Partial Module OposMacro
             Try
                 fMainForm.dicErrCode(1).ResultCode = ErrorCode.Success
                 fMainForm.dicErrCode(1).ResultCodeExtended = 0
-                tmpCashDrawer.PowerNotify = triger
+                tmpCashDrawer.PowerNotify = intPowerNotify
             Catch ex As PosControlException
                 fMainForm.dicErrCode(1).ResultCode = ex.ErrorCode
                 fMainForm.dicErrCode(1).ResultCodeExtended = ex.ErrorCodeExtended
@@ -112,7 +112,7 @@ Partial Module OposMacro
             Try
                 fMainForm.dicErrCode(2).ResultCode = ErrorCode.Success
                 fMainForm.dicErrCode(2).ResultCodeExtended = 0
-                tmpLineDisplay.PowerNotify = triger
+                tmpLineDisplay.PowerNotify = intPowerNotify
             Catch ex As PosControlException
                 fMainForm.dicErrCode(2).ResultCode = ex.ErrorCode
                 fMainForm.dicErrCode(2).ResultCodeExtended = ex.ErrorCodeExtended

@@ -27,7 +27,7 @@ Partial Module OposMacro
 
         'Local Declaration
         Dim lmac_bData As PrinterColors
-        Dim cmbDeviceNames As Short
+        Dim printerIndex As Short
         Dim strPrinterName As String
         Dim posPrinter As PosPrinter
         Dim mac_sData As String = ""
@@ -78,8 +78,8 @@ Partial Module OposMacro
 
         ' The target is whichever printer is selected in the first device-name combo box when the
         ' macro step runs. The script does not fix the printer.
-        cmbDeviceNames = fMainForm.frmOposPrinter.cmbDeviceName(0).SelectedIndex
-        strPrinterName = fMainForm.frmOposPrinter.dicPrinterlist(cmbDeviceNames)
+        printerIndex = fMainForm.frmOposPrinter.cmbDeviceName(0).SelectedIndex
+        strPrinterName = fMainForm.frmOposPrinter.dicPrinterlist(printerIndex)
         ' If dicPrinter is empty or lacks this printer, the entry is built and the error-code
         ' table is rebuilt. Both are read just below, so dicErrCode entry 0 must exist before the
         ' Try.
@@ -120,7 +120,7 @@ Partial Module OposMacro
         Dim lResultCode As Integer
         Dim lResultCodeExtended As Integer
         Dim lmac_bData As Boolean
-        Dim cmbDeviceNames As Short
+        Dim printerIndex As Short
         Dim strPrinterName As String
         Dim posPrinter As PosPrinter
         Dim mac_sData As String = ""
@@ -133,8 +133,8 @@ Partial Module OposMacro
             lmac_bData = False
         End If
 
-        cmbDeviceNames = fMainForm.frmOposPrinter.cmbDeviceName(0).SelectedIndex
-        strPrinterName = fMainForm.frmOposPrinter.dicPrinterlist(cmbDeviceNames)
+        printerIndex = fMainForm.frmOposPrinter.cmbDeviceName(0).SelectedIndex
+        strPrinterName = fMainForm.frmOposPrinter.dicPrinterlist(printerIndex)
         If fMainForm.frmOposPrinter.dicPrinter.Count <= 0 Or fMainForm.frmOposPrinter.dicPrinter.ContainsKey(strPrinterName) = False Then
             Call fMainForm.posPrinterDic(strPrinterName)
             Call fMainForm.errCodeDic()
@@ -165,7 +165,7 @@ Partial Module OposMacro
         Dim lResultCode As Integer
         Dim lResultCodeExtended As Integer
         Dim lmac_bData As Integer
-        Dim cmbDeviceNames As Short
+        Dim printerIndex As Short
         Dim strPrinterName As String
         Dim posPrinter As PosPrinter
         Dim mac_sData As String = ""
@@ -173,8 +173,8 @@ Partial Module OposMacro
         ' CInt rounds halves to even, so "2.5" gives 2 and "3.5" gives 4. Text that does not start
         ' with a number becomes 0, and 0 is sent to the device.
         lmac_bData = CInt(Val(mac_bData))
-        cmbDeviceNames = fMainForm.frmOposPrinter.cmbDeviceName(0).SelectedIndex
-        strPrinterName = fMainForm.frmOposPrinter.dicPrinterlist(cmbDeviceNames)
+        printerIndex = fMainForm.frmOposPrinter.cmbDeviceName(0).SelectedIndex
+        strPrinterName = fMainForm.frmOposPrinter.dicPrinterlist(printerIndex)
         If fMainForm.frmOposPrinter.dicPrinter.Count <= 0 Or fMainForm.frmOposPrinter.dicPrinter.ContainsKey(strPrinterName) = False Then
             Call fMainForm.posPrinterDic(strPrinterName)
             Call fMainForm.errCodeDic()
@@ -204,7 +204,7 @@ Partial Module OposMacro
         Dim lResultCode As Integer
         Dim lResultCodeExtended As Integer
         Dim lmac_bData As Integer
-        Dim cmbDeviceNames As Short
+        Dim printerIndex As Short
         Dim strPrinterName As String
         Dim posPrinter As PosPrinter
         Dim mac_sData As String = ""
@@ -212,8 +212,8 @@ Partial Module OposMacro
         ' Negative and zero values are not filtered here; the device's answer to them is what gets
         ' logged.
         lmac_bData = CInt(Val(mac_bData))
-        cmbDeviceNames = fMainForm.frmOposPrinter.cmbDeviceName(0).SelectedIndex
-        strPrinterName = fMainForm.frmOposPrinter.dicPrinterlist(cmbDeviceNames)
+        printerIndex = fMainForm.frmOposPrinter.cmbDeviceName(0).SelectedIndex
+        strPrinterName = fMainForm.frmOposPrinter.dicPrinterlist(printerIndex)
         If fMainForm.frmOposPrinter.dicPrinter.Count <= 0 Or fMainForm.frmOposPrinter.dicPrinter.ContainsKey(strPrinterName) = False Then
             Call fMainForm.posPrinterDic(strPrinterName)
             Call fMainForm.errCodeDic()
@@ -243,14 +243,14 @@ Partial Module OposMacro
         Dim lResultCode As Integer
         Dim lResultCodeExtended As Integer
         Dim lmac_bData As Integer
-        Dim cmbDeviceNames As Short
+        Dim printerIndex As Short
         Dim strPrinterName As String
         Dim posPrinter As PosPrinter
         Dim mac_sData As String = ""
 
         lmac_bData = CInt(Val(mac_bData))
-        cmbDeviceNames = fMainForm.frmOposPrinter.cmbDeviceName(0).SelectedIndex
-        strPrinterName = fMainForm.frmOposPrinter.dicPrinterlist(cmbDeviceNames)
+        printerIndex = fMainForm.frmOposPrinter.cmbDeviceName(0).SelectedIndex
+        strPrinterName = fMainForm.frmOposPrinter.dicPrinterlist(printerIndex)
         If fMainForm.frmOposPrinter.dicPrinter.Count <= 0 Or fMainForm.frmOposPrinter.dicPrinter.ContainsKey(strPrinterName) = False Then
             Call fMainForm.posPrinterDic(strPrinterName)
             Call fMainForm.errCodeDic()
@@ -280,7 +280,7 @@ Partial Module OposMacro
         Dim lResultCode As Integer
         Dim lResultCodeExtended As Integer
         Dim lmac_bData As Integer
-        Dim cmbDeviceNames As Short
+        Dim printerIndex As Short
         Dim strPrinterName As String
         Dim posPrinter As PosPrinter
         Dim mac_sData As String = ""
@@ -306,8 +306,8 @@ Partial Module OposMacro
                 lmac_bData = CInt(Val(Trim$(mac_bData)))
         End Select
 
-        cmbDeviceNames = fMainForm.frmOposPrinter.cmbDeviceName(0).SelectedIndex
-        strPrinterName = fMainForm.frmOposPrinter.dicPrinterlist(cmbDeviceNames)
+        printerIndex = fMainForm.frmOposPrinter.cmbDeviceName(0).SelectedIndex
+        strPrinterName = fMainForm.frmOposPrinter.dicPrinterlist(printerIndex)
         If fMainForm.frmOposPrinter.dicPrinter.Count <= 0 Or fMainForm.frmOposPrinter.dicPrinter.ContainsKey(strPrinterName) = False Then
             Call fMainForm.posPrinterDic(strPrinterName)
             Call fMainForm.errCodeDic()
@@ -340,7 +340,7 @@ Partial Module OposMacro
         Dim lResultCode As Integer
         Dim lResultCodeExtended As Integer
         Dim lmac_bData As PrinterColors
-        Dim cmbDeviceNames As Short
+        Dim printerIndex As Short
         Dim strPrinterName As String
         Dim posPrinter As PosPrinter
         Dim mac_sData As String = ""
@@ -383,8 +383,8 @@ Partial Module OposMacro
 
         End Select
 
-        cmbDeviceNames = fMainForm.frmOposPrinter.cmbDeviceName(0).SelectedIndex
-        strPrinterName = fMainForm.frmOposPrinter.dicPrinterlist(cmbDeviceNames)
+        printerIndex = fMainForm.frmOposPrinter.cmbDeviceName(0).SelectedIndex
+        strPrinterName = fMainForm.frmOposPrinter.dicPrinterlist(printerIndex)
         If fMainForm.frmOposPrinter.dicPrinter.Count <= 0 Or fMainForm.frmOposPrinter.dicPrinter.ContainsKey(strPrinterName) = False Then
             Call fMainForm.posPrinterDic(strPrinterName)
             Call fMainForm.errCodeDic()
@@ -414,7 +414,7 @@ Partial Module OposMacro
         Dim lResultCode As Integer
         Dim lResultCodeExtended As Integer
         Dim lmac_bData As Boolean
-        Dim cmbDeviceNames As Short
+        Dim printerIndex As Short
         Dim strPrinterName As String
         Dim posPrinter As PosPrinter
         Dim mac_sData As String = ""
@@ -425,8 +425,8 @@ Partial Module OposMacro
             lmac_bData = False
         End If
 
-        cmbDeviceNames = fMainForm.frmOposPrinter.cmbDeviceName(0).SelectedIndex
-        strPrinterName = fMainForm.frmOposPrinter.dicPrinterlist(cmbDeviceNames)
+        printerIndex = fMainForm.frmOposPrinter.cmbDeviceName(0).SelectedIndex
+        strPrinterName = fMainForm.frmOposPrinter.dicPrinterlist(printerIndex)
         If fMainForm.frmOposPrinter.dicPrinter.Count <= 0 Or fMainForm.frmOposPrinter.dicPrinter.ContainsKey(strPrinterName) = False Then
             Call fMainForm.posPrinterDic(strPrinterName)
             Call fMainForm.errCodeDic()
@@ -457,14 +457,14 @@ Partial Module OposMacro
         Dim lResultCode As Integer
         Dim lResultCodeExtended As Integer
         Dim lmac_bData As Integer
-        Dim cmbDeviceNames As Short
+        Dim printerIndex As Short
         Dim strPrinterName As String
         Dim posPrinter As PosPrinter
         Dim mac_sData As String = ""
 
         lmac_bData = CInt(Val(mac_bData))
-        cmbDeviceNames = fMainForm.frmOposPrinter.cmbDeviceName(0).SelectedIndex
-        strPrinterName = fMainForm.frmOposPrinter.dicPrinterlist(cmbDeviceNames)
+        printerIndex = fMainForm.frmOposPrinter.cmbDeviceName(0).SelectedIndex
+        strPrinterName = fMainForm.frmOposPrinter.dicPrinterlist(printerIndex)
         If fMainForm.frmOposPrinter.dicPrinter.Count <= 0 Or fMainForm.frmOposPrinter.dicPrinter.ContainsKey(strPrinterName) = False Then
             Call fMainForm.posPrinterDic(strPrinterName)
             Call fMainForm.errCodeDic()
@@ -494,14 +494,14 @@ Partial Module OposMacro
         Dim lResultCode As Integer
         Dim lResultCodeExtended As Integer
         Dim lmac_bData As Integer
-        Dim cmbDeviceNames As Short
+        Dim printerIndex As Short
         Dim strPrinterName As String
         Dim posPrinter As PosPrinter
         Dim mac_sData As String = ""
 
         lmac_bData = CInt(Val(mac_bData))
-        cmbDeviceNames = fMainForm.frmOposPrinter.cmbDeviceName(0).SelectedIndex
-        strPrinterName = fMainForm.frmOposPrinter.dicPrinterlist(cmbDeviceNames)
+        printerIndex = fMainForm.frmOposPrinter.cmbDeviceName(0).SelectedIndex
+        strPrinterName = fMainForm.frmOposPrinter.dicPrinterlist(printerIndex)
         If fMainForm.frmOposPrinter.dicPrinter.Count <= 0 Or fMainForm.frmOposPrinter.dicPrinter.ContainsKey(strPrinterName) = False Then
             Call fMainForm.posPrinterDic(strPrinterName)
             Call fMainForm.errCodeDic()
@@ -531,14 +531,14 @@ Partial Module OposMacro
         Dim lResultCode As Integer
         Dim lResultCodeExtended As Integer
         Dim lmac_bData As Integer
-        Dim cmbDeviceNames As Short
+        Dim printerIndex As Short
         Dim strPrinterName As String
         Dim posPrinter As PosPrinter
         Dim mac_sData As String = ""
 
         lmac_bData = CInt(Val(mac_bData))
-        cmbDeviceNames = fMainForm.frmOposPrinter.cmbDeviceName(0).SelectedIndex
-        strPrinterName = fMainForm.frmOposPrinter.dicPrinterlist(cmbDeviceNames)
+        printerIndex = fMainForm.frmOposPrinter.cmbDeviceName(0).SelectedIndex
+        strPrinterName = fMainForm.frmOposPrinter.dicPrinterlist(printerIndex)
         If fMainForm.frmOposPrinter.dicPrinter.Count <= 0 Or fMainForm.frmOposPrinter.dicPrinter.ContainsKey(strPrinterName) = False Then
             Call fMainForm.posPrinterDic(strPrinterName)
             Call fMainForm.errCodeDic()
@@ -580,7 +580,7 @@ Partial Module OposMacro
     Public Sub Mac_PageModeHorizontalPosition(ByRef mac_bData As String)
         'Local Declaration
         Dim param1 As Integer
-        Dim cmbDeviceNames As Short
+        Dim printerIndex As Short
         Dim strPrinterName As String
         Dim posPrinter As PosPrinter
         Dim bData As String = ""
@@ -592,8 +592,8 @@ Partial Module OposMacro
         ' Same Val and CInt rules as the line settings. Negative or out-of-area positions are
         ' passed to the device unchecked.
         param1 = CInt(Val(mac_bData))
-        cmbDeviceNames = fMainForm.frmOposPrinter.cmbDeviceName(0).SelectedIndex
-        strPrinterName = fMainForm.frmOposPrinter.dicPrinterlist(cmbDeviceNames)
+        printerIndex = fMainForm.frmOposPrinter.cmbDeviceName(0).SelectedIndex
+        strPrinterName = fMainForm.frmOposPrinter.dicPrinterlist(printerIndex)
         If fMainForm.frmOposPrinter.dicPrinter.Count <= 0 Or fMainForm.frmOposPrinter.dicPrinter.ContainsKey(strPrinterName) = False Then
             Call fMainForm.posPrinterDic(strPrinterName)
             Call fMainForm.errCodeDic()

@@ -6,7 +6,7 @@ Partial Module OposMacro
     Public Sub Mac_ResetStatistics(ByRef mac_ObjectType As String, ByRef mac_PrintData() As String)
         ' Only the first element of mac_PrintData chooses which overload is called, and any
         ' further elements are ignored. An empty array throws before any device is touched.
-        Dim ikind As Integer
+        Dim intResultCode As Integer
         Dim intArg_cnt As Integer
         Dim mstr_RawOutput As String = ""
         ' 0 calls the StatisticCategories overload, 1 calls the string-array overload, and 2 calls
@@ -40,8 +40,8 @@ Partial Module OposMacro
         End If
 
         ' If the object type matches none of the three branches, no device is called. The log then
-        ' shows ikind as 0, along with whatever extended code comOposLog.ex_code still holds from
-        ' an earlier command.
+        ' shows intResultCode as 0, along with whatever extended code comOposLog.ex_code still holds
+        ' from an earlier command.
         If Trim(mac_ObjectType) = "Printer" Then
             ' In cmbDeviceName and dicErrCode, index 0 belongs to the printer, 1 to the drawer and
             ' 2 to the line display, and all uses must agree.
@@ -77,7 +77,7 @@ Partial Module OposMacro
 
             End Try
 
-            ikind = fMainForm.dicErrCode(0).ResultCode
+            intResultCode = fMainForm.dicErrCode(0).ResultCode
             comOposLog.ex_code = fMainForm.dicErrCode(0).ResultCodeExtended
 
 
@@ -109,7 +109,7 @@ Partial Module OposMacro
 
             End Try
 
-            ikind = fMainForm.dicErrCode(1).ResultCode
+            intResultCode = fMainForm.dicErrCode(1).ResultCode
             comOposLog.ex_code = fMainForm.dicErrCode(1).ResultCodeExtended
 
 
@@ -141,7 +141,7 @@ Partial Module OposMacro
 
             End Try
 
-            ikind = fMainForm.dicErrCode(2).ResultCode
+            intResultCode = fMainForm.dicErrCode(2).ResultCode
             comOposLog.ex_code = fMainForm.dicErrCode(2).ResultCodeExtended
 
         End If
@@ -150,7 +150,7 @@ Partial Module OposMacro
         obj = mac_ObjectType & "_ResetStatistics Method"
         ' ResetStatistics returns nothing, so the output column stays empty. Str puts a leading
         ' space before a non-negative number, so Str(0) gives " 0".
-        LogDisp(obj, mstr_RawOutput, Str(ikind), Str(comOposLog.ex_code))
+        LogDisp(obj, mstr_RawOutput, Str(intResultCode), Str(comOposLog.ex_code))
     End Sub
 
     ''''Printer and Cash Drawer and LineDisplay method and Property Name
@@ -158,7 +158,7 @@ Partial Module OposMacro
         ' mac_PrintData is sent as a single statistic name, neither split nor trimmed. The
         ' retrieved text is what gets logged as output.
         Dim mstr_RawOutput As String = ""
-        Dim ikind As Integer
+        Dim intResultCode As Integer
 
         If Trim(mac_ObjectType) = "Printer" Then
             Dim nIdx As Short = CType(fMainForm.frmOposPrinter.cmbDeviceName(0).SelectedIndex, Short)
@@ -183,7 +183,7 @@ Partial Module OposMacro
 
             End Try
 
-            ikind = fMainForm.dicErrCode(0).ResultCode
+            intResultCode = fMainForm.dicErrCode(0).ResultCode
             comOposLog.ex_code = fMainForm.dicErrCode(0).ResultCodeExtended
 
         ElseIf Trim(mac_ObjectType) = "Drawer" Then
@@ -209,7 +209,7 @@ Partial Module OposMacro
 
             End Try
 
-            ikind = fMainForm.dicErrCode(1).ResultCode
+            intResultCode = fMainForm.dicErrCode(1).ResultCode
             comOposLog.ex_code = fMainForm.dicErrCode(1).ResultCodeExtended
 
         ElseIf Trim(mac_ObjectType) = "LDisplay" Then
@@ -235,13 +235,13 @@ Partial Module OposMacro
 
             End Try
 
-            ikind = fMainForm.dicErrCode(2).ResultCode
+            intResultCode = fMainForm.dicErrCode(2).ResultCode
             comOposLog.ex_code = fMainForm.dicErrCode(2).ResultCodeExtended
 
         End If
 
         Dim obj As String = mac_ObjectType & "_RetrieveStatistic Method"
-        LogDisp(obj, mstr_RawOutput, Str(ikind), Str(comOposLog.ex_code))
+        LogDisp(obj, mstr_RawOutput, Str(intResultCode), Str(comOposLog.ex_code))
     End Sub
 
 
@@ -249,7 +249,7 @@ Partial Module OposMacro
     Public Sub Mac_RetrieveStatistics(ByRef mac_ObjectType As String, ByRef mac_PrintData() As String)
         ' mac_PrintData(0) is parsed exactly as in Mac_ResetStatistics, so a change to one parser
         ' needs the same change in the other.
-        Dim ikind As Integer
+        Dim intResultCode As Integer
         Dim intArg_cnt As Integer
         Dim mstr_RawOutput As String = ""
         intArg_cnt = 0
@@ -302,7 +302,7 @@ Partial Module OposMacro
 
             End Try
 
-            ikind = fMainForm.dicErrCode(0).ResultCode
+            intResultCode = fMainForm.dicErrCode(0).ResultCode
             comOposLog.ex_code = fMainForm.dicErrCode(0).ResultCodeExtended
 
 
@@ -333,7 +333,7 @@ Partial Module OposMacro
 
             End Try
 
-            ikind = fMainForm.dicErrCode(1).ResultCode
+            intResultCode = fMainForm.dicErrCode(1).ResultCode
             comOposLog.ex_code = fMainForm.dicErrCode(1).ResultCodeExtended
 
 
@@ -364,13 +364,13 @@ Partial Module OposMacro
 
             End Try
 
-            ikind = fMainForm.dicErrCode(2).ResultCode
+            intResultCode = fMainForm.dicErrCode(2).ResultCode
             comOposLog.ex_code = fMainForm.dicErrCode(2).ResultCodeExtended
 
         End If
 
         obj = mac_ObjectType & "_RetrieveStatistics Method"
-        LogDisp(obj, mstr_RawOutput, Str(ikind), Str(comOposLog.ex_code))
+        LogDisp(obj, mstr_RawOutput, Str(intResultCode), Str(comOposLog.ex_code))
     End Sub
 
     ''''Printer and Cash Drawer and LineDisplay method and Property Name
@@ -380,7 +380,7 @@ Partial Module OposMacro
         ' Extra elements are ignored. With fewer, the matching branch throws
         ' IndexOutOfRangeException before the device is called.
         Dim mstr_RawOutput As String = ""
-        Dim ikind As Integer
+        Dim intResultCode As Integer
 
         If Trim(mac_ObjectType) = "Printer" Then
             Dim nIdx As Short = CType(fMainForm.frmOposPrinter.cmbDeviceName(0).SelectedIndex, Short)
@@ -406,7 +406,7 @@ Partial Module OposMacro
 
             End Try
 
-            ikind = fMainForm.dicErrCode(0).ResultCode
+            intResultCode = fMainForm.dicErrCode(0).ResultCode
             comOposLog.ex_code = fMainForm.dicErrCode(0).ResultCodeExtended
 
         ElseIf Trim(mac_ObjectType) = "Drawer" Then
@@ -433,7 +433,7 @@ Partial Module OposMacro
 
             End Try
 
-            ikind = fMainForm.dicErrCode(1).ResultCode
+            intResultCode = fMainForm.dicErrCode(1).ResultCode
             comOposLog.ex_code = fMainForm.dicErrCode(1).ResultCodeExtended
 
         ElseIf Trim(mac_ObjectType) = "LDisplay" Then
@@ -459,14 +459,14 @@ Partial Module OposMacro
 
             End Try
 
-            ikind = fMainForm.dicErrCode(2).ResultCode
+            intResultCode = fMainForm.dicErrCode(2).ResultCode
             comOposLog.ex_code = fMainForm.dicErrCode(2).ResultCodeExtended
 
         End If
 
         Dim obj As String = mac_ObjectType & "_UpdateStatistic Method"
         ' UpdateStatistic returns nothing, so the output column is always empty.
-        LogDisp(obj, mstr_RawOutput, Str(ikind), Str(comOposLog.ex_code))
+        LogDisp(obj, mstr_RawOutput, Str(intResultCode), Str(comOposLog.ex_code))
     End Sub
 
 End Module

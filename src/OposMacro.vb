@@ -72,15 +72,15 @@ Partial Module OposMacro
         ' or -1 when the file holds none.
         On Error GoTo ErrorHandler
 CallReadOnly:
-        Dim car As Short
-        car = 0
+        Dim intCmdCount As Short
+        intCmdCount = 0
         FileOpen(1, mac_FileName, OpenMode.Input)
         Do While Not EOF(1)
             ' The slot is grown and reset before the line is checked. A blank or "#" line leaves
-            ' car unchanged, so the next command overwrites that slot. Trailing blank lines leave
-            ' one extra empty entry past the returned index.
-            ReDim Preserve MacroData(car)
-            MacroData(car).Initialize()
+            ' intCmdCount unchanged, so the next command overwrites that slot. Trailing blank lines
+            ' leave one extra empty entry past the returned index.
+            ReDim Preserve MacroData(intCmdCount)
+            MacroData(intCmdCount).Initialize()
             Dim strLine As String
             strLine = LineInput(1)
             strLine = Trim(strLine)
@@ -90,49 +90,49 @@ CallReadOnly:
             ' Mid a length of -1, which raises error 5 and ends the read through ErrorHandler.
             cnt = InStr(1, strLine, ".")
             If strLine <> "" AndAlso Mid(strLine, 1, 1) <> "#" Then
-                MacroData(car).ObjectType = Trim(Mid(strLine, 1, cnt - 1))
+                MacroData(intCmdCount).ObjectType = Trim(Mid(strLine, 1, cnt - 1))
                 cnt_start = cnt + 1
                 ' Any "=" after the dot, even one inside parentheses, makes the line a property
                 ' assignment. The whole remainder of the line then becomes aData(0).
                 cnt = InStr(cnt_start, strLine, "=", CompareMethod.Text)
                 If cnt Then
-                    MacroData(car).ProcessName = Trim(Mid(strLine, cnt_start, cnt - cnt_start))
+                    MacroData(intCmdCount).ProcessName = Trim(Mid(strLine, cnt_start, cnt - cnt_start))
                     cnt_start = cnt + 1
-                    MacroData(car).aData(0) = Trim(Mid(strLine, cnt_start))
+                    MacroData(intCmdCount).aData(0) = Trim(Mid(strLine, cnt_start))
                 Else
                     ' Without "=", a "(" is required. If it is missing, Mid again gets a negative
                     ' length and raises error 5.
                     cnt = InStr(cnt_start, strLine, "(", CompareMethod.Text)
-                    MacroData(car).ProcessName = Trim(Mid(strLine, cnt_start, cnt - cnt_start))
+                    MacroData(intCmdCount).ProcessName = Trim(Mid(strLine, cnt_start, cnt - cnt_start))
                     cnt_start = cnt + 1
-                    Dim car2 As Short
-                    car2 = 0
+                    Dim intArgIndex As Short
+                    intArgIndex = 0
                     ' Arguments are split on commas, and the last one is read up to the final
                     ' character, which is taken to be ")". Example: "Ptr.CutPaper(90)" has "(" at
                     ' 13, so cnt_start is 14 and Mid(14, 16 - 14) gives "90".
                     Do While cnt
                         cnt = InStr(cnt_start, strLine, ",", CompareMethod.Text)
                         If cnt Then
-                            MacroData(car).aData(car2) = Trim(Mid(strLine, cnt_start, cnt - cnt_start))
+                            MacroData(intCmdCount).aData(intArgIndex) = Trim(Mid(strLine, cnt_start, cnt - cnt_start))
                             cnt_start = cnt + 1
                         ElseIf Len(strLine) <> cnt_start Then
-                            MacroData(car).aData(car2) = Trim(Mid(strLine, cnt_start, Len(strLine) - cnt_start))
+                            MacroData(intCmdCount).aData(intArgIndex) = Trim(Mid(strLine, cnt_start, Len(strLine) - cnt_start))
                             cnt_start = cnt + 1
                         End If
                         ' aData ends at index 30, so a line can carry at most 31 arguments.
-                        car2 = car2 + 1
+                        intArgIndex = intArgIndex + 1
                     Loop
                 End If
-                car = car + 1
+                intCmdCount = intCmdCount + 1
             End If
         Loop
 
 CloseFile:
         FileClose(1)
 
-        ' car counts stored commands, so this is the last valid index. It is -1 for an empty or
-        ' comment-only file.
-        Mac_FileRead = car - 1
+        ' intCmdCount counts stored commands, so this is the last valid index. It is -1 for an
+        ' empty or comment-only file.
+        Mac_FileRead = intCmdCount - 1
         Exit Function
 
 ErrorHandler:
@@ -178,22 +178,22 @@ ErrorHandler:
         ' Runs BeginInsertion on the printer selected in the form and logs the result codes.
         Dim strErrDisp As String = "" 'Error disp
         Dim inum As Short 'Index number
-        Dim fmcnt As String
+        Dim strPrinterName As String
         ' The target is the printer selected in the first device combo box, not one named in the
         ' script. dicPrinterlist maps that index to the dicPrinter key.
         inum = OposModule.fMainForm.frmOposPrinter.cmbDeviceName(0).SelectedIndex 'Index number set
         '2011.02.15 4   Change source "PosDevice.Claimed" to "PosPrinterCreate Method".-START-
-        fmcnt = OposModule.fMainForm.frmOposPrinter.dicPrinterlist(inum)
+        strPrinterName = OposModule.fMainForm.frmOposPrinter.dicPrinterlist(inum)
         '2011.02.15 4   Change source "PosDevice.Claimed" to "PosPrinterCreate Method".-END-
 
         '2011.02.14 3-1 Change the manual object-generated processing to the automatic object creation function.-START-
-        If OposModule.fMainForm.frmOposPrinter.dicPrinter.Count <= 0 Or Not OposModule.fMainForm.frmOposPrinter.dicPrinter.ContainsKey(fmcnt) Then
-            ' Creates the missing entry, because the dicPrinter lookup below expects fmcnt to be
-            ' present.
-            OposModule.fMainForm.posPrinterDic(fmcnt)
+        If OposModule.fMainForm.frmOposPrinter.dicPrinter.Count <= 0 Or Not OposModule.fMainForm.frmOposPrinter.dicPrinter.ContainsKey(strPrinterName) Then
+            ' Creates the missing entry, because the dicPrinter lookup below expects
+            ' strPrinterName to be present.
+            OposModule.fMainForm.posPrinterDic(strPrinterName)
             OposModule.fMainForm.errCodeDic()
         End If
-        Dim objPrinter As Microsoft.PointOfService.PosPrinter = OposModule.fMainForm.frmOposPrinter.dicPrinter(fmcnt)
+        Dim objPrinter As Microsoft.PointOfService.PosPrinter = OposModule.fMainForm.frmOposPrinter.dicPrinter(strPrinterName)
         '2011.02.14 3-1 Change the manual object-generated processing to the automatic object creation function.-END-
         Try
             ' The codes are cleared first so that a successful call logs 0 rather than the
@@ -219,18 +219,18 @@ ErrorHandler:
 
         Dim strErrDisp As String = "" 'Error disp
         Dim inum As Short 'Index number
-        Dim fmcnt As String
+        Dim strPrinterName As String
         inum = OposModule.fMainForm.frmOposPrinter.cmbDeviceName(0).SelectedIndex 'Index number set
         '2011.02.15 4   Change source "PosDevice.Claimed" to "PosPrinterCreate Method".-START-
-        fmcnt = OposModule.fMainForm.frmOposPrinter.dicPrinterlist(inum)
+        strPrinterName = OposModule.fMainForm.frmOposPrinter.dicPrinterlist(inum)
         '2011.02.15 4   Change source "PosDevice.Claimed" to "PosPrinterCreate Method".-END-
 
         '2011.02.14 3-1 Change the manual object-generated processing to the automatic object creation function.-START-
-        If OposModule.fMainForm.frmOposPrinter.dicPrinter.Count <= 0 Or Not OposModule.fMainForm.frmOposPrinter.dicPrinter.ContainsKey(fmcnt) Then
-            OposModule.fMainForm.posPrinterDic(fmcnt)
+        If OposModule.fMainForm.frmOposPrinter.dicPrinter.Count <= 0 Or Not OposModule.fMainForm.frmOposPrinter.dicPrinter.ContainsKey(strPrinterName) Then
+            OposModule.fMainForm.posPrinterDic(strPrinterName)
             OposModule.fMainForm.errCodeDic()
         End If
-        Dim objPrinter As Microsoft.PointOfService.PosPrinter = OposModule.fMainForm.frmOposPrinter.dicPrinter(fmcnt)
+        Dim objPrinter As Microsoft.PointOfService.PosPrinter = OposModule.fMainForm.frmOposPrinter.dicPrinter(strPrinterName)
         '2011.02.14 3-1 Change the manual object-generated processing to the automatic object creation function.-END-
         Try
             OposModule.fMainForm.dicErrCode(0).ResultCode = 0 : OposModule.fMainForm.dicErrCode(0).ResultCodeExtended = 0
@@ -251,18 +251,18 @@ ErrorHandler:
 
         Dim strErrDisp As String = "" 'Error disp
         Dim inum As Short 'Index number
-        Dim fmcnt As String
+        Dim strPrinterName As String
         inum = OposModule.fMainForm.frmOposPrinter.cmbDeviceName(0).SelectedIndex 'Index number set
         '2011.02.15 4   Change source "PosDevice.Claimed" to "PosPrinterCreate Method".-START-
-        fmcnt = OposModule.fMainForm.frmOposPrinter.dicPrinterlist(inum)
+        strPrinterName = OposModule.fMainForm.frmOposPrinter.dicPrinterlist(inum)
         '2011.02.15 4   Change source "PosDevice.Claimed" to "PosPrinterCreate Method".-END-
 
         '2011.02.14 3-1 Change the manual object-generated processing to the automatic object creation function.-START-
-        If OposModule.fMainForm.frmOposPrinter.dicPrinter.Count <= 0 Or Not OposModule.fMainForm.frmOposPrinter.dicPrinter.ContainsKey(fmcnt) Then
-            OposModule.fMainForm.posPrinterDic(fmcnt)
+        If OposModule.fMainForm.frmOposPrinter.dicPrinter.Count <= 0 Or Not OposModule.fMainForm.frmOposPrinter.dicPrinter.ContainsKey(strPrinterName) Then
+            OposModule.fMainForm.posPrinterDic(strPrinterName)
             OposModule.fMainForm.errCodeDic()
         End If
-        Dim objPrinter As Microsoft.PointOfService.PosPrinter = OposModule.fMainForm.frmOposPrinter.dicPrinter(fmcnt)
+        Dim objPrinter As Microsoft.PointOfService.PosPrinter = OposModule.fMainForm.frmOposPrinter.dicPrinter(strPrinterName)
         '2011.02.14 3-1 Change the manual object-generated processing to the automatic object creation function.-END-
 
         Dim side As PrinterSide
@@ -297,18 +297,18 @@ ErrorHandler:
 
         Dim strErrDisp As String = "" 'Error disp
         Dim inum As Short 'Index number
-        Dim fmcnt As String
+        Dim strPrinterName As String
         inum = OposModule.fMainForm.frmOposPrinter.cmbDeviceName(0).SelectedIndex 'Index number set
         '2011.02.15 4   Change source "PosDevice.Claimed" to "PosPrinterCreate Method".-START-
-        fmcnt = OposModule.fMainForm.frmOposPrinter.dicPrinterlist(inum)
+        strPrinterName = OposModule.fMainForm.frmOposPrinter.dicPrinterlist(inum)
         '2011.02.15 4   Change source "PosDevice.Claimed" to "PosPrinterCreate Method".-END-
 
         '2011.02.14 3-1 Change the manual object-generated processing to the automatic object creation function.-START-
-        If OposModule.fMainForm.frmOposPrinter.dicPrinter.Count <= 0 Or Not OposModule.fMainForm.frmOposPrinter.dicPrinter.ContainsKey(fmcnt) Then
-            OposModule.fMainForm.posPrinterDic(fmcnt)
+        If OposModule.fMainForm.frmOposPrinter.dicPrinter.Count <= 0 Or Not OposModule.fMainForm.frmOposPrinter.dicPrinter.ContainsKey(strPrinterName) Then
+            OposModule.fMainForm.posPrinterDic(strPrinterName)
             OposModule.fMainForm.errCodeDic()
         End If
-        Dim objPrinter As Microsoft.PointOfService.PosPrinter = OposModule.fMainForm.frmOposPrinter.dicPrinter(fmcnt)
+        Dim objPrinter As Microsoft.PointOfService.PosPrinter = OposModule.fMainForm.frmOposPrinter.dicPrinter(strPrinterName)
         '2011.02.14 3-1 Change the manual object-generated processing to the automatic object creation function.-END-
         Try
             OposModule.fMainForm.dicErrCode(0).ResultCode = 0 : OposModule.fMainForm.dicErrCode(0).ResultCodeExtended = 0
@@ -328,18 +328,18 @@ ErrorHandler:
 
         Dim strErrDisp As String = "" 'Error disp
         Dim inum As Short 'Index number
-        Dim fmcnt As String
+        Dim strPrinterName As String
         inum = OposModule.fMainForm.frmOposPrinter.cmbDeviceName(0).SelectedIndex 'Index number set
         '2011.02.15 4   Change source "PosDevice.Claimed" to "PosPrinterCreate Method".-START-
-        fmcnt = OposModule.fMainForm.frmOposPrinter.dicPrinterlist(inum)
+        strPrinterName = OposModule.fMainForm.frmOposPrinter.dicPrinterlist(inum)
         '2011.02.15 4   Change source "PosDevice.Claimed" to "PosPrinterCreate Method".-END-
 
         '2011.02.14 3-1 Change the manual object-generated processing to the automatic object creation function.-START-
-        If OposModule.fMainForm.frmOposPrinter.dicPrinter.Count <= 0 Or Not OposModule.fMainForm.frmOposPrinter.dicPrinter.ContainsKey(fmcnt) Then
-            OposModule.fMainForm.posPrinterDic(fmcnt)
+        If OposModule.fMainForm.frmOposPrinter.dicPrinter.Count <= 0 Or Not OposModule.fMainForm.frmOposPrinter.dicPrinter.ContainsKey(strPrinterName) Then
+            OposModule.fMainForm.posPrinterDic(strPrinterName)
             OposModule.fMainForm.errCodeDic()
         End If
-        Dim objPrinter As Microsoft.PointOfService.PosPrinter = OposModule.fMainForm.frmOposPrinter.dicPrinter(fmcnt)
+        Dim objPrinter As Microsoft.PointOfService.PosPrinter = OposModule.fMainForm.frmOposPrinter.dicPrinter(strPrinterName)
         '2011.02.14 3-1 Change the manual object-generated processing to the automatic object creation function.-END-
         Try
             OposModule.fMainForm.dicErrCode(0).ResultCode = 0 : OposModule.fMainForm.dicErrCode(0).ResultCodeExtended = 0
@@ -359,18 +359,18 @@ ErrorHandler:
 
         Dim strErrDisp As String = "" 'Error disp
         Dim inum As Short 'Index number
-        Dim fmcnt As String
+        Dim strPrinterName As String
         inum = OposModule.fMainForm.frmOposPrinter.cmbDeviceName(0).SelectedIndex 'Index number set
         '2011.02.15 4   Change source "PosDevice.Claimed" to "PosPrinterCreate Method".-START-
-        fmcnt = OposModule.fMainForm.frmOposPrinter.dicPrinterlist(inum)
+        strPrinterName = OposModule.fMainForm.frmOposPrinter.dicPrinterlist(inum)
         '2011.02.15 4   Change source "PosDevice.Claimed" to "PosPrinterCreate Method".-END-
 
         '2011.02.14 3-1 Change the manual object-generated processing to the automatic object creation function.-START-
-        If OposModule.fMainForm.frmOposPrinter.dicPrinter.Count <= 0 Or Not OposModule.fMainForm.frmOposPrinter.dicPrinter.ContainsKey(fmcnt) Then
-            OposModule.fMainForm.posPrinterDic(fmcnt)
+        If OposModule.fMainForm.frmOposPrinter.dicPrinter.Count <= 0 Or Not OposModule.fMainForm.frmOposPrinter.dicPrinter.ContainsKey(strPrinterName) Then
+            OposModule.fMainForm.posPrinterDic(strPrinterName)
             OposModule.fMainForm.errCodeDic()
         End If
-        Dim objPrinter As Microsoft.PointOfService.PosPrinter = OposModule.fMainForm.frmOposPrinter.dicPrinter(fmcnt)
+        Dim objPrinter As Microsoft.PointOfService.PosPrinter = OposModule.fMainForm.frmOposPrinter.dicPrinter(strPrinterName)
         '2011.02.14 3-1 Change the manual object-generated processing to the automatic object creation function.-END-
         Try
             OposModule.fMainForm.dicErrCode(0).ResultCode = 0 : OposModule.fMainForm.dicErrCode(0).ResultCodeExtended = 0
@@ -398,18 +398,18 @@ ErrorHandler:
         cnt = 0
 
         Dim inum As Short 'Index number
-        Dim fmcnt As String
+        Dim strPrinterName As String
         inum = OposModule.fMainForm.frmOposPrinter.cmbDeviceName(0).SelectedIndex 'Index number set
         '2011.02.15 4   Change source "PosDevice.Claimed" to "PosPrinterCreate Method".-START-
-        fmcnt = OposModule.fMainForm.frmOposPrinter.dicPrinterlist(inum)
+        strPrinterName = OposModule.fMainForm.frmOposPrinter.dicPrinterlist(inum)
         '2011.02.15 4   Change source "PosDevice.Claimed" to "PosPrinterCreate Method".-END-
 
         '2011.02.14 3-1 Change the manual object-generated processing to the automatic object creation function.-START-
-        If OposModule.fMainForm.frmOposPrinter.dicPrinter.Count <= 0 Or Not OposModule.fMainForm.frmOposPrinter.dicPrinter.ContainsKey(fmcnt) Then
-            OposModule.fMainForm.posPrinterDic(fmcnt)
+        If OposModule.fMainForm.frmOposPrinter.dicPrinter.Count <= 0 Or Not OposModule.fMainForm.frmOposPrinter.dicPrinter.ContainsKey(strPrinterName) Then
+            OposModule.fMainForm.posPrinterDic(strPrinterName)
             OposModule.fMainForm.errCodeDic()
         End If
-        Dim objPrinter As Microsoft.PointOfService.PosPrinter = OposModule.fMainForm.frmOposPrinter.dicPrinter(fmcnt)
+        Dim objPrinter As Microsoft.PointOfService.PosPrinter = OposModule.fMainForm.frmOposPrinter.dicPrinter(strPrinterName)
         '2011.02.14 3-1 Change the manual object-generated processing to the automatic object creation function.-END-
 
         Dim set_station As Integer
