@@ -144,7 +144,7 @@ Partial Module OposMacro
                 ' Reset so that a successful set reports Success rather than the previous
                 ' operation's codes.
                 fMainForm.dicErrCode(0).ResultCode = ErrorCode.Success
-                fMainForm.dicErrCode(0).ResultCodeExtended = (0)
+                fMainForm.dicErrCode(0).ResultCodeExtended = 0
                 pp.DeviceEnabled = lc_bData
             Catch Ex As PosControlException
                 fMainForm.dicErrCode(0).ResultCode = Ex.ErrorCode

@@ -327,13 +327,13 @@ Partial Module OposMacro
         ' not a PosControlException. It leaves this routine and nothing is logged.
         image = New System.Drawing.Bitmap(mac_PrintData(1))
 
-        ' A numeric width is passed through unchanged, and "PTR_BM_ASIS" becomes -11. Any other
-        ' text leaves width at its default of 0.
+        ' A numeric width is passed through unchanged, and "PTR_BM_ASIS" becomes PrinterBitmapAsIs.
+        ' Any other text leaves width at its default of 0.
         If IsNumeric(mac_PrintData(2)) Then
             width = Val(Trim(mac_PrintData(2)))
         Else
             If mac_PrintData(2) = "PTR_BM_ASIS" Then
-                width = Val(Trim("-11"))
+                width = Microsoft.PointOfService.PosPrinter.PrinterBitmapAsIs
             End If
         End If
 
@@ -374,7 +374,6 @@ Partial Module OposMacro
         Dim str_Work As String
         Dim str_Code As String
         Dim i_Work As Integer
-        Dim str_CodeSTR As String
 
         Dim i_dev As Short
         Dim strDev As String
@@ -404,12 +403,10 @@ Partial Module OposMacro
             pos_printer = fMainForm.frmOposPrinter.dicPrinter.Item(strDev)
 
             ' The statistics text is handed to the device unchanged.
-            str_CodeSTR = mac_PrintData
-
             Try
                 fMainForm.dicErrCode(0).ResultCode = 0 '成功
                 fMainForm.dicErrCode(0).ResultCodeExtended = 0
-                pos_printer.ResetStatistic(str_CodeSTR)
+                pos_printer.ResetStatistic(mac_PrintData)
             Catch ex As Microsoft.PointOfService.PosControlException
                 fMainForm.dicErrCode(0).ResultCode = ex.ErrorCode '失敗
                 fMainForm.dicErrCode(0).ResultCodeExtended = ex.ErrorCodeExtended
@@ -431,12 +428,10 @@ Partial Module OposMacro
             End If
             pos_drawer = fMainForm.frmOposDrawer.dicDrawer.Item(strCasDev)
 
-            str_CodeSTR = mac_PrintData
-
             Try
                 fMainForm.dicErrCode(1).ResultCode = 0 '成功
                 fMainForm.dicErrCode(1).ResultCodeExtended = 0
-                pos_drawer.ResetStatistic(str_CodeSTR)
+                pos_drawer.ResetStatistic(mac_PrintData)
             Catch ex As Microsoft.PointOfService.PosControlException
                 fMainForm.dicErrCode(1).ResultCode = ex.ErrorCode '失敗
                 fMainForm.dicErrCode(1).ResultCodeExtended = ex.ErrorCodeExtended
@@ -457,12 +452,10 @@ Partial Module OposMacro
             End If
             pos_lineDisplay = fMainForm.frmOposLDisplay.diclDisplay.Item(strLinDev)
 
-            str_CodeSTR = mac_PrintData
-
             Try
                 fMainForm.dicErrCode(2).ResultCode = 0 '成功
                 fMainForm.dicErrCode(2).ResultCodeExtended = 0
-                pos_lineDisplay.ResetStatistic(str_CodeSTR)
+                pos_lineDisplay.ResetStatistic(mac_PrintData)
             Catch ex As Microsoft.PointOfService.PosControlException
                 fMainForm.dicErrCode(2).ResultCode = ex.ErrorCode '失敗
                 fMainForm.dicErrCode(2).ResultCodeExtended = ex.ErrorCodeExtended

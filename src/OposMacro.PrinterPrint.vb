@@ -50,8 +50,7 @@ Partial Module OposMacro
 		If IsNumeric(mac_PrintData(2)) = True Then
 			Width = CInt(Val(Trim(mac_PrintData(2))))
 		ElseIf mac_PrintData(2) = "PTR_BM_ASIS" Then 
-			' As an Integer this literal is -11, the value passed for an as-is width.
-			Width = &HFFFFFFF5
+			Width = PosPrinter.PrinterBitmapAsIs
 		End If
 
 		' Named alignments map to -1, -2 and -3. Any other value is converted with Val and passed
@@ -341,7 +340,7 @@ Partial Module OposMacro
             If IsNumeric(mac_PrintData(3)) = True Then
                 Width = CInt(Val(Trim(mac_PrintData(3))))
             ElseIf mac_PrintData(3) = "PTR_BM_ASIS" Then
-                Width = &HFFFFFFF5
+                Width = PosPrinter.PrinterBitmapAsIs
             End If
 
             If mac_PrintData(4) = "PTR_BM_LEFT" Then Alignment = PosPrinter.PrinterBitmapLeft

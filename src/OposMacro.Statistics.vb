@@ -16,7 +16,6 @@ Partial Module OposMacro
         ' This starting value is never passed on. The string-array call only runs after the Else
         ' branch below has replaced it.
         Dim MopStrCategories() As String = mac_PrintData
-        Dim obj As String
         Dim ipart As Integer
 
         ' In Visual Basic a Nothing string compares equal to "", so a null first element also
@@ -147,10 +146,9 @@ Partial Module OposMacro
         End If
 
         ' The log title uses mac_ObjectType untrimmed, even though the branch tests trim it.
-        obj = mac_ObjectType & "_ResetStatistics Method"
         ' ResetStatistics returns nothing, so the output column stays empty. Str puts a leading
         ' space before a non-negative number, so Str(0) gives " 0".
-        LogDisp(obj, mstr_RawOutput, Str(intResultCode), Str(comOposLog.ex_code))
+        LogDisp(mac_ObjectType & "_ResetStatistics Method", mstr_RawOutput, Str(intResultCode), Str(comOposLog.ex_code))
     End Sub
 
     ''''Printer and Cash Drawer and LineDisplay method and Property Name
@@ -169,13 +167,12 @@ Partial Module OposMacro
             End If
             Dim objPrinter As Microsoft.PointOfService.PosPrinter = fMainForm.frmOposPrinter.dicPrinter(keyStr)
 
-            Dim mop_items As String = mac_PrintData
             Try
                 fMainForm.dicErrCode(0).ResultCode = Microsoft.PointOfService.ErrorCode.Success
                 fMainForm.dicErrCode(0).ResultCodeExtended = 0
                 ' After a caught exception mstr_RawOutput stays "", so the log shows empty output
                 ' next to the error codes.
-                mstr_RawOutput = objPrinter.RetrieveStatistic(mop_items)
+                mstr_RawOutput = objPrinter.RetrieveStatistic(mac_PrintData)
 
             Catch ex As Microsoft.PointOfService.PosControlException
                 fMainForm.dicErrCode(0).ResultCode = ex.ErrorCode
@@ -196,12 +193,10 @@ Partial Module OposMacro
             End If
             Dim objCashDrawer As Microsoft.PointOfService.CashDrawer = fMainForm.frmOposDrawer.dicDrawer(keyStr)
 
-            Dim mop_items As String = mac_PrintData
-
             Try
                 fMainForm.dicErrCode(1).ResultCode = Microsoft.PointOfService.ErrorCode.Success
                 fMainForm.dicErrCode(1).ResultCodeExtended = 0
-                mstr_RawOutput = objCashDrawer.RetrieveStatistic(mop_items)
+                mstr_RawOutput = objCashDrawer.RetrieveStatistic(mac_PrintData)
 
             Catch ex As Microsoft.PointOfService.PosControlException
                 fMainForm.dicErrCode(1).ResultCode = ex.ErrorCode
@@ -222,12 +217,10 @@ Partial Module OposMacro
             End If
             Dim objLineDisplay As Microsoft.PointOfService.LineDisplay = fMainForm.frmOposLDisplay.diclDisplay(keyStr)
 
-            Dim mop_items As String = mac_PrintData
-
             Try
                 fMainForm.dicErrCode(2).ResultCode = Microsoft.PointOfService.ErrorCode.Success
                 fMainForm.dicErrCode(2).ResultCodeExtended = 0
-                mstr_RawOutput = objLineDisplay.RetrieveStatistic(mop_items)
+                mstr_RawOutput = objLineDisplay.RetrieveStatistic(mac_PrintData)
 
             Catch ex As Microsoft.PointOfService.PosControlException
                 fMainForm.dicErrCode(2).ResultCode = ex.ErrorCode
@@ -240,8 +233,7 @@ Partial Module OposMacro
 
         End If
 
-        Dim obj As String = mac_ObjectType & "_RetrieveStatistic Method"
-        LogDisp(obj, mstr_RawOutput, Str(intResultCode), Str(comOposLog.ex_code))
+        LogDisp(mac_ObjectType & "_RetrieveStatistic Method", mstr_RawOutput, Str(intResultCode), Str(comOposLog.ex_code))
     End Sub
 
 
@@ -255,7 +247,6 @@ Partial Module OposMacro
         intArg_cnt = 0
         Dim mop_Categories_kind As Microsoft.PointOfService.StatisticCategories = Microsoft.PointOfService.StatisticCategories.All
         Dim MopStrCategories() As String = mac_PrintData
-        Dim obj As String
         Dim ipart As Integer
 
         If mac_PrintData(0) = "" Then
@@ -369,8 +360,7 @@ Partial Module OposMacro
 
         End If
 
-        obj = mac_ObjectType & "_RetrieveStatistics Method"
-        LogDisp(obj, mstr_RawOutput, Str(intResultCode), Str(comOposLog.ex_code))
+        LogDisp(mac_ObjectType & "_RetrieveStatistics Method", mstr_RawOutput, Str(intResultCode), Str(comOposLog.ex_code))
     End Sub
 
     ''''Printer and Cash Drawer and LineDisplay method and Property Name
@@ -391,14 +381,12 @@ Partial Module OposMacro
             End If
             Dim objPrinter As Microsoft.PointOfService.PosPrinter = fMainForm.frmOposPrinter.dicPrinter(keyStr)
 
-            Dim mop_statisticsCategory As String = mac_PrintData(0)
             ' The value is passed on as the macro's string, boxed as Object, with no conversion to
             ' a number first.
-            Dim mop_Value As Object = mac_PrintData(1)
             Try
                 fMainForm.dicErrCode(0).ResultCode = Microsoft.PointOfService.ErrorCode.Success
                 fMainForm.dicErrCode(0).ResultCodeExtended = 0
-                objPrinter.UpdateStatistic(mop_statisticsCategory, mop_Value)
+                objPrinter.UpdateStatistic(mac_PrintData(0), mac_PrintData(1))
 
             Catch ex As Microsoft.PointOfService.PosControlException
                 fMainForm.dicErrCode(0).ResultCode = ex.ErrorCode
@@ -419,13 +407,10 @@ Partial Module OposMacro
             End If
             Dim objCashDrawer As Microsoft.PointOfService.CashDrawer = fMainForm.frmOposDrawer.dicDrawer(keyStr)
 
-            Dim mop_statisticsCategory As String = mac_PrintData(0)
-            Dim mop_Value As Object = mac_PrintData(1)
-
             Try
                 fMainForm.dicErrCode(1).ResultCode = Microsoft.PointOfService.ErrorCode.Success
                 fMainForm.dicErrCode(1).ResultCodeExtended = 0
-                objCashDrawer.UpdateStatistic(mop_statisticsCategory, mop_Value)
+                objCashDrawer.UpdateStatistic(mac_PrintData(0), mac_PrintData(1))
 
             Catch ex As Microsoft.PointOfService.PosControlException
                 fMainForm.dicErrCode(1).ResultCode = ex.ErrorCode
@@ -446,12 +431,10 @@ Partial Module OposMacro
             End If
             Dim objLineDisplay As Microsoft.PointOfService.LineDisplay = fMainForm.frmOposLDisplay.diclDisplay(keyStr)
 
-            Dim mop_statisticsCategory As String = mac_PrintData(0)
-            Dim mop_Value As Object = mac_PrintData(1)
             Try
                 fMainForm.dicErrCode(2).ResultCode = Microsoft.PointOfService.ErrorCode.Success
                 fMainForm.dicErrCode(2).ResultCodeExtended = 0
-                objLineDisplay.UpdateStatistic(mop_statisticsCategory, mop_Value)
+                objLineDisplay.UpdateStatistic(mac_PrintData(0), mac_PrintData(1))
 
             Catch ex As Microsoft.PointOfService.PosControlException
                 fMainForm.dicErrCode(2).ResultCode = ex.ErrorCode
@@ -464,9 +447,8 @@ Partial Module OposMacro
 
         End If
 
-        Dim obj As String = mac_ObjectType & "_UpdateStatistic Method"
         ' UpdateStatistic returns nothing, so the output column is always empty.
-        LogDisp(obj, mstr_RawOutput, Str(intResultCode), Str(comOposLog.ex_code))
+        LogDisp(mac_ObjectType & "_UpdateStatistic Method", mstr_RawOutput, Str(intResultCode), Str(comOposLog.ex_code))
     End Sub
 
 End Module

@@ -153,15 +153,14 @@ ErrorHandler:
             MsgBox(errCaption & vbCr & vbCr & "ErrorDescription: " & ErrDesc & vbCr & "ErrorCdoe: " & Str(ErrCode) & vbCr & "ErrorSorce: " & ErrSource & vbCr, MsgBoxStyle.Critical, My.Application.Info.Title)
             ErrBuff = ""
             ErrBuff = ErrBuff & "--" & errCaption & "--" & vbCrLf
-            ErrBuff = ErrBuff & System.DateTime.Now.ToLongTimeString.ToString & " _MacroFile: " & mac_FileName & vbCrLf
+            ErrBuff = ErrBuff & System.DateTime.Now.ToLongTimeString & " _MacroFile: " & mac_FileName & vbCrLf
             ErrBuff = ErrBuff & "ErrorDescription: " & ErrDesc & vbCrLf
             ErrBuff = ErrBuff & "ErrorCdoe: " & Str(ErrCode) & vbCrLf
             ErrBuff = ErrBuff & "ErrorSorce: " & ErrSource & vbCrLf
             LogBuff = LogBuff & ErrBuff
             'Log disp
             OposModule.fMainForm.frmMacroLog.txtMacrolog.Text = LogBuff
-            Dim strLogbuf As String = ErrBuff & ""
-            comOutLogFile(2, strLogbuf)
+            comOutLogFile(2, ErrBuff)
 
             GoTo CloseFile
         End If
