@@ -57,7 +57,7 @@ Partial Module OposMacro
             ' Clear the shared result slot before the call, so that a success logs 0 and not the
             ' previous step's error. Only PosControlException is caught; any other exception
             ' leaves this method before the log line.
-            fMainForm.dicErrCode(0).ResultCode = 0
+            fMainForm.dicErrCode(0).ResultCode = ErrorCode.Success
             fMainForm.dicErrCode(0).ResultCodeExtended = 0
 
             mac_ObjectData.TransactionPrint(mac_Station, mac_TransData)
@@ -131,7 +131,7 @@ Partial Module OposMacro
         mac_DispData = Mac_GetPrintData(mac_PrintData(1), charset)
         'OPOSコントロール実行部分
         Try
-            fMainForm.dicErrCode(0).ResultCode = 0
+            fMainForm.dicErrCode(0).ResultCode = ErrorCode.Success
             fMainForm.dicErrCode(0).ResultCodeExtended = 0
 
             mac_ObjectData.ValidateData(mac_Station, mac_DispData)
@@ -188,7 +188,7 @@ Partial Module OposMacro
 
         'OPOSコントロール実行部分
         Try
-            fMainForm.dicErrCode(0).ResultCode = 0
+            fMainForm.dicErrCode(0).ResultCode = ErrorCode.Success
             fMainForm.dicErrCode(0).ResultCodeExtended = 0
 
             mac_ObjectData.MarkFeed(mac_MarkData)
@@ -231,7 +231,7 @@ Partial Module OposMacro
         mac_ObjectData = fMainForm.frmOposDrawer.dicDrawer(mac_deviceName)
 
         Try
-            fMainForm.dicErrCode(1).ResultCode = 0
+            fMainForm.dicErrCode(1).ResultCode = ErrorCode.Success
             fMainForm.dicErrCode(1).ResultCodeExtended = 0
 
             mac_ObjectData.OpenDrawer()
@@ -274,7 +274,7 @@ Partial Module OposMacro
         mac_ObjectData = fMainForm.frmOposDrawer.dicDrawer(mac_deviceName)
 
         Try
-            fMainForm.dicErrCode(1).ResultCode = 0
+            fMainForm.dicErrCode(1).ResultCode = ErrorCode.Success
             fMainForm.dicErrCode(1).ResultCodeExtended = 0
 
             ' Val skips spaces itself, so no Trim is needed here. An array shorter than four
@@ -354,7 +354,7 @@ Partial Module OposMacro
             'CheckHealth Method実行部分
             mac_DispData = ""
             Try
-                fMainForm.dicErrCode(0).ResultCode = 0
+                fMainForm.dicErrCode(0).ResultCode = ErrorCode.Success
                 fMainForm.dicErrCode(0).ResultCodeExtended = 0
 
                 'パラメータ「OPOS_CH_INTERNAL」はHealth Check のチェックレベルを調べ、
@@ -388,7 +388,7 @@ Partial Module OposMacro
 
             'CheckHealth Method実行部分
             Try
-                fMainForm.dicErrCode(1).ResultCode = 0
+                fMainForm.dicErrCode(1).ResultCode = ErrorCode.Success
                 fMainForm.dicErrCode(1).ResultCodeExtended = 0
 
                 'パラメータ「OPOS_CH_INTERNAL」はHealth Check のチェックレベルを調べ、
@@ -422,7 +422,7 @@ Partial Module OposMacro
 
             'CheckHealth Method実行部分
             Try
-                fMainForm.dicErrCode(2).ResultCode = 0
+                fMainForm.dicErrCode(2).ResultCode = ErrorCode.Success
                 fMainForm.dicErrCode(2).ResultCodeExtended = 0
 
                 'パラメータ「OPOS_CH_INTERNAL」はHealth Check のチェックレベルを調べ、
@@ -470,7 +470,7 @@ Partial Module OposMacro
         mac_ObjectData = fMainForm.frmOposPrinter.dicPrinter(mac_deviceName)
         'ClearOutput Method実行部分
         Try
-            fMainForm.dicErrCode(0).ResultCode = 0
+            fMainForm.dicErrCode(0).ResultCode = ErrorCode.Success
             fMainForm.dicErrCode(0).ResultCodeExtended = 0
 
             mac_ObjectData.ClearOutput()
@@ -530,7 +530,7 @@ Partial Module OposMacro
 
             'Open Method実行部分
             Try
-                fMainForm.dicErrCode(0).ResultCode = 0
+                fMainForm.dicErrCode(0).ResultCode = ErrorCode.Success
                 fMainForm.dicErrCode(0).ResultCodeExtended = 0
 
                 mac_ObjectData.Open()
@@ -561,7 +561,7 @@ Partial Module OposMacro
 
             'Open Method実行部分
             Try
-                fMainForm.dicErrCode(1).ResultCode = 0
+                fMainForm.dicErrCode(1).ResultCode = ErrorCode.Success
                 fMainForm.dicErrCode(1).ResultCodeExtended = 0
 
                 mac_ObjectData.Open()
@@ -592,7 +592,7 @@ Partial Module OposMacro
 
             'Open Method実行部分
             Try
-                fMainForm.dicErrCode(2).ResultCode = 0
+                fMainForm.dicErrCode(2).ResultCode = ErrorCode.Success
                 fMainForm.dicErrCode(2).ResultCodeExtended = 0
 
                 mac_ObjectData.Open()

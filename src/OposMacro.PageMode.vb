@@ -51,7 +51,7 @@ Partial Module OposMacro
             ' The codes are cleared before the call so a success does not report the codes of an
             ' earlier failure. Only PosControlException is caught. Any other exception leaves this
             ' routine with both codes at 0 and writes no log line.
-            fMainForm.dicErrCode(0).ResultCode = 0 '成功
+            fMainForm.dicErrCode(0).ResultCode = Microsoft.PointOfService.ErrorCode.Success '成功
             fMainForm.dicErrCode(0).ResultCodeExtended = 0
             pos_printer.PageModePrintDirection = pageModePrintDirection
         Catch ex As Microsoft.PointOfService.PosControlException
@@ -118,7 +118,7 @@ Partial Module OposMacro
         End If
 
         Try
-            fMainForm.dicErrCode(0).ResultCode = 0 '成功
+            fMainForm.dicErrCode(0).ResultCode = Microsoft.PointOfService.ErrorCode.Success '成功
             fMainForm.dicErrCode(0).ResultCodeExtended = 0
             pos_printer.PageModeStation = i_pageModeSta
         Catch ex As Microsoft.PointOfService.PosControlException
@@ -163,7 +163,7 @@ Partial Module OposMacro
         pos_printer = fMainForm.frmOposPrinter.dicPrinter.Item(strDev)
 
         Try
-            fMainForm.dicErrCode(0).ResultCode = 0 '成功
+            fMainForm.dicErrCode(0).ResultCode = Microsoft.PointOfService.ErrorCode.Success '成功
             fMainForm.dicErrCode(0).ResultCodeExtended = 0
             pos_printer.PageModeVerticalPosition = i_Pos
         Catch ex As Microsoft.PointOfService.PosControlException
@@ -204,7 +204,7 @@ Partial Module OposMacro
         pos_printer = fMainForm.frmOposPrinter.dicPrinter.Item(strDev)
 
         Try
-            fMainForm.dicErrCode(0).ResultCode = 0 '成功
+            fMainForm.dicErrCode(0).ResultCode = Microsoft.PointOfService.ErrorCode.Success '成功
             fMainForm.dicErrCode(0).ResultCodeExtended = 0
             pos_printer.ClearPrintArea()
         Catch ex As Microsoft.PointOfService.PosControlException
@@ -260,7 +260,7 @@ Partial Module OposMacro
         End If
 
         Try
-            fMainForm.dicErrCode(0).ResultCode = 0 '成功
+            fMainForm.dicErrCode(0).ResultCode = Microsoft.PointOfService.ErrorCode.Success '成功
             fMainForm.dicErrCode(0).ResultCodeExtended = 0
             pos_printer.PageModePrint(pageModePrintControl)
         Catch ex As Microsoft.PointOfService.PosControlException
@@ -350,7 +350,7 @@ Partial Module OposMacro
         End If
 
         Try
-            fMainForm.dicErrCode(0).ResultCode = 0 '成功
+            fMainForm.dicErrCode(0).ResultCode = Microsoft.PointOfService.ErrorCode.Success '成功
             fMainForm.dicErrCode(0).ResultCodeExtended = 0
             pos_printer.PrintMemoryBitmap(printStation, image, width, alignment)
         Catch ex As Microsoft.PointOfService.PosControlException
@@ -404,7 +404,7 @@ Partial Module OposMacro
 
             ' The statistics text is handed to the device unchanged.
             Try
-                fMainForm.dicErrCode(0).ResultCode = 0 '成功
+                fMainForm.dicErrCode(0).ResultCode = Microsoft.PointOfService.ErrorCode.Success '成功
                 fMainForm.dicErrCode(0).ResultCodeExtended = 0
                 pos_printer.ResetStatistic(mac_PrintData)
             Catch ex As Microsoft.PointOfService.PosControlException
@@ -429,7 +429,7 @@ Partial Module OposMacro
             pos_drawer = fMainForm.frmOposDrawer.dicDrawer.Item(strCasDev)
 
             Try
-                fMainForm.dicErrCode(1).ResultCode = 0 '成功
+                fMainForm.dicErrCode(1).ResultCode = Microsoft.PointOfService.ErrorCode.Success '成功
                 fMainForm.dicErrCode(1).ResultCodeExtended = 0
                 pos_drawer.ResetStatistic(mac_PrintData)
             Catch ex As Microsoft.PointOfService.PosControlException
@@ -453,7 +453,7 @@ Partial Module OposMacro
             pos_lineDisplay = fMainForm.frmOposLDisplay.diclDisplay.Item(strLinDev)
 
             Try
-                fMainForm.dicErrCode(2).ResultCode = 0 '成功
+                fMainForm.dicErrCode(2).ResultCode = Microsoft.PointOfService.ErrorCode.Success '成功
                 fMainForm.dicErrCode(2).ResultCodeExtended = 0
                 pos_lineDisplay.ResetStatistic(mac_PrintData)
             Catch ex As Microsoft.PointOfService.PosControlException

@@ -63,7 +63,7 @@ Partial Module OposMacro
 		Try
 			' The codes are reset before the call so that a successful call logs 0, not the
 			' previous command's code.
-			fMainForm.dicErrCode(0).ResultCode = 0
+			fMainForm.dicErrCode(0).ResultCode = ErrorCode.Success
 			fMainForm.dicErrCode(0).ResultCodeExtended = 0
 			pos_prn.PrintBitmap(stationtype, FileName, Width, Alignment)
 		Catch ex As PosControlException
@@ -114,7 +114,7 @@ Partial Module OposMacro
 		End If
 
         Try
-            fMainForm.dicErrCode(0).ResultCode = 0
+            fMainForm.dicErrCode(0).ResultCode = ErrorCode.Success
             fMainForm.dicErrCode(0).ResultCodeExtended = 0
             pos_prn.PrintImmediate(stationtype, Data)
         Catch ex As PosControlException
@@ -168,7 +168,7 @@ Partial Module OposMacro
 		End If
 
         Try
-            fMainForm.dicErrCode(0).ResultCode = 0
+            fMainForm.dicErrCode(0).ResultCode = ErrorCode.Success
             fMainForm.dicErrCode(0).ResultCodeExtended = 0
             pos_prn.PrintNormal(stationtype, Data)
         Catch ex As PosControlException
@@ -226,7 +226,7 @@ Partial Module OposMacro
 
 		''2011/11 修正
 		Try
-			fMainForm.dicErrCode(0).ResultCode = 0
+			fMainForm.dicErrCode(0).ResultCode = ErrorCode.Success
 			fMainForm.dicErrCode(0).ResultCodeExtended = 0
 			pos_prn.PrintTwoNormal(station, data1, data2)
 		Catch ex As PosControlException
@@ -278,7 +278,7 @@ Partial Module OposMacro
         End If
 
         Try
-            fMainForm.dicErrCode(0).ResultCode = 0
+            fMainForm.dicErrCode(0).ResultCode = ErrorCode.Success
             fMainForm.dicErrCode(0).ResultCodeExtended = 0
             pos_prn.RotatePrint(station, rotate)
         Catch ex As PosControlException
@@ -349,7 +349,7 @@ Partial Module OposMacro
             If mac_PrintData(4) <> "PTR_BM_LEFT" And mac_PrintData(4) <> "PTR_BM_CENTER" And mac_PrintData(4) <> "PTR_BM_RIGHT" Then Alignment = Val(Trim(mac_PrintData(4)))
 
             Try
-                fMainForm.dicErrCode(0).ResultCode = 0
+                fMainForm.dicErrCode(0).ResultCode = ErrorCode.Success
                 fMainForm.dicErrCode(0).ResultCodeExtended = 0
                 pos_prn.SetBitmap(bmpno, stationtype, FileName, Width, Alignment)
             Catch ex As PosControlException
@@ -401,7 +401,7 @@ Partial Module OposMacro
             Try
                 ' Display results use slot 2, so a display error does not overwrite the printer's
                 ' codes in slot 0.
-                fMainForm.dicErrCode(2).ResultCode = 0
+                fMainForm.dicErrCode(2).ResultCode = ErrorCode.Success
                 fMainForm.dicErrCode(2).ResultCodeExtended = 0
                 pos_ld.SetBitmap(bmpno, FileName, Width, Alignment, VAlign)
             Catch ex As PosControlException
@@ -460,7 +460,7 @@ Partial Module OposMacro
 		Data = Mac_GetPrintData(mac_PrintData(1), encode)
 
         Try
-            fMainForm.dicErrCode(0).ResultCode = 0
+            fMainForm.dicErrCode(0).ResultCode = ErrorCode.Success
             fMainForm.dicErrCode(0).ResultCodeExtended = 0
             pos_prn.SetLogo(location, Data)
         Catch ex As PosControlException

@@ -33,9 +33,9 @@ Partial Module OposMacro
         ' Names must match exactly, untrimmed. Other text goes to Val, which reads leading digits
         ' and ignores the rest: " 1x" gives 1 and "abc" or an empty value gives 0.
         If (mac_bData = "OPOS_PN_DISABLED") Then
-            intPowerNotify = 0
+            intPowerNotify = PowerNotification.Disabled
         ElseIf (mac_bData = "OPOS_PN_ENABLED") Then
-            intPowerNotify = 1
+            intPowerNotify = PowerNotification.Enabled
         Else
             ' Val returns a Double that Option Strict Off converts to Integer with banker's
             ' rounding: "2.5" gives 2 and "3.5" gives 4. A value past the Integer range raises an
@@ -204,9 +204,9 @@ Partial Module OposMacro
         ' Unnamed text falls back to Val, so a bare number is passed as is and non-numeric text
         ' becomes 0, the same as PTR_CN_DISABLED.
         If (mac_bData = "PTR_CN_DISABLED") Then
-            tmpVal = 0
+            tmpVal = PrinterCartridgeNotify.Disabled
         ElseIf (mac_bData = "PTR_CN_ENABLED") Then
-            tmpVal = 1
+            tmpVal = PrinterCartridgeNotify.Enabled
         Else
             tmpVal = Val(Trim(mac_bData))
         End If
@@ -254,14 +254,14 @@ Partial Module OposMacro
 
         Dim tmpStr As String = ""
 
-        ' The three names map to 997, 998 and 999. Numeric text is passed through. Any other text
-        ' leaves tmpVal at its default of 0, because there is no Else branch.
+        ' The three names map to PosPrinter's CharacterSet constants. Numeric text is passed through.
+        ' Any other text leaves tmpVal at its default of 0, because there is no Else branch.
         If (mac_bData = "PTR_CS_UNICODE") Then
-            tmpVal = 997
+            tmpVal = PosPrinter.CharacterSetUnicode
         ElseIf (mac_bData = "PTR_CS_ASCII") Then
-            tmpVal = 998
+            tmpVal = PosPrinter.CharacterSetAscii
         ElseIf (mac_bData = "PTR_CS_WINDOWS") Then
-            tmpVal = 999
+            tmpVal = PosPrinter.CharacterSetAnsi
         ElseIf (IsNumeric(mac_bData)) Then
             tmpVal = Val(mac_bData)
         End If
@@ -383,29 +383,28 @@ Partial Module OposMacro
 
         Dim tmpStr As String = 0
 
-        ' Each named colour maps to a single bit. The values skip 128, so CUSTOM6 is 64 and CYAN
-        ' is 256. A numeric value is passed unchanged, so "768" sends the CYAN and MAGENTA bits
-        ' together.
+        ' Each named colour maps to its PrinterColors bit. A numeric value is passed unchanged, so
+        ' "768" sends the CYAN and MAGENTA bits together.
         If (mac_bData = "PTR_COLOR_PRIMARY") Then
-            tmpVal = 1
+            tmpVal = PrinterColors.Primary
         ElseIf (mac_bData = "PTR_COLOR_CUSTOM1") Then
-            tmpVal = 2
+            tmpVal = PrinterColors.Custom1
         ElseIf (mac_bData = "PTR_COLOR_CUSTOM2") Then
-            tmpVal = 4
+            tmpVal = PrinterColors.Custom2
         ElseIf (mac_bData = "PTR_COLOR_CUSTOM3") Then
-            tmpVal = 8
+            tmpVal = PrinterColors.Custom3
         ElseIf (mac_bData = "PTR_COLOR_CUSTOM4") Then
-            tmpVal = 16
+            tmpVal = PrinterColors.Custom4
         ElseIf (mac_bData = "PTR_COLOR_CUSTOM5") Then
-            tmpVal = 32
+            tmpVal = PrinterColors.Custom5
         ElseIf (mac_bData = "PTR_COLOR_CUSTOM6") Then
-            tmpVal = 64
+            tmpVal = PrinterColors.Custom6
         ElseIf (mac_bData = "PTR_COLOR_CYAN") Then
-            tmpVal = 256
+            tmpVal = PrinterColors.Cyan
         ElseIf (mac_bData = "PTR_COLOR_MAGENTA") Then
-            tmpVal = 512
+            tmpVal = PrinterColors.Magenta
         ElseIf (mac_bData = "PTR_COLOR_YELLOW") Then
-            tmpVal = 1024
+            tmpVal = PrinterColors.Yellow
         Else
             tmpVal = Val(Trim(mac_bData))
         End If

@@ -92,7 +92,7 @@ Partial Module OposMacro
         Try
             ' Every macro step shares dicErrCode entry 0, so it is cleared first. Without this, a
             ' successful set would log the code left by the previous step.
-            fMainForm.dicErrCode.Item(0).ResultCode = 0
+            fMainForm.dicErrCode.Item(0).ResultCode = ErrorCode.Success
             fMainForm.dicErrCode.Item(0).ResultCodeExtended = 0
             posPrinter.RecCurrentCartridge = lmac_bData
 
@@ -142,7 +142,7 @@ Partial Module OposMacro
         posPrinter = fMainForm.frmOposPrinter.dicPrinter.Item(strPrinterName)
 
         Try
-            fMainForm.dicErrCode.Item(0).ResultCode = 0
+            fMainForm.dicErrCode.Item(0).ResultCode = ErrorCode.Success
             fMainForm.dicErrCode.Item(0).ResultCodeExtended = 0
             posPrinter.RecLetterQuality = lmac_bData
 
@@ -182,7 +182,7 @@ Partial Module OposMacro
         posPrinter = fMainForm.frmOposPrinter.dicPrinter.Item(strPrinterName)
 
         Try
-            fMainForm.dicErrCode.Item(0).ResultCode = 0
+            fMainForm.dicErrCode.Item(0).ResultCode = ErrorCode.Success
             fMainForm.dicErrCode.Item(0).ResultCodeExtended = 0
             posPrinter.RecLineChars = lmac_bData
 
@@ -221,7 +221,7 @@ Partial Module OposMacro
         posPrinter = fMainForm.frmOposPrinter.dicPrinter.Item(strPrinterName)
 
         Try
-            fMainForm.dicErrCode.Item(0).ResultCode = 0
+            fMainForm.dicErrCode.Item(0).ResultCode = ErrorCode.Success
             fMainForm.dicErrCode.Item(0).ResultCodeExtended = 0
             posPrinter.RecLineHeight = lmac_bData
 
@@ -258,7 +258,7 @@ Partial Module OposMacro
         posPrinter = fMainForm.frmOposPrinter.dicPrinter.Item(strPrinterName)
 
         Try
-            fMainForm.dicErrCode.Item(0).ResultCode = 0
+            fMainForm.dicErrCode.Item(0).ResultCode = ErrorCode.Success
             fMainForm.dicErrCode.Item(0).ResultCodeExtended = 0
             posPrinter.RecLineSpacing = lmac_bData
 
@@ -285,20 +285,20 @@ Partial Module OposMacro
         Dim posPrinter As PosPrinter
         Dim mac_sData As String = ""
 
-        ' The four names map to Rotation members. Other text is read as a number, so a value with
-        ' no name in this list can still be sent.
+        ' The four names map to PrintRotation members. Other text is read as a number, so a value
+        ' with no name in this list can still be sent.
         Select Case mac_bData
             Case "PTR_RP_NORMAL"
-                lmac_bData = Rotation.Normal
+                lmac_bData = PrintRotation.Normal
 
             Case "PTR_RP_RIGHT90"
-                lmac_bData = Rotation.Right90
+                lmac_bData = PrintRotation.Right90
 
             Case "PTR_RP_LEFT90"
-                lmac_bData = Rotation.Left90
+                lmac_bData = PrintRotation.Left90
 
             Case "PTR_RP_ROTATE180"
-                lmac_bData = Rotation.Rotate180
+                lmac_bData = PrintRotation.Rotate180
 
             Case Else
                 ' Val rules apply as in the colour parsing: non-numeric text gives 0, and an
@@ -315,11 +315,11 @@ Partial Module OposMacro
         posPrinter = fMainForm.frmOposPrinter.dicPrinter.Item(strPrinterName)
 
         Try
-            fMainForm.dicErrCode.Item(0).ResultCode = 0
+            fMainForm.dicErrCode.Item(0).ResultCode = ErrorCode.Success
             fMainForm.dicErrCode.Item(0).ResultCodeExtended = 0
-            ' CType does not check that the integer is a defined Rotation value, so the device
-            ' decides whether it is accepted.
-            posPrinter.RotateSpecial = CType(lmac_bData, Rotation)
+            ' CType does not check that the integer is a defined PrintRotation value, so the
+            ' device decides whether it is accepted.
+            posPrinter.RotateSpecial = CType(lmac_bData, PrintRotation)
 
         Catch posex As PosControlException
             fMainForm.dicErrCode.Item(0).ResultCode = posex.ErrorCode
@@ -392,7 +392,7 @@ Partial Module OposMacro
         posPrinter = fMainForm.frmOposPrinter.dicPrinter.Item(strPrinterName)
 
         Try
-            fMainForm.dicErrCode.Item(0).ResultCode = 0
+            fMainForm.dicErrCode.Item(0).ResultCode = ErrorCode.Success
             fMainForm.dicErrCode.Item(0).ResultCodeExtended = 0
             posPrinter.SlpCurrentCartridge = lmac_bData
 
@@ -434,7 +434,7 @@ Partial Module OposMacro
         posPrinter = fMainForm.frmOposPrinter.dicPrinter.Item(strPrinterName)
 
         Try
-            fMainForm.dicErrCode.Item(0).ResultCode = 0
+            fMainForm.dicErrCode.Item(0).ResultCode = ErrorCode.Success
             fMainForm.dicErrCode.Item(0).ResultCodeExtended = 0
             posPrinter.SlpLetterQuality = lmac_bData
 
@@ -472,7 +472,7 @@ Partial Module OposMacro
         posPrinter = fMainForm.frmOposPrinter.dicPrinter.Item(strPrinterName)
 
         Try
-            fMainForm.dicErrCode.Item(0).ResultCode = 0
+            fMainForm.dicErrCode.Item(0).ResultCode = ErrorCode.Success
             fMainForm.dicErrCode.Item(0).ResultCodeExtended = 0
             posPrinter.SlpLineChars = lmac_bData
 
@@ -509,7 +509,7 @@ Partial Module OposMacro
         posPrinter = fMainForm.frmOposPrinter.dicPrinter.Item(strPrinterName)
 
         Try
-            fMainForm.dicErrCode.Item(0).ResultCode = 0
+            fMainForm.dicErrCode.Item(0).ResultCode = ErrorCode.Success
             fMainForm.dicErrCode.Item(0).ResultCodeExtended = 0
             posPrinter.SlpLineHeight = lmac_bData
 
@@ -546,7 +546,7 @@ Partial Module OposMacro
         posPrinter = fMainForm.frmOposPrinter.dicPrinter.Item(strPrinterName)
 
         Try
-            fMainForm.dicErrCode.Item(0).ResultCode = 0
+            fMainForm.dicErrCode.Item(0).ResultCode = ErrorCode.Success
             fMainForm.dicErrCode.Item(0).ResultCodeExtended = 0
             posPrinter.SlpLineSpacing = lmac_bData
 
@@ -601,7 +601,7 @@ Partial Module OposMacro
         posPrinter = fMainForm.frmOposPrinter.dicPrinter.Item(strPrinterName)
 
         Try
-            fMainForm.dicErrCode.Item(0).ResultCode = 0
+            fMainForm.dicErrCode.Item(0).ResultCode = ErrorCode.Success
             fMainForm.dicErrCode.Item(0).ResultCodeExtended = 0
             ' A rejected position leaves its error code in dicErrCode entry 0, and that code is
             ' logged below.
@@ -699,7 +699,7 @@ Partial Module OposMacro
         param1 = New Rectangle(PageModePrintArea(0), PageModePrintArea(1), PageModePrintArea(2), PageModePrintArea(3))
 
         Try
-            fMainForm.dicErrCode.Item(0).ResultCode = 0
+            fMainForm.dicErrCode.Item(0).ResultCode = ErrorCode.Success
             fMainForm.dicErrCode.Item(0).ResultCodeExtended = 0
             ' The device may reject an area outside its page-mode limits. Its error code is caught
             ' below and logged instead of being thrown.

@@ -198,7 +198,7 @@ ErrorHandler:
             ' The codes are cleared first so that a successful call logs 0 rather than the
             ' previous command's result. Only PosControlException is caught; other exceptions
             ' reach the caller.
-            OposModule.fMainForm.dicErrCode(0).ResultCode = 0 : OposModule.fMainForm.dicErrCode(0).ResultCodeExtended = 0
+            OposModule.fMainForm.dicErrCode(0).ResultCode = ErrorCode.Success : OposModule.fMainForm.dicErrCode(0).ResultCodeExtended = 0
             ' The timeout text is converted implicitly because Option Strict is Off. Non-numeric
             ' text throws InvalidCastException, which is not caught here.
             objPrinter.BeginInsertion(Trim(mac_TimeOut))
@@ -232,7 +232,7 @@ ErrorHandler:
         Dim objPrinter As Microsoft.PointOfService.PosPrinter = OposModule.fMainForm.frmOposPrinter.dicPrinter(strPrinterName)
         '2011.02.14 3-1 Change the manual object-generated processing to the automatic object creation function.-END-
         Try
-            OposModule.fMainForm.dicErrCode(0).ResultCode = 0 : OposModule.fMainForm.dicErrCode(0).ResultCodeExtended = 0
+            OposModule.fMainForm.dicErrCode(0).ResultCode = ErrorCode.Success : OposModule.fMainForm.dicErrCode(0).ResultCodeExtended = 0
             objPrinter.BeginRemoval(Trim(mac_TimeOut))
         Catch ex As PosControlException
             OposModule.fMainForm.dicErrCode(0).ResultCode = ex.ErrorCode : OposModule.fMainForm.dicErrCode(0).ResultCodeExtended = ex.ErrorCodeExtended
@@ -278,7 +278,7 @@ ErrorHandler:
         End Select
 
         Try
-            OposModule.fMainForm.dicErrCode(0).ResultCode = 0 : OposModule.fMainForm.dicErrCode(0).ResultCodeExtended = 0
+            OposModule.fMainForm.dicErrCode(0).ResultCode = ErrorCode.Success : OposModule.fMainForm.dicErrCode(0).ResultCodeExtended = 0
             objPrinter.ChangePrintSide(side)
         Catch ex As PosControlException
             OposModule.fMainForm.dicErrCode(0).ResultCode = ex.ErrorCode : OposModule.fMainForm.dicErrCode(0).ResultCodeExtended = ex.ErrorCodeExtended
@@ -310,7 +310,7 @@ ErrorHandler:
         Dim objPrinter As Microsoft.PointOfService.PosPrinter = OposModule.fMainForm.frmOposPrinter.dicPrinter(strPrinterName)
         '2011.02.14 3-1 Change the manual object-generated processing to the automatic object creation function.-END-
         Try
-            OposModule.fMainForm.dicErrCode(0).ResultCode = 0 : OposModule.fMainForm.dicErrCode(0).ResultCodeExtended = 0
+            OposModule.fMainForm.dicErrCode(0).ResultCode = ErrorCode.Success : OposModule.fMainForm.dicErrCode(0).ResultCodeExtended = 0
             objPrinter.CutPaper(Trim(mac_Percentage))
         Catch ex As PosControlException
             OposModule.fMainForm.dicErrCode(0).ResultCode = ex.ErrorCode : OposModule.fMainForm.dicErrCode(0).ResultCodeExtended = ex.ErrorCodeExtended
@@ -341,7 +341,7 @@ ErrorHandler:
         Dim objPrinter As Microsoft.PointOfService.PosPrinter = OposModule.fMainForm.frmOposPrinter.dicPrinter(strPrinterName)
         '2011.02.14 3-1 Change the manual object-generated processing to the automatic object creation function.-END-
         Try
-            OposModule.fMainForm.dicErrCode(0).ResultCode = 0 : OposModule.fMainForm.dicErrCode(0).ResultCodeExtended = 0
+            OposModule.fMainForm.dicErrCode(0).ResultCode = ErrorCode.Success : OposModule.fMainForm.dicErrCode(0).ResultCodeExtended = 0
             objPrinter.EndInsertion()
         Catch ex As PosControlException
             OposModule.fMainForm.dicErrCode(0).ResultCode = ex.ErrorCode : OposModule.fMainForm.dicErrCode(0).ResultCodeExtended = ex.ErrorCodeExtended
@@ -372,7 +372,7 @@ ErrorHandler:
         Dim objPrinter As Microsoft.PointOfService.PosPrinter = OposModule.fMainForm.frmOposPrinter.dicPrinter(strPrinterName)
         '2011.02.14 3-1 Change the manual object-generated processing to the automatic object creation function.-END-
         Try
-            OposModule.fMainForm.dicErrCode(0).ResultCode = 0 : OposModule.fMainForm.dicErrCode(0).ResultCodeExtended = 0
+            OposModule.fMainForm.dicErrCode(0).ResultCode = ErrorCode.Success : OposModule.fMainForm.dicErrCode(0).ResultCodeExtended = 0
             objPrinter.EndRemoval()
         Catch ex As PosControlException
             OposModule.fMainForm.dicErrCode(0).ResultCode = ex.ErrorCode : OposModule.fMainForm.dicErrCode(0).ResultCodeExtended = ex.ErrorCodeExtended
@@ -412,16 +412,16 @@ ErrorHandler:
         '2011.02.14 3-1 Change the manual object-generated processing to the automatic object creation function.-END-
 
         Dim set_station As Integer
-        ' Names map to numeric station codes, and unlisted text is read with Val, so a script may
+        ' Names map to PrinterStation members, and unlisted text is read with Val, so a script may
         ' give the number directly. Matching is case-sensitive, e.g. "ptr_s_slip" falls through to
         ' Val and gives 0.
         Select Case mac_PrintData(0)
             Case "PTR_S_JOURNAL"
-                set_station = 1
+                set_station = PrinterStation.Journal
             Case "PTR_S_RECEIPT"
-                set_station = 2
+                set_station = PrinterStation.Receipt
             Case "PTR_S_SLIP"
-                set_station = 4
+                set_station = PrinterStation.Slip
             Case Else
                 set_station = Val(Trim(mac_PrintData(0)))
         End Select
@@ -432,61 +432,61 @@ ErrorHandler:
         ' symbology through.
         Select Case mac_PrintData(2)
             Case "PTR_BCS_UPCA"
-                set_symbology = 101
+                set_symbology = BarCodeSymbology.Upca
             Case "PTR_BCS_UPCE"
-                set_symbology = 102
+                set_symbology = BarCodeSymbology.Upce
             Case "PTR_BCS_JAN8"
-                set_symbology = 103
+                set_symbology = BarCodeSymbology.EanJan8
             Case "PTR_BCS_EAN8"
-                set_symbology = 103
+                set_symbology = BarCodeSymbology.EanJan8
             Case "PTR_BCS_JAN13"
-                set_symbology = 104
+                set_symbology = BarCodeSymbology.EanJan13
             Case "PTR_BCS_EAN13"
-                set_symbology = 104
+                set_symbology = BarCodeSymbology.EanJan13
             Case "PTR_BCS_TF"
-                set_symbology = 105
+                set_symbology = BarCodeSymbology.TF
             Case "PTR_BCS_ITF"
-                set_symbology = 106
+                set_symbology = BarCodeSymbology.Itf
             Case "PTR_BCS_Codabar"
-                set_symbology = 107
+                set_symbology = BarCodeSymbology.Codabar
             Case "PTR_BCS_Code39"
-                set_symbology = 108
+                set_symbology = BarCodeSymbology.Code39
             Case "PTR_BCS_Code93"
-                set_symbology = 109
+                set_symbology = BarCodeSymbology.Code93
             Case "PTR_BCS_Code128"
-                set_symbology = 110
+                set_symbology = BarCodeSymbology.Code128
             Case "PTR_BCS_Code128_Parsed"
-                set_symbology = 123
+                set_symbology = BarCodeSymbology.Code128Parsed
             Case "PTR_BCS_UPCA_S"
-                set_symbology = 111
+                set_symbology = BarCodeSymbology.Upcas
             Case "PTR_BCS_UPCE_S"
-                set_symbology = 112
+                set_symbology = BarCodeSymbology.Upces
             Case "PTR_BCS_UPCD1"
-                set_symbology = 113
+                set_symbology = BarCodeSymbology.Upcd1
             Case "PTR_BCS_UPCD2"
-                set_symbology = 114
+                set_symbology = BarCodeSymbology.Upcd2
             Case "PTR_BCS_UPCD3"
-                set_symbology = 115
+                set_symbology = BarCodeSymbology.Upcd3
             Case "PTR_BCS_UPCD4"
-                set_symbology = 116
+                set_symbology = BarCodeSymbology.Upcd4
             Case "PTR_BCS_UPCD5"
-                set_symbology = 117
+                set_symbology = BarCodeSymbology.Upcd5
             Case "PTR_BCS_EAN8_S"
-                set_symbology = 118
+                set_symbology = BarCodeSymbology.Ean8S
             Case "PTR_BCS_EAN13_S"
-                set_symbology = 119
+                set_symbology = BarCodeSymbology.Ean13S
             Case "PTR_BCS_EAN128"
-                set_symbology = 120
+                set_symbology = BarCodeSymbology.Ean128
             Case "PTR_BCS_OCRA"
-                set_symbology = 121
+                set_symbology = BarCodeSymbology.Ocra
             Case "PTR_BCS_OCRB"
-                set_symbology = 122
+                set_symbology = BarCodeSymbology.Ocrb
             Case "PTR_BCS_PDF417"
-                set_symbology = 201
+                set_symbology = BarCodeSymbology.Pdf417
             Case "PTR_BCS_MAXICODE"
-                set_symbology = 202
+                set_symbology = BarCodeSymbology.MaxiCode
             Case "PTR_BCS_OTHER"
-                set_symbology = 501
+                set_symbology = BarCodeSymbology.Other
             Case Else
                 set_symbology = Val(Trim(mac_PrintData(2)))
         End Select
@@ -524,7 +524,7 @@ ErrorHandler:
         End Select
 
         Try
-            OposModule.fMainForm.dicErrCode(0).ResultCode = 0 : OposModule.fMainForm.dicErrCode(0).ResultCodeExtended = 0
+            OposModule.fMainForm.dicErrCode(0).ResultCode = ErrorCode.Success : OposModule.fMainForm.dicErrCode(0).ResultCodeExtended = 0
             objPrinter.PrintBarCode(set_station, set_data, set_symbology, set_height, set_width, set_alignment, set_textposition)
         Catch ex As PosControlException
             OposModule.fMainForm.dicErrCode(0).ResultCode = ex.ErrorCode : OposModule.fMainForm.dicErrCode(0).ResultCodeExtended = ex.ErrorCodeExtended
