@@ -153,7 +153,6 @@ Partial Module OposMacro
     ''' </summary>
     Public Sub Mac_MarkFeed(ByRef mac_PrintData() As String)
         Dim errorvalue As Integer
-        Dim mac_DispData As String
         Dim mac_MessageData As String
         Dim mac_Index As Short
         Dim mac_ObjectData As PosPrinter
@@ -161,7 +160,6 @@ Partial Module OposMacro
         Dim mac_MarkData As PrinterMarkFeeds
         Dim ex As PosControlException
         mac_MessageData = String.Empty
-        mac_DispData = String.Empty
 
         mac_Index = fMainForm.frmOposPrinter.cmbDeviceName(0).SelectedIndex
         mac_deviceName = fMainForm.frmOposPrinter.dicPrinterlist(mac_Index)
@@ -301,7 +299,6 @@ Partial Module OposMacro
         Dim errorvalue As Integer
         Dim mac_CheckLevel As HealthCheckLevel
         Dim mac_DispData As String
-        Dim mac_deviceName As String
         '
         Dim mac_Index_POS As Short
         Dim mac_Index_DRW As Short
@@ -346,13 +343,11 @@ Partial Module OposMacro
             End If
             mac_ObjectData_POS = fMainForm.frmOposPrinter.dicPrinter(mac_deviceName_POS)
             '
-            mac_deviceName = mac_deviceName_POS
             ' The printer is handled through PosCommon here, so all three branches share the same
             ' CheckHealth call.
             mac_ObjectData = mac_ObjectData_POS
 
             'CheckHealth Method実行部分
-            mac_DispData = ""
             Try
                 fMainForm.dicErrCode(0).ResultCode = ErrorCode.Success
                 fMainForm.dicErrCode(0).ResultCodeExtended = 0
@@ -383,7 +378,6 @@ Partial Module OposMacro
             End If
             mac_ObjectData_DRW = fMainForm.frmOposDrawer.dicDrawer(mac_deviceName_DRW)
             '
-            mac_deviceName = mac_deviceName_DRW
             mac_ObjectData = mac_ObjectData_DRW
 
             'CheckHealth Method実行部分
@@ -417,7 +411,6 @@ Partial Module OposMacro
             End If
             mac_ObjectData_LDS = fMainForm.frmOposLDisplay.diclDisplay(mac_deviceName_LDS)
             '
-            mac_deviceName = mac_deviceName_LDS
             mac_ObjectData = mac_ObjectData_LDS
 
             'CheckHealth Method実行部分
@@ -490,7 +483,6 @@ Partial Module OposMacro
     ''' </summary>
     Public Sub Mac_Open(ByRef mac_ObjectType As String, ByRef mac_ObjectName As String)
         Dim errorvalue As Integer
-        Dim mac_deviceName As String
 
         '
         Dim mac_Index_POS As Short
@@ -525,7 +517,6 @@ Partial Module OposMacro
             End If
             mac_ObjectData_POS = fMainForm.frmOposPrinter.dicPrinter(mac_deviceName_POS)
             '
-            mac_deviceName = mac_deviceName_POS
             mac_ObjectData = mac_ObjectData_POS
 
             'Open Method実行部分
@@ -556,7 +547,6 @@ Partial Module OposMacro
             End If
             mac_ObjectData_DRW = fMainForm.frmOposDrawer.dicDrawer(mac_deviceName_DRW)
             '
-            mac_deviceName = mac_deviceName_DRW
             mac_ObjectData = mac_ObjectData_DRW
 
             'Open Method実行部分
@@ -587,7 +577,6 @@ Partial Module OposMacro
             End If
             mac_ObjectData_LDS = fMainForm.frmOposLDisplay.diclDisplay(mac_deviceName_LDS)
             '
-            mac_deviceName = mac_deviceName_LDS
             mac_ObjectData = mac_ObjectData_LDS
 
             'Open Method実行部分

@@ -4,7 +4,6 @@ Partial Module OposMacro
     ''' argument is either a PTR_PD_ name or a number.
     ''' </summary>
     Public Sub Mac_PageModePrintDirection(ByRef mac_bData As String)
-        Dim str_work As String
         Dim str_code As String
         Dim i_work As Integer
         Dim pageModePrintDirection As Microsoft.PointOfService.PageModePrintDirection
@@ -74,7 +73,6 @@ Partial Module OposMacro
     ''' and PTR_TWO_ constants. Anything else goes through Val.
     ''' </summary>
     Public Sub Mac_PageModeStation(ByRef mac_bData As String)
-        Dim str_work As String
         Dim str_code As String
         Dim i_work As Integer
         Dim i_pageModeSta As Integer
@@ -137,7 +135,6 @@ Partial Module OposMacro
     ''' Sets the page-mode vertical position. The argument is only ever read as a number.
     ''' </summary>
     Public Sub Mac_PageModeVerticalPosition(ByRef mac_bData As String)
-        Dim str_work As String
         Dim str_code As String
         Dim i_work As Integer
         Dim i_Pos As Integer
@@ -182,7 +179,6 @@ Partial Module OposMacro
     ''' extended code.
     ''' </summary>
     Public Sub Mac_ClearPrintArea()
-        Dim str_work As String
         Dim str_code As String
         Dim i_work As Integer
         Dim i_dev As Short
@@ -222,7 +218,6 @@ Partial Module OposMacro
     ''' Runs PageModePrint with a PTR_PM_ name or a numeric control value.
     ''' </summary>
     Public Sub Mac_PageModePrint(ByRef mac_ModeData As String)
-        Dim str_work As String
         Dim str_code As String
         Dim i_work As Integer
         Dim pageModePrintControl As Microsoft.PointOfService.PageModePrintControl
@@ -286,9 +281,7 @@ Partial Module OposMacro
         Dim width As Integer
         Dim alignment As Integer
         Dim str_code As String
-        Dim str_work As String
         Dim i_work As Integer
-        Dim i_pagemode As Integer
 
         str_code = ""
 
@@ -371,7 +364,6 @@ Partial Module OposMacro
     ''' before.
     ''' </summary>
     Public Sub Mac_ResetStatistic(ByRef mac_ObjectType As String, ByRef mac_PrintData As String)
-        Dim str_Work As String
         Dim str_Code As String
         Dim i_Work As Integer
 

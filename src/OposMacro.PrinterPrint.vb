@@ -10,7 +10,6 @@ Partial Module OposMacro
 
 		' Macro arguments: 0 station, 1 bitmap file, 2 width, 3 alignment. The result is stored in
 		' slot 0 of dicErrCode and then logged.
-		Dim rcode As Short
 		Dim FileName As String
 		Dim Alignment As Integer
 		Dim Width As Integer
@@ -18,7 +17,6 @@ Partial Module OposMacro
 		Dim strErrDisp As String
 		Dim stationtype As PrinterStation
 		strErrDisp = ""
-		rcode = 0
 
         Dim prnindex As Short
         Dim prnname As String
@@ -298,7 +296,6 @@ Partial Module OposMacro
 		' slot 2. Argument 0 is the bitmap number, 2 the file, 3 the width and 4 the horizontal
 		' alignment. Argument 1 is the station, read for the printer only. Argument 5 is the
 		' vertical alignment, read for the display only.
-		Dim rcode As Short
 		Dim FileName As String
 		Dim Width As Integer
 		Dim Alignment As Integer
@@ -308,7 +305,6 @@ Partial Module OposMacro
 		Dim stationtype As PrinterStation
 		Dim bmpno As Integer
 		strErrDisp = ""
-		rcode = 0
 
 
 		Dim prnindex As Short

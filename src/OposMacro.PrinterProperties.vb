@@ -381,7 +381,7 @@ Partial Module OposMacro
 
         Dim tmpVal As Integer
 
-        Dim tmpStr As String = 0
+        Dim tmpStr As String = "0"
 
         ' Each named colour maps to its PrinterColors bit. A numeric value is passed unchanged, so
         ' "768" sends the CYAN and MAGENTA bits together.

@@ -1,5 +1,4 @@
 Imports System.Drawing
-Imports CodeReusableModules
 Imports Microsoft.PointOfService
 Partial Module OposMacro
 
@@ -23,7 +22,6 @@ Partial Module OposMacro
     Public Sub Mac_RecCurrentCartridge(ByRef mac_bData As String)
         'Retrun Parameter Declaration
         Dim lResultCode As Integer
-        Dim lResultCodeExtended As Integer
 
         'Local Declaration
         Dim lmac_bData As PrinterColors
@@ -118,7 +116,6 @@ Partial Module OposMacro
     Public Sub Mac_RecLetterQuality(ByRef mac_bData As String)
         'Retrun Parameter Declaration
         Dim lResultCode As Integer
-        Dim lResultCodeExtended As Integer
         Dim lmac_bData As Boolean
         Dim printerIndex As Short
         Dim strPrinterName As String
@@ -163,7 +160,6 @@ Partial Module OposMacro
     Public Sub Mac_RecLineChars(ByRef mac_bData As String)
         'Retrun Parameter Declaration
         Dim lResultCode As Integer
-        Dim lResultCodeExtended As Integer
         Dim lmac_bData As Integer
         Dim printerIndex As Short
         Dim strPrinterName As String
@@ -202,7 +198,6 @@ Partial Module OposMacro
     Public Sub Mac_RecLineHeight(ByRef mac_bData As String)
         'Retrun Parameter Declaration
         Dim lResultCode As Integer
-        Dim lResultCodeExtended As Integer
         Dim lmac_bData As Integer
         Dim printerIndex As Short
         Dim strPrinterName As String
@@ -241,7 +236,6 @@ Partial Module OposMacro
     Public Sub Mac_RecLineSpacing(ByRef mac_bData As String)
         'Retrun Parameter Declaration
         Dim lResultCode As Integer
-        Dim lResultCodeExtended As Integer
         Dim lmac_bData As Integer
         Dim printerIndex As Short
         Dim strPrinterName As String
@@ -278,7 +272,6 @@ Partial Module OposMacro
     Public Sub Mac_RotateSpecial(ByRef mac_bData As String)
         'Retrun Parameter Declaration
         Dim lResultCode As Integer
-        Dim lResultCodeExtended As Integer
         Dim lmac_bData As Integer
         Dim printerIndex As Short
         Dim strPrinterName As String
@@ -338,7 +331,6 @@ Partial Module OposMacro
     Public Sub Mac_SlpCurrentCartridge(ByRef mac_bData As String)
         'Retrun Parameter Declaration
         Dim lResultCode As Integer
-        Dim lResultCodeExtended As Integer
         Dim lmac_bData As PrinterColors
         Dim printerIndex As Short
         Dim strPrinterName As String
@@ -412,7 +404,6 @@ Partial Module OposMacro
     Public Sub Mac_SlpLetterQuality(ByRef mac_bData As String)
         'Retrun Parameter Declaration
         Dim lResultCode As Integer
-        Dim lResultCodeExtended As Integer
         Dim lmac_bData As Boolean
         Dim printerIndex As Short
         Dim strPrinterName As String
@@ -455,7 +446,6 @@ Partial Module OposMacro
     Public Sub Mac_SlpLineChars(ByRef mac_bData As String)
         'Retrun Parameter Declaration
         Dim lResultCode As Integer
-        Dim lResultCodeExtended As Integer
         Dim lmac_bData As Integer
         Dim printerIndex As Short
         Dim strPrinterName As String
@@ -492,7 +482,6 @@ Partial Module OposMacro
     Public Sub Mac_SlpLineHeight(ByRef mac_bData As String)
         'Retrun Parameter Declaration
         Dim lResultCode As Integer
-        Dim lResultCodeExtended As Integer
         Dim lmac_bData As Integer
         Dim printerIndex As Short
         Dim strPrinterName As String
@@ -529,7 +518,6 @@ Partial Module OposMacro
     Public Sub Mac_SlpLineSpacing(ByRef mac_bData As String)
         'Retrun Parameter Declaration
         Dim lResultCode As Integer
-        Dim lResultCodeExtended As Integer
         Dim lmac_bData As Integer
         Dim printerIndex As Short
         Dim strPrinterName As String
@@ -587,7 +575,6 @@ Partial Module OposMacro
 
         'Retrun Parameter Declaration
         Dim lResultCode As Integer
-        Dim lResultCodeExtended As Integer
 
         ' Same Val and CInt rules as the line settings. Negative or out-of-area positions are
         ' passed to the device unchecked.
@@ -643,7 +630,6 @@ Partial Module OposMacro
 
         'Retrun Parameter Declaration
         Dim lResultCode As Integer
-        Dim lResultCodeExtended As Integer
 
         Dim PageModePrintArea(3) As Integer
 

@@ -71,7 +71,6 @@ Partial Module OposMacro
         ' Parses the macro script into MacroData and returns the index of the last stored command,
         ' or -1 when the file holds none.
         On Error GoTo ErrorHandler
-CallReadOnly:
         Dim intCmdCount As Short
         intCmdCount = 0
         FileOpen(1, mac_FileName, OpenMode.Input)
@@ -393,8 +392,6 @@ ErrorHandler:
         Dim set_height, set_width As Integer
 
         Dim strErrDisp As String = "" 'Error disp
-        Dim cnt As Short
-        cnt = 0
 
         Dim inum As Short 'Index number
         Dim strPrinterName As String
