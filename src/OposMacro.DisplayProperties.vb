@@ -25,14 +25,14 @@ Partial Module OposMacro
         Dim lineDispX As LineDisplay
         Dim ldstrname As String
 
-        Dim cntCheck As Integer
+        Dim intListForm As Integer
         Dim istat As Integer
         Dim macStat(0) As Statistic
 
         Dim n As Short
         exString = ""
 
-        cntCheck = 0
+        intListForm = 0
 
         statsnum = StatisticCategories.All ' ALL
 
@@ -80,7 +80,7 @@ Partial Module OposMacro
             Next
             ' Flags the list form so each branch below calls the array overload instead of the
             ' category overload.
-            cntCheck = 1
+            intListForm = 1
 
         End If
 
@@ -107,7 +107,7 @@ Partial Module OposMacro
                 ' the line display.
                 fMainForm.dicErrCode(0).ResultCodeExtended = 0
 
-                If cntCheck = 0 Then
+                If intListForm = 0 Then
                     ' In the category form the value comes from mac_PrintData(1), so the macro
                     ' must pass at least two elements.
                     Dim obj As Object = mac_PrintData(1)
@@ -143,7 +143,7 @@ Partial Module OposMacro
                 fMainForm.dicErrCode(1).ResultCode = ErrorCode.Success
                 fMainForm.dicErrCode(1).ResultCodeExtended = 0
 
-                If cntCheck = 0 Then
+                If intListForm = 0 Then
                     Dim obj As Object = mac_PrintData(1)
                     cashDrawerX.UpdateStatistics(statsnum, obj)
                 Else
@@ -176,7 +176,7 @@ Partial Module OposMacro
                 fMainForm.dicErrCode(2).ResultCode = ErrorCode.Success
                 fMainForm.dicErrCode(2).ResultCodeExtended = 0
 
-                If cntCheck = 0 Then
+                If intListForm = 0 Then
                     Dim obj As Object = mac_PrintData(1)
                     lineDispX.UpdateStatistics(statsnum, obj)
                 Else
@@ -213,15 +213,15 @@ Partial Module OposMacro
         Dim posPrinterX As PosPrinter
         Dim devtype As String
 
-        Dim DataClr As PropertyDataType
+        Dim PropertyData As PropertyDataType
 
 
         ' Starting from empty strings means the log line below still prints, with a blank name and
         ' value, when the lookup throws or the object type is unknown.
-        DataClr.PropertyCont = ""
-        DataClr.PropertyName = ""
-        DataClr.PropertyValue = ""
-        DataClr.PropertyValueCont = ""
+        PropertyData.PropertyCont = ""
+        PropertyData.PropertyName = ""
+        PropertyData.PropertyValue = ""
+        PropertyData.PropertyValueCont = ""
 
         devtype = ""
         ' Device choice
@@ -252,13 +252,13 @@ Partial Module OposMacro
         Try
 
             If Trim(mac_ObjectType) = "Printer" Then
-                GetPrinterPropertyData(name, DataClr)
+                GetPrinterPropertyData(name, PropertyData)
                 devtype = "Printer"
             ElseIf Trim(mac_ObjectType) = "Drawer" Then
-                GetDrawerPropertyData(name, DataClr)
+                GetDrawerPropertyData(name, PropertyData)
                 devtype = "Drawer"
             ElseIf Trim(mac_ObjectType) = "LDisplay" Then
-                GetLDisplayPropertyData(name, DataClr)
+                GetLDisplayPropertyData(name, PropertyData)
                 devtype = "LDisplay"
             End If
 
@@ -281,18 +281,18 @@ Partial Module OposMacro
         exString = exString & Date.Now.ToLongTimeString.ToString & " "
         exString = exString & "PropertyData "
         exString = exString & "Name: "
-        exString = exString & devtype & "_" & DataClr.PropertyName
+        exString = exString & devtype & "_" & PropertyData.PropertyName
         exString = exString & " Value: "
-        exString = exString & DataClr.PropertyValue
+        exString = exString & PropertyData.PropertyValue
         exString = exString & vbCrLf
 
         ' Same text as the screen line but without the time, written to log file 2.
         Outlog_2 = ""
         Outlog_2 = Outlog_2 & "PropertyData "
         Outlog_2 = Outlog_2 & "Name: "
-        Outlog_2 = Outlog_2 & devtype & "_" & DataClr.PropertyName
+        Outlog_2 = Outlog_2 & devtype & "_" & PropertyData.PropertyName
         Outlog_2 = Outlog_2 & " Value: "
-        Outlog_2 = Outlog_2 & DataClr.PropertyValue
+        Outlog_2 = Outlog_2 & PropertyData.PropertyValue
         Outlog_2 = Outlog_2 & vbCrLf
 
         comOutLogFile(2, Outlog_2)
@@ -484,7 +484,7 @@ Partial Module OposMacro
     End Sub
 
     Public Sub Mac_CursorType(ByRef mac_bData As String)
-        Dim [ctype] As DisplayCursors
+        Dim cursorType As DisplayCursors
         Dim n As Short
         Dim ldstrname As String
         Dim lineDispX As LineDisplay
@@ -492,22 +492,22 @@ Partial Module OposMacro
 
         ' Names are matched exactly, including case and spaces. Anything else is read as a number.
         If mac_bData = "DISP_CT_NONE" Then
-            [ctype] = DisplayCursors.None
+            cursorType = DisplayCursors.None
         ElseIf mac_bData = "DISP_CT_BLOCK" Then
-            [ctype] = DisplayCursors.Block
+            cursorType = DisplayCursors.Block
         ElseIf mac_bData = "DISP_CT_HALFBLOCK" Then
-            [ctype] = DisplayCursors.HalfBlock
+            cursorType = DisplayCursors.HalfBlock
         ElseIf mac_bData = "DISP_CT_UNDERLINE" Then
-            [ctype] = DisplayCursors.Underline
+            cursorType = DisplayCursors.Underline
         ElseIf mac_bData = "DISP_CT_REVERSE" Then
-            [ctype] = DisplayCursors.Reverse
+            cursorType = DisplayCursors.Reverse
         ElseIf mac_bData = "DISP_CT_OTHER" Then
-            [ctype] = DisplayCursors.Other
+            cursorType = DisplayCursors.Other
         Else
             ' Unrecognised text yields 0, which is cast to the DisplayCursors value 0. Numbers
             ' outside the named members are passed through unchanged, for the device to accept or
             ' reject.
-            [ctype] = CInt(Val(Trim(mac_bData)))
+            cursorType = CInt(Val(Trim(mac_bData)))
         End If
 
         n = fMainForm.frmOposLDisplay.cmbDeviceName(2).SelectedIndex
@@ -526,7 +526,7 @@ Partial Module OposMacro
             fMainForm.dicErrCode(2).ResultCode = ErrorCode.Success
             fMainForm.dicErrCode(2).ResultCodeExtended = 0
 
-            lineDispX.CursorType = [ctype]
+            lineDispX.CursorType = cursorType
 
         Catch ex As PosControlException
             fMainForm.dicErrCode(2).ResultCode = ex.ErrorCode

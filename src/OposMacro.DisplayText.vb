@@ -621,79 +621,79 @@ Partial Module OposMacro
         Dim mac_Data As String
         ' Short positions limit the expression to 32767 characters; a longer string makes the
         ' implicit conversion of an InStr result throw OverflowException.
-        Dim mac_Work1 As Short
-        Dim mac_Work2 As Short
-        Dim mac_StrWork As String
-        Dim mac_WorkStr As String
+        Dim mac_FoundPos As Short
+        Dim mac_Pos As Short
+        Dim mac_CodeText As String
+        Dim mac_Expr As String
         Dim mac_Chr As Byte()
 
         '-----Initialize Variables-----
-        mac_Work1 = 1
-        mac_Work2 = 1
-        mac_WorkStr = Trim$(mac_String)
+        mac_FoundPos = 1
+        mac_Pos = 1
+        mac_Expr = Trim$(mac_String)
         mac_Data = ""
 
         '----- Cutout print data strings -----
-        If Not (mac_WorkStr = "") Then
-            ' mac_Work1 starts at 1 and becomes 0 only when an InStr search fails, so a token with
+        If Not (mac_Expr = "") Then
+            ' mac_FoundPos starts at 1 and becomes 0 only when an InStr search fails, so a token with
             ' no following "+" ends the loop. The other exit is stepping past the last character
             ' below.
-            Do While (mac_Work1 <> 0)
+            Do While (mac_FoundPos <> 0)
                 ' Trim$ turns a single blank into "", so a blank is never taken as a quote and
                 ' falls through to the one-step skip.
-                If (Trim$(Mid$(mac_WorkStr, mac_Work2, 1)) = Chr(34)) Then
+                If (Trim$(Mid$(mac_Expr, mac_Pos, 1)) = Chr(34)) Then
 
                     '----- Cut Out a Character string(Search '"') -----
-                    mac_Work2 = mac_Work2 + 1
+                    mac_Pos = mac_Pos + 1
                     ' The closing quote is searched from the first character after the opening
                     ' one, so an empty pair "" adds nothing.
-                    mac_Work1 = InStr(mac_Work2, mac_WorkStr, Chr(34), CompareMethod.Text)
-                    ' With no closing quote, mac_Work1 is 0 here and the loop ends after this
+                    mac_FoundPos = InStr(mac_Pos, mac_Expr, Chr(34), CompareMethod.Text)
+                    ' With no closing quote, mac_FoundPos is 0 here and the loop ends after this
                     ' pass.
-                    If Not (mac_Work1 = 0) Then
+                    If Not (mac_FoundPos = 0) Then
 
                         '----- Add a Character string up to ' " ' to Print data -----
-                        mac_Data = mac_Data + Mid$(mac_WorkStr, mac_Work2, mac_Work1 - mac_Work2)
+                        mac_Data = mac_Data + Mid$(mac_Expr, mac_Pos, mac_FoundPos - mac_Pos)
                         '----- Cut Out a Character string(Search '+') -----
-                        mac_Work2 = mac_Work1 + 1
+                        mac_Pos = mac_FoundPos + 1
                         ' Text between a token and the next "+" is ignored. If there is no "+",
-                        ' mac_Work1 becomes 0 and parsing stops.
-                        mac_Work1 = InStr(mac_Work2, mac_WorkStr, "+", CompareMethod.Text)
-                        mac_Work2 = mac_Work1 + 1
+                        ' mac_FoundPos becomes 0 and parsing stops.
+                        mac_FoundPos = InStr(mac_Pos, mac_Expr, "+", CompareMethod.Text)
+                        mac_Pos = mac_FoundPos + 1
                     Else
 
                         '----- When a Character string that has ' " ' end is found -----
-                        If (Len(mac_WorkStr) >= mac_Work2) Then
+                        If (Len(mac_Expr) >= mac_Pos) Then
 
                             '----- Add the last Character string to Print data -----
-                            mac_Data = mac_Data + Mid$(mac_WorkStr, mac_Work2, Len(mac_WorkStr) - mac_Work2 + 1)
-                            mac_Work2 = mac_Work1 + 1
+                            mac_Data = mac_Data + Mid$(mac_Expr, mac_Pos, Len(mac_Expr) - mac_Pos + 1)
+                            mac_Pos = mac_FoundPos + 1
                         End If
                     End If
                 Else
                     ' The four-character window is trimmed, so " Chr" does not match; a leading
                     ' blank is consumed by the one-step skip first, and Chr( is matched on the
                     ' next pass.
-                    If (Trim$(Mid$(mac_WorkStr, mac_Work2, 4)) = "Chr(") Then
+                    If (Trim$(Mid$(mac_Expr, mac_Pos, 4)) = "Chr(") Then
 
                         '----- Selected Character code -----
-                        mac_Work2 = mac_Work2 + 4
-                        ' Without a ")" mac_Work1 is 0, so the tail is handled once and the loop
+                        mac_Pos = mac_Pos + 4
+                        ' Without a ")" mac_FoundPos is 0, so the tail is handled once and the loop
                         ' ends.
-                        mac_Work1 = InStr(mac_Work2, mac_WorkStr, ")", CompareMethod.Text)
-                        If Not (mac_Work1 = 0) Then
+                        mac_FoundPos = InStr(mac_Pos, mac_Expr, ")", CompareMethod.Text)
+                        If Not (mac_FoundPos = 0) Then
 
                             '----- Cut out a character code -----
-                            mac_StrWork = Trim$(Mid$(mac_WorkStr, mac_Work2, mac_Work1 - mac_Work2))
+                            mac_CodeText = Trim$(Mid$(mac_Expr, mac_Pos, mac_FoundPos - mac_Pos))
 
                             '----- Numeric judgement -----
-                            If (IsNumeric(mac_StrWork)) Then
+                            If (IsNumeric(mac_CodeText)) Then
 
                                 '----- Add a character corresponding this code to Print data -----
-                                If (Val(mac_StrWork) = 27) Or (Val(mac_StrWork) = 10) Or (Val(mac_StrWork) = 13) _
+                                If (Val(mac_CodeText) = 27) Or (Val(mac_CodeText) = 10) Or (Val(mac_CodeText) = 13) _
                                      Then
                                     '------------------------------------------------------------
-                                    mac_Data = mac_Data + Chr(Val(mac_StrWork))
+                                    mac_Data = mac_Data + Chr(Val(mac_CodeText))
                                     '------------------------------------------------------------
                                 Else
                                     ' Codes other than ESC (27), LF (10) and CR (13) are decoded
@@ -701,7 +701,7 @@ Partial Module OposMacro
                                     ' the array's two elements is decoded. A code outside 0-255
                                     ' makes CByte throw, and nothing here catches it.
                                     mac_Chr = New Byte((2) - 1) {}
-                                    mac_Chr(0) = CByte(Val(mac_StrWork))
+                                    mac_Chr(0) = CByte(Val(mac_CodeText))
                                     Dim mac_Encoding As Text.Encoding
                                     Try
                                         ' GetEncoding throws for a code page the platform does not
@@ -716,78 +716,78 @@ Partial Module OposMacro
                             End If
 
                             '----- Cut Out a character string next to Selected Character code ----- 
-                            mac_Work2 = mac_Work1 + 1
+                            mac_Pos = mac_FoundPos + 1
                             ' Resumes after the ")" and jumps past the next "+". If there is none,
-                            ' mac_Work1 becomes 0 and parsing stops.
-                            mac_Work1 = InStr(mac_Work2, mac_WorkStr, "+", CompareMethod.Text)
-                            mac_Work2 = mac_Work1 + 1
+                            ' mac_FoundPos becomes 0 and parsing stops.
+                            mac_FoundPos = InStr(mac_Pos, mac_Expr, "+", CompareMethod.Text)
+                            mac_Pos = mac_FoundPos + 1
                         Else
 
                             '----- 2Byte last -----
-                            If (Len(mac_WorkStr) >= mac_Work2) Then
+                            If (Len(mac_Expr) >= mac_Pos) Then
 
                                 '----- Cutout To end of character string  -----
-                                mac_StrWork = Trim$(Mid$(mac_WorkStr, mac_Work2, Len(mac_WorkStr) - mac_Work2 + 1))
+                                mac_CodeText = Trim$(Mid$(mac_Expr, mac_Pos, Len(mac_Expr) - mac_Pos + 1))
 
                                 '----- Numeric Judgement -----
-                                If (IsNumeric(mac_StrWork)) Then
+                                If (IsNumeric(mac_CodeText)) Then
 
                                     '----- Add a Character data to the character corresponding to code -----
-                                    mac_Data = mac_Data + Chr(Val(mac_StrWork))
+                                    mac_Data = mac_Data + Chr(Val(mac_CodeText))
                                 End If
 
-                                mac_Work2 = mac_Work1 + 1
+                                mac_Pos = mac_FoundPos + 1
                             End If
                         End If
                     Else
                         ' Chr$( is tested after Chr(, because the four-character test never
                         ' matches "Chr$". Unlike Chr(, this form always goes through Chr and never
                         ' through the display's code page.
-                        If (Trim$(Mid$(mac_WorkStr, mac_Work2, 5)) = "Chr$(") Then
+                        If (Trim$(Mid$(mac_Expr, mac_Pos, 5)) = "Chr$(") Then
 
                             '----- Selected Character code -----
-                            mac_Work2 = mac_Work2 + 5
-                            ' As with Chr(, a missing ")" leaves mac_Work1 at 0 and ends the loop
+                            mac_Pos = mac_Pos + 5
+                            ' As with Chr(, a missing ")" leaves mac_FoundPos at 0 and ends the loop
                             ' after this pass.
-                            mac_Work1 = InStr(mac_Work2, mac_WorkStr, ")", CompareMethod.Text)
-                            If Not (mac_Work1 = 0) Then
+                            mac_FoundPos = InStr(mac_Pos, mac_Expr, ")", CompareMethod.Text)
+                            If Not (mac_FoundPos = 0) Then
 
                                 '----- Cut out a character code -----
-                                mac_StrWork = Trim$(Mid$(mac_WorkStr, mac_Work2, mac_Work1 - mac_Work2))
+                                mac_CodeText = Trim$(Mid$(mac_Expr, mac_Pos, mac_FoundPos - mac_Pos))
 
                                 '----- Numeric Judgement -----
-                                If (IsNumeric(mac_StrWork)) Then
+                                If (IsNumeric(mac_CodeText)) Then
 
                                     '----- Add a Character data to the character corresponding to code -----
-                                    mac_Data = mac_Data + Chr(CInt(mac_StrWork))
+                                    mac_Data = mac_Data + Chr(CInt(mac_CodeText))
                                 End If
 
                                 '----- Cut Out a Character string next to Selected Character code -----
-                                mac_Work2 = mac_Work1 + 1
-                                mac_Work1 = InStr(mac_Work2, mac_WorkStr, "+", CompareMethod.Text)
-                                mac_Work2 = mac_Work1 + 1
+                                mac_Pos = mac_FoundPos + 1
+                                mac_FoundPos = InStr(mac_Pos, mac_Expr, "+", CompareMethod.Text)
+                                mac_Pos = mac_FoundPos + 1
                             Else
 
                                 '----- Judgment last 1Byte -----
-                                If (Len(mac_WorkStr) >= mac_Work2) Then
+                                If (Len(mac_Expr) >= mac_Pos) Then
 
                                     '----- Cutout To end of character string  -----
-                                    mac_StrWork = Trim$(Mid$(mac_WorkStr, mac_Work2, Len(mac_WorkStr) - mac_Work2 + 1))
-                                    If (IsNumeric(mac_StrWork)) Then
+                                    mac_CodeText = Trim$(Mid$(mac_Expr, mac_Pos, Len(mac_Expr) - mac_Pos + 1))
+                                    If (IsNumeric(mac_CodeText)) Then
 
                                         '----- Add a Character data to the character corresponding to code -----
-                                        mac_Data = mac_Data + Chr(CInt(mac_StrWork))
+                                        mac_Data = mac_Data + Chr(CInt(mac_CodeText))
                                     End If
-                                    mac_Work2 = mac_Work1 + 1
+                                    mac_Pos = mac_FoundPos + 1
                                 End If
                             End If
                         Else
 
                             '----- Process when not special -----
-                            mac_Work2 = mac_Work2 + 1
+                            mac_Pos = mac_Pos + 1
                             ' This is the only exit when the string ends without a token that
                             ' stops the loop.
-                            If (mac_Work2 > Len(mac_WorkStr)) Then
+                            If (mac_Pos > Len(mac_Expr)) Then
                                 Exit Do
                             End If
                         End If
@@ -796,10 +796,10 @@ Partial Module OposMacro
             Loop
         End If
 
-        mac_StrWork = mac_Data
+        mac_CodeText = mac_Data
 
         '-----  Macro End -----
-        Return mac_StrWork
+        Return mac_CodeText
 
     End Function
 

@@ -12,7 +12,7 @@ Partial Module OposMacro
 		' Fills PropertyData for the property given by name or by its number as text, for example
 		' "1" or "CapPowerReporting". Fields are set only in the matching branch, so unmatched
 		' names and unlisted values keep what the caller passed in.
-		Dim oFpt As Microsoft.PointOfService.CashDrawer
+		Dim objDrawer As Microsoft.PointOfService.CashDrawer
 		Dim strDeviceName As String
 		Dim idx As Short
 		
@@ -32,8 +32,7 @@ Partial Module OposMacro
 			fMainForm.errCodeDic()
 		End If
 		
-		' The name "oFpt" is used for the cash drawer object.
-		oFpt = fMainForm.frmOposDrawer.dicDrawer.Item(strDeviceName)
+		objDrawer = fMainForm.frmOposDrawer.dicDrawer.Item(strDeviceName)
 		
 		Select Case name
 				
@@ -46,7 +45,7 @@ Partial Module OposMacro
 				PropertyData.PropertyCont = "電源通知能力の識別"
 				' With Option Strict Off, each property is converted to Integer before matching; a
 				' value not listed below leaves PropertyValue unchanged.
-				iRet = oFpt.CapPowerReporting
+				iRet = objDrawer.CapPowerReporting
 				Select Case iRet
 					Case OPOS_PR_NONE
 						PropertyData.PropertyValue = "OPOS_PR_NONE"
@@ -63,7 +62,7 @@ Partial Module OposMacro
 			Case "CheckHealthText", "2"
 				PropertyData.PropertyName = "CheckHealthText"
 				PropertyData.PropertyCont = "セルフチェック"
-				PropertyData.PropertyValue = oFpt.CheckHealthText '2010/07/05
+				PropertyData.PropertyValue = objDrawer.CheckHealthText '2010/07/05
 				
 				'ﾃﾞﾊﾞｲｽの排他アクセス権の状態
 			Case "Claimed", "3"
@@ -73,7 +72,7 @@ Partial Module OposMacro
 				
 				' A Boolean stored in an Integer becomes True = -1 and False = 0; Case True and
 				' Case False convert the same way, so the match still holds.
-				iRet = oFpt.Claimed
+				iRet = objDrawer.Claimed
 				
 				Select Case iRet
 					Case True
@@ -90,7 +89,7 @@ Partial Module OposMacro
 				PropertyData.PropertyName = "DeviceEnabled"
 				PropertyData.PropertyCont = "ﾃﾞﾊﾞｲｽの動作状態"
 				
-				iRet = oFpt.DeviceEnabled
+				iRet = objDrawer.DeviceEnabled
 				
 				Select Case iRet
 					Case True
@@ -107,7 +106,7 @@ Partial Module OposMacro
 				PropertyData.PropertyName = "FreezeEvents"
 				PropertyData.PropertyCont = "コントロールの凍結/凍結解除"
 				
-				iRet = oFpt.FreezeEvents
+				iRet = objDrawer.FreezeEvents
 				
 				'アプリケーションが指定されている値が設定出来るのは、以下の凍結にかかわるイベントの通知及び保留の設定・解除時のみ
 				'・全てのStatusUpdateEvent
@@ -128,7 +127,7 @@ Partial Module OposMacro
 				PropertyData.PropertyName = "PowerNotify"
 				PropertyData.PropertyCont = "アプリケーションから設定された電源通知機能"
 				
-				iRet = oFpt.PowerNotify
+				iRet = objDrawer.PowerNotify
 				
 				Select Case iRet
 					Case OPOS_PN_DISABLED
@@ -144,7 +143,7 @@ Partial Module OposMacro
 				PropertyData.PropertyName = "PowerState"
 				PropertyData.PropertyCont = "電源状態通知"
 				
-				iRet = oFpt.PowerState
+				iRet = objDrawer.PowerState
 				
 				Select Case iRet
 					Case OPOS_PS_UNKNOWN
@@ -226,7 +225,7 @@ Partial Module OposMacro
 				PropertyData.PropertyName = "State"
 				PropertyData.PropertyCont = "コントロールの状態"
 				
-				iRet = oFpt.State
+				iRet = objDrawer.State
 				
 				Select Case iRet
 					Case OPOS_S_CLOSED
@@ -255,30 +254,30 @@ Partial Module OposMacro
 			Case "ServiceObjectDescription", "13"
 				PropertyData.PropertyName = "ServiceObjectDescription"
 				PropertyData.PropertyCont = "サービスオブジェクト製造会社情報"
-				PropertyData.PropertyValue = oFpt.ServiceObjectDescription '2010/07/05
+				PropertyData.PropertyValue = objDrawer.ServiceObjectDescription '2010/07/05
 				
 			Case "ServiceObjectVersion", "14"
 				PropertyData.PropertyName = "ServiceObjectVersion"
 				PropertyData.PropertyCont = "サービスオブジェクトバージョン情報"
 				
 				' The version is an integer, so it is converted to text for display.
-				PropertyData.PropertyValue = oFpt.ServiceObjectVersion.ToString()
+				PropertyData.PropertyValue = objDrawer.ServiceObjectVersion.ToString()
 				
 			Case "DeviceDescription", "15"
 				PropertyData.PropertyName = "DeviceDescription "
 				PropertyData.PropertyCont = "デバイスを識別する文字列"
-				PropertyData.PropertyValue = oFpt.DeviceDescription
+				PropertyData.PropertyValue = objDrawer.DeviceDescription
 				
 			Case "DeviceName", "16"
 				PropertyData.PropertyName = "DeviceName"
 				PropertyData.PropertyCont = "デバイスを識別する文字列(短縮)"
-				PropertyData.PropertyValue = oFpt.DeviceName
+				PropertyData.PropertyValue = objDrawer.DeviceName
 				
 			Case "CapStatus", "17"
 				PropertyData.PropertyName = "CapStatus"
 				PropertyData.PropertyCont = "ドロワー開閉状態通知"
 				
-				iRet = oFpt.CapStatus
+				iRet = objDrawer.CapStatus
 				
 				Select Case iRet
 					Case True
@@ -296,7 +295,7 @@ Partial Module OposMacro
 				' Below the threshold the property is not read, and PropertyValue keeps its
 				' incoming value.
 				If (DraVersion >= 1005000) Then
-					iRet = oFpt.CapStatusMultiDrawerDetect
+					iRet = objDrawer.CapStatusMultiDrawerDetect
 					
 					Select Case iRet
 						Case True
@@ -313,7 +312,7 @@ Partial Module OposMacro
 				PropertyData.PropertyName = "DrawerOpened"
 				PropertyData.PropertyCont = "ドロワー開閉状態"
 				
-				iRet = oFpt.DrawerOpened
+				iRet = objDrawer.DrawerOpened
 				
 				Select Case iRet
 					Case True
@@ -334,7 +333,7 @@ Partial Module OposMacro
 				PropertyData.PropertyName = "CapStatisticsReporting"
 				PropertyData.PropertyCont = "統計レポート取得"
 				
-				iRet = oFpt.CapStatisticsReporting
+				iRet = objDrawer.CapStatisticsReporting
 				
 				Select Case iRet
 					Case True
@@ -349,7 +348,7 @@ Partial Module OposMacro
 				PropertyData.PropertyName = "CapUpdateStatistics"
 				PropertyData.PropertyCont = "統計のアップデート"
 				
-				iRet = oFpt.CapUpdateStatistics
+				iRet = objDrawer.CapUpdateStatistics
 				
 				Select Case iRet
 					Case True

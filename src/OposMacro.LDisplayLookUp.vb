@@ -15,7 +15,7 @@ Partial Module OposMacro
         ' SelectedIndex is -1 when nothing is selected, so the combo box needs a selection before
         ' this runs.
         Dim DeviceNo As Short = fMainForm.frmOposLDisplay.cmbDeviceName(2).SelectedIndex
-        Dim LineDisplay As Microsoft.PointOfService.LineDisplay = Nothing
+        Dim objDisplay As Microsoft.PointOfService.LineDisplay = Nothing
         ' The selected index is used directly as a position in diclDisplaylist, so the combo box
         ' items and that list must stay in the same order.
         Dim DeviceName As String = fMainForm.frmOposLDisplay.diclDisplaylist(DeviceNo)
@@ -31,7 +31,7 @@ Partial Module OposMacro
 
         ' Every case below queries this one object, so all values reflect the device at the moment
         ' of this call.
-        LineDisplay = fMainForm.frmOposLDisplay.diclDisplay(DeviceName)
+        objDisplay = fMainForm.frmOposLDisplay.diclDisplay(DeviceName)
 
         ' name is compared with both the property name and its number, so "CapPowerReporting" and
         ' "1" give the same result. name is never assigned here, even though it is passed ByRef.
@@ -44,7 +44,7 @@ Partial Module OposMacro
                 ' プロパティの説明
                 PropertyData.PropertyCont = "電源通知能力の識別"
                 ' プロパティの値
-                Select Case (LineDisplay.CapPowerReporting)
+                Select Case (objDisplay.CapPowerReporting)
                     ' Each enum value is shown under its OPOS constant name, with a short Japanese
                     ' explanation for the operator. A value with no case here leaves PropertyValue
                     ' and PropertyValueCont as the caller passed them.
@@ -65,14 +65,14 @@ Partial Module OposMacro
                 ' プロパティの説明
                 PropertyData.PropertyCont = "セルフチェック"
                 ' プロパティの値
-                PropertyData.PropertyValue = LineDisplay.CheckHealthText
+                PropertyData.PropertyValue = objDisplay.CheckHealthText
             Case "Claimed", "3"
                 ' プロパティ名
                 PropertyData.PropertyName = "Claimed"
                 ' プロパティの説明
                 PropertyData.PropertyCont = "ﾃﾞﾊﾞｲｽの排他アクセス権の状態"
                 ' プロパティの値
-                Select Case (LineDisplay.Claimed)
+                Select Case (objDisplay.Claimed)
                     ' Claimed is Boolean, so the two arms cover every value and PropertyValue is
                     ' always set.
                     Case True
@@ -89,7 +89,7 @@ Partial Module OposMacro
                 ' プロパティの説明
                 PropertyData.PropertyCont = "ﾃﾞﾊﾞｲｽの動作状態"
                 ' プロパティの値
-                Select Case (LineDisplay.DeviceEnabled)
+                Select Case (objDisplay.DeviceEnabled)
                     Case True
                         ' プロパティの値の説明
                         PropertyData.PropertyValue = "True"
@@ -105,7 +105,7 @@ Partial Module OposMacro
                 ' プロパティの説明
                 PropertyData.PropertyCont = "コントロールの凍結/凍結解除"
                 ' プロパティの値
-                Select Case (LineDisplay.FreezeEvents)
+                Select Case (objDisplay.FreezeEvents)
                     Case True
                         ' プロパティの値の説明
                         PropertyData.PropertyValue = "True"
@@ -120,7 +120,7 @@ Partial Module OposMacro
                 ' プロパティの説明
                 PropertyData.PropertyCont = "アプリケーションから設定された電源通知機能"
                 ' プロパティの値
-                Select Case (LineDisplay.PowerNotify)
+                Select Case (objDisplay.PowerNotify)
                     Case PowerNotification.Disabled
                         ' プロパティの値の説明
                         PropertyData.PropertyValue = "OPOS_PN_DISABLED"
@@ -136,7 +136,7 @@ Partial Module OposMacro
                 ' プロパティの説明
                 PropertyData.PropertyCont = "電源状態通知"
                 ' プロパティの値
-                Select Case (LineDisplay.PowerState)
+                Select Case (objDisplay.PowerState)
                     ' PowerState has five listed values. Any other value leaves both value fields
                     ' as passed in.
                     Case PowerState.Unknown
@@ -243,7 +243,7 @@ Partial Module OposMacro
                 ' プロパティの説明
                 PropertyData.PropertyCont = "コントロールの状態"
                 ' プロパティの値
-                Select Case (LineDisplay.State)
+                Select Case (objDisplay.State)
                     Case ControlState.Closed
                         ' プロパティの値の説明
                         PropertyData.PropertyValue = "OPOS_S_CLOSED"
@@ -269,28 +269,28 @@ Partial Module OposMacro
                 ' プロパティの説明
                 PropertyData.PropertyCont = "サービスオブジェクト製造会社情報"
                 ' プロパティの値
-                PropertyData.PropertyValue = LineDisplay.ServiceObjectDescription
+                PropertyData.PropertyValue = objDisplay.ServiceObjectDescription
             Case "ServiceObjectVersion", "14"
                 ' プロパティ名
                 PropertyData.PropertyName = "ServiceObjectVersion"
                 ' プロパティの説明
                 PropertyData.PropertyCont = "サービスオブジェクトバージョン情報"
                 ' プロパティの値
-                PropertyData.PropertyValue = LineDisplay.ServiceObjectVersion.ToString
+                PropertyData.PropertyValue = objDisplay.ServiceObjectVersion.ToString
             Case "DeviceDescription", "15"
                 ' プロパティ名
                 PropertyData.PropertyName = "DeviceDescription"
                 ' プロパティの説明
                 PropertyData.PropertyCont = "デバイスを識別する文字列"
                 ' プロパティの値
-                PropertyData.PropertyValue = LineDisplay.DeviceDescription
+                PropertyData.PropertyValue = objDisplay.DeviceDescription
             Case "DeviceName", "16"
                 ' プロパティ名
                 PropertyData.PropertyName = "DeviceName"
                 ' プロパティの説明
                 PropertyData.PropertyCont = "デバイスを識別する文字列(短縮)"
                 ' プロパティの値
-                PropertyData.PropertyValue = LineDisplay.DeviceName
+                PropertyData.PropertyValue = objDisplay.DeviceName
             Case "OpenResult", "17"
             Case "CapBlink", 18
                 ' プロパティ名
@@ -298,7 +298,7 @@ Partial Module OposMacro
                 ' プロパティの説明
                 PropertyData.PropertyCont = "文字ブリンクの種別"
                 ' プロパティの値
-                Select Case CInt(LineDisplay.CapBlink)
+                Select Case CInt(objDisplay.CapBlink)
                     Case 0
                         ' プロパティの値
                         PropertyData.PropertyValue = "DISP_CB_NOBLINK"
@@ -318,7 +318,7 @@ Partial Module OposMacro
                 ' プロパティの説明
                 PropertyData.PropertyCont = "ビットマップ表示の可否"
                 ' プロパティの値
-                Select Case LineDisplay.CapBitmap
+                Select Case objDisplay.CapBitmap
                     Case True
                         ' プロパティの値
                         PropertyData.PropertyValue = "True"
@@ -334,7 +334,7 @@ Partial Module OposMacro
                 ' プロパティの説明
                 PropertyData.PropertyCont = "ブリンク周期の読み取りと制御のサポート"
                 ' プロパティの値
-                Select Case LineDisplay.CapBlinkRate
+                Select Case objDisplay.CapBlinkRate
                     Case True
                         ' プロパティの値
                         PropertyData.PropertyValue = "True"
@@ -350,7 +350,7 @@ Partial Module OposMacro
                 ' プロパティの説明
                 PropertyData.PropertyCont = "輝度の制御の可否"
                 ' プロパティの値
-                Select Case LineDisplay.CapBrightness
+                Select Case objDisplay.CapBrightness
                     Case True
                         ' プロパティの値
                         PropertyData.PropertyValue = "True"
@@ -366,7 +366,7 @@ Partial Module OposMacro
                 ' プロパティの説明
                 PropertyData.PropertyCont = "デフォルトで表示可能な文字の種別"
                 ' プロパティの値
-                Select Case CInt(LineDisplay.CapCharacterSet)
+                Select Case CInt(objDisplay.CapCharacterSet)
                     Case 0
                         ' プロパティの値
                         PropertyData.PropertyValue = "DISP_CCS_NUMERIC"
@@ -393,7 +393,7 @@ Partial Module OposMacro
                 ' プロパティの説明
                 PropertyData.PropertyCont = "CursorTypeプロパティで選択可能なカーソルの種類"
                 ' プロパティの値
-                Select Case CInt(LineDisplay.CapCursorType)
+                Select Case CInt(objDisplay.CapCursorType)
                     ' Only single values are listed. A value that combines several, such as 2 + 8
                     ' = 10, matches no case and leaves PropertyValue as passed in. No explanation
                     ' text is written for any of these values.
@@ -425,7 +425,7 @@ Partial Module OposMacro
                 ' プロパティの説明
                 PropertyData.PropertyCont = "Glyph定義能力"
                 ' プロパティの値
-                Select Case LineDisplay.CapCustomGlyph
+                Select Case objDisplay.CapCustomGlyph
                     Case True
                         ' プロパティの値
                         PropertyData.PropertyValue = "True"
@@ -441,7 +441,7 @@ Partial Module OposMacro
                 ' プロパティの説明
                 PropertyData.PropertyCont = "ディスクリプタのサポート"
                 ' プロパティの値
-                Select Case LineDisplay.CapDescriptors
+                Select Case objDisplay.CapDescriptors
                     Case True
                         ' プロパティの値
                         PropertyData.PropertyValue = "True"
@@ -457,7 +457,7 @@ Partial Module OposMacro
                 ' プロパティの説明
                 PropertyData.PropertyCont = "水平方向のマーキースクロールのサポート"
                 ' プロパティの値
-                Select Case LineDisplay.CapHMarquee
+                Select Case objDisplay.CapHMarquee
                     Case True
                         ' プロパティの値
                         PropertyData.PropertyValue = "True"
@@ -473,7 +473,7 @@ Partial Module OposMacro
                 ' プロパティの説明
                 PropertyData.PropertyCont = "文字の表示時間延長のサポート"
                 ' プロパティの値
-                Select Case LineDisplay.CapICharWait
+                Select Case objDisplay.CapICharWait
                     Case True
                         ' プロパティの値
                         PropertyData.PropertyValue = "True"
@@ -489,7 +489,7 @@ Partial Module OposMacro
                 ' プロパティの説明
                 PropertyData.PropertyCont = "CharacterSetListに定義された文字セットにマップできるか"
                 ' プロパティの値
-                Select Case LineDisplay.CapMapCharacterSet
+                Select Case objDisplay.CapMapCharacterSet
                     Case True
                         ' プロパティの値
                         PropertyData.PropertyValue = "True"
@@ -505,7 +505,7 @@ Partial Module OposMacro
                 ' プロパティの説明
                 PropertyData.PropertyCont = "表示された文字の読み取り能力の種別"
                 ' プロパティの値
-                Select Case CInt(LineDisplay.CapReadBack)
+                Select Case CInt(objDisplay.CapReadBack)
                     Case 0
                         ' プロパティの値
                         PropertyData.PropertyValue = "DISP_CRB_NONE"
@@ -521,7 +521,7 @@ Partial Module OposMacro
                 ' プロパティの説明
                 PropertyData.PropertyCont = "反転表示の種別"
                 ' プロパティの値
-                Select Case CInt(LineDisplay.CapReverse)
+                Select Case CInt(objDisplay.CapReverse)
                     Case 0
                         ' プロパティの値
                         PropertyData.PropertyValue = "DISP_CR_NONE"
@@ -541,7 +541,7 @@ Partial Module OposMacro
                 ' プロパティの説明
                 PropertyData.PropertyCont = "スクリーンモードのサポート"
                 ' プロパティの値
-                Select Case LineDisplay.CapScreenMode
+                Select Case objDisplay.CapScreenMode
                     Case True
                         ' プロパティの値
                         PropertyData.PropertyValue = "True"
@@ -557,7 +557,7 @@ Partial Module OposMacro
                 ' プロパティの説明
                 PropertyData.PropertyCont = "垂直方向のマーキースクロールのサポート"
                 ' プロパティの値
-                Select Case LineDisplay.CapVMarquee
+                Select Case objDisplay.CapVMarquee
                     Case True
                         ' プロパティの値
                         PropertyData.PropertyValue = "True"
@@ -576,7 +576,7 @@ Partial Module OposMacro
                 ' プロパティの説明
                 PropertyData.PropertyCont = "ブリンク周期をミリ秒で示します"
                 ' プロパティの値
-                PropertyData.PropertyValue = CStr(LineDisplay.BlinkRate)
+                PropertyData.PropertyValue = CStr(objDisplay.BlinkRate)
             ' DeviceWindows, DeviceRows and DeviceColumns describe the whole device. Rows and
             ' Columns further below describe only the current window, so the two sets can differ.
             Case "DeviceWindows", 34
@@ -585,28 +585,28 @@ Partial Module OposMacro
                 ' プロパティの説明
                 PropertyData.PropertyCont = "サポートするWindowの最大数"
                 ' プロパティの値
-                PropertyData.PropertyValue = CStr(LineDisplay.DeviceWindows)
+                PropertyData.PropertyValue = CStr(objDisplay.DeviceWindows)
             Case "DeviceRows", 35
                 ' プロパティ名
                 PropertyData.PropertyName = "DeviceRows"
                 ' プロパティの説明
                 PropertyData.PropertyCont = "デバイスの行数"
                 ' プロパティの値
-                PropertyData.PropertyValue = CStr(LineDisplay.DeviceRows)
+                PropertyData.PropertyValue = CStr(objDisplay.DeviceRows)
             Case "DeviceColumns", 36
                 ' プロパティ名
                 PropertyData.PropertyName = "DeviceColumns"
                 ' プロパティの説明
                 PropertyData.PropertyCont = "デバイスの桁数"
                 ' プロパティの値
-                PropertyData.PropertyValue = CStr(LineDisplay.DeviceColumns)
+                PropertyData.PropertyValue = CStr(objDisplay.DeviceColumns)
             Case "DeviceDescriptors", 37
                 ' プロパティ名
                 PropertyData.PropertyName = "DeviceDescriptors"
                 ' プロパティの説明
                 PropertyData.PropertyCont = "デバイスのディスクリプターの個数"
                 ' プロパティの値
-                PropertyData.PropertyValue = CStr(LineDisplay.DeviceDescriptors)
+                PropertyData.PropertyValue = CStr(objDisplay.DeviceDescriptors)
             ' DeviceBrightness is shown as a plain number. The description treats it as a
             ' percentage, so 50 means half brightness.
             Case "DeviceBrightness", 38
@@ -615,42 +615,42 @@ Partial Module OposMacro
                 ' プロパティの説明
                 PropertyData.PropertyCont = "デバイスの輝度（パーセント表記）"
                 ' プロパティの値
-                PropertyData.PropertyValue = CStr(LineDisplay.DeviceBrightness)
+                PropertyData.PropertyValue = CStr(objDisplay.DeviceBrightness)
             Case "CharacterSet", 39
                 ' プロパティ名
                 PropertyData.PropertyName = "CharacterSet"
                 ' プロパティの説明
                 PropertyData.PropertyCont = "表示している文字のキャラクタセット"
                 ' プロパティの値
-                Select Case LineDisplay.CharacterSet
+                Select Case objDisplay.CharacterSet
                     ' Ranges are inclusive, so 101 and 199 both match. Numbers outside every range
                     ' below match no case and leave PropertyValue as passed in. Examples are 0 to
                     ' 100, 200 to 399, 991 to 996, and any negative number.
                     Case 101 To 199
                         ' プロパティの値
-                        PropertyData.PropertyValue = Str(LineDisplay.CharacterSet)
+                        PropertyData.PropertyValue = Str(objDisplay.CharacterSet)
                         PropertyData.PropertyValueCont = "Code Page、または、ASCII、WindowsANSI"
 
                     Case 400 To 990
                         ' プロパティの値
-                        PropertyData.PropertyValue = Str(LineDisplay.CharacterSet)
+                        PropertyData.PropertyValue = Str(objDisplay.CharacterSet)
                         PropertyData.PropertyValueCont = "Code Page、または、標準の値"
                     Case 997
                         ' プロパティの値
-                        PropertyData.PropertyValue = Str(LineDisplay.CharacterSet)
+                        PropertyData.PropertyValue = Str(objDisplay.CharacterSet)
                         PropertyData.PropertyValueCont = "Unicode(997)"
                     Case 998
                         ' プロパティの値
-                        PropertyData.PropertyValue = Str(LineDisplay.CharacterSet)
+                        PropertyData.PropertyValue = Str(objDisplay.CharacterSet)
                         PropertyData.PropertyValueCont = "ASCII(0x20～0x7Fの間のASCII)"
                     Case 999
                         ' プロパティの値
-                        PropertyData.PropertyValue = Str(LineDisplay.CharacterSet)
+                        PropertyData.PropertyValue = Str(objDisplay.CharacterSet)
                         PropertyData.PropertyValueCont = "WindowsANSI"
                     ' Everything from 1000 up lands here. So 1252 is reported as a Windows code
                     ' page, while 932 falls in the 400 to 990 range above.
                     Case Is >= 1000
-                        PropertyData.PropertyValue = Str(LineDisplay.CharacterSet)
+                        PropertyData.PropertyValue = Str(objDisplay.CharacterSet)
                         PropertyData.PropertyValueCont = "Windows Code Page"
 
                 End Select
@@ -660,14 +660,14 @@ Partial Module OposMacro
                 ' プロパティの説明
                 PropertyData.PropertyCont = "カンマ区切りの文字設定番号"
                 ' プロパティの値
-                PropertyData.PropertyValue = OposProperty.ConvListProperty(LineDisplay.CharacterSetList)
+                PropertyData.PropertyValue = OposProperty.ConvListProperty(objDisplay.CharacterSetList)
             Case "MapCharacterSet", 41
                 ' プロパティ名
                 PropertyData.PropertyName = "MapCharacterSet"
                 ' プロパティの説明
                 PropertyData.PropertyCont = "文字セットにマッピング"
                 ' プロパティの値
-                Select Case LineDisplay.MapCharacterSet
+                Select Case objDisplay.MapCharacterSet
                     Case True
                         ' プロパティの値
                         PropertyData.PropertyValue = "True"
@@ -687,42 +687,42 @@ Partial Module OposMacro
                 ' プロパティの説明
                 PropertyData.PropertyCont = "カレントウィンドの番号設定"
                 ' プロパティの値
-                PropertyData.PropertyValue = CStr(LineDisplay.CurrentWindow)
+                PropertyData.PropertyValue = CStr(objDisplay.CurrentWindow)
             Case "Rows", 43
                 ' プロパティ名
                 PropertyData.PropertyName = "Rows"
                 ' プロパティの説明
                 PropertyData.PropertyCont = "カレントウィンドの行数"
                 ' プロパティの値
-                PropertyData.PropertyValue = CStr(LineDisplay.Rows)
+                PropertyData.PropertyValue = CStr(objDisplay.Rows)
             Case "Columns", 44
                 ' プロパティ名
                 PropertyData.PropertyName = "Columns"
                 ' プロパティの説明
                 PropertyData.PropertyCont = "カレントウィンドの桁数"
                 ' プロパティの値
-                PropertyData.PropertyValue = CStr(LineDisplay.Columns)
+                PropertyData.PropertyValue = CStr(objDisplay.Columns)
             Case "CursorRow", 45
                 ' プロパティ名
                 PropertyData.PropertyName = "CursorRow"
                 ' プロパティの説明
                 PropertyData.PropertyCont = "カレントウィンドの次の表示文字が出力される行数の設定"
                 ' プロパティの値
-                PropertyData.PropertyValue = CStr(LineDisplay.CursorRow)
+                PropertyData.PropertyValue = CStr(objDisplay.CursorRow)
             Case "CursorColumn", 46
                 ' プロパティ名
                 PropertyData.PropertyName = "CursorColumn"
                 ' プロパティの説明
                 PropertyData.PropertyCont = "カレントウィンドの次の表示文字が出力される桁数の設定"
                 ' プロパティの値
-                PropertyData.PropertyValue = CStr(LineDisplay.CursorColumn)
+                PropertyData.PropertyValue = CStr(objDisplay.CursorColumn)
             Case "CursorType", 47
                 ' プロパティ名
                 PropertyData.PropertyName = "CursorType"
                 ' プロパティの説明
                 PropertyData.PropertyCont = "カレントウィンドのカーソルタイプ"
                 ' プロパティの値
-                Select Case CInt(LineDisplay.CursorType)
+                Select Case CInt(objDisplay.CursorType)
                     ' This block lists 0 and the powers of two from 2 to 32, with no case for 1,
                     ' unlike CapCursorType above. A value of 1, or a combined value such as 6,
                     ' leaves PropertyValue and PropertyValueCont as passed in.
@@ -757,7 +757,7 @@ Partial Module OposMacro
                 ' プロパティの説明
                 PropertyData.PropertyCont = "カーソル位置の更新"
                 ' プロパティの値
-                Select Case LineDisplay.CursorUpdate
+                Select Case objDisplay.CursorUpdate
                     Case True
                         ' プロパティの値
                         PropertyData.PropertyValue = "True"
@@ -773,7 +773,7 @@ Partial Module OposMacro
                 ' プロパティの説明
                 PropertyData.PropertyCont = "カレントウィンドのマーキースクロールタイプ"
                 ' プロパティの値
-                Select Case CInt(LineDisplay.MarqueeType)
+                Select Case CInt(objDisplay.MarqueeType)
                     Case 0
                         ' プロパティの値
                         PropertyData.PropertyValue = "DISP_MT_NONE"
@@ -807,7 +807,7 @@ Partial Module OposMacro
                 ' プロパティの説明
                 PropertyData.PropertyCont = "カレントウィンドのマーキースクロールの型設定"
                 ' プロパティの値
-                Select Case CInt(LineDisplay.MarqueeFormat)
+                Select Case CInt(objDisplay.MarqueeFormat)
                     Case 0
                         ' プロパティの値
                         PropertyData.PropertyValue = "DISP_MF_WALK"
@@ -823,28 +823,28 @@ Partial Module OposMacro
                 ' プロパティの説明
                 PropertyData.PropertyCont = "マーキーストロークする際の表示遅延時間の設定(ミリ単位)"
                 ' プロパティの値
-                PropertyData.PropertyValue = CStr(LineDisplay.MarqueeUnitWait)
+                PropertyData.PropertyValue = CStr(objDisplay.MarqueeUnitWait)
             Case "MarqueeRepeatWait", 52
                 ' プロパティ名
                 PropertyData.PropertyName = "MarqueeRepeatWait"
                 ' プロパティの説明
                 PropertyData.PropertyCont = "マーキーストロークを繰り返す際の待ち時間の設定(ミリ単位)"
                 ' プロパティの値
-                PropertyData.PropertyValue = CStr(LineDisplay.MarqueeRepeatWait)
+                PropertyData.PropertyValue = CStr(objDisplay.MarqueeRepeatWait)
             Case "InterCharacterWait", 53
                 ' プロパティ名
                 PropertyData.PropertyName = "InterCharacterWait"
                 ' プロパティの説明
                 PropertyData.PropertyCont = "各文字を表示する際の遅延時間の設定(ミリ単位)"
                 ' プロパティの値
-                PropertyData.PropertyValue = CStr(LineDisplay.InterCharacterWait)
+                PropertyData.PropertyValue = CStr(objDisplay.InterCharacterWait)
             Case "ScreenMode", 54
                 ' プロパティ名
                 PropertyData.PropertyName = "ScreenMode"
                 ' プロパティの説明
                 PropertyData.PropertyCont = "デバイスのスクリーンモード"
                 ' プロパティの値
-                Select Case LineDisplay.ScreenMode
+                Select Case objDisplay.ScreenMode
                     ' Only modes 0, 1 and 2 have a case. A higher mode number leaves PropertyValue
                     ' as passed in.
                     Case 0
@@ -866,42 +866,42 @@ Partial Module OposMacro
                 ' プロパティの説明
                 PropertyData.PropertyCont = "Glyph定義リスト"
                 ' プロパティの値
-                PropertyData.PropertyValue = OposProperty.ConvListProperty(LineDisplay.CustomGlyphList)
+                PropertyData.PropertyValue = OposProperty.ConvListProperty(objDisplay.CustomGlyphList)
             Case "GlyphHeight", 56
                 ' プロパティ名
                 PropertyData.PropertyName = "GlyphHeight"
                 ' プロパティの説明
                 PropertyData.PropertyCont = "１文字のピクセル数を元にしたGlyphの高さ"
                 ' プロパティの値
-                PropertyData.PropertyValue = CStr(LineDisplay.GlyphHeight)
+                PropertyData.PropertyValue = CStr(objDisplay.GlyphHeight)
             Case "GlyphWidth", 57
                 ' プロパティ名
                 PropertyData.PropertyName = "GlyphWidth"
                 ' プロパティの説明
                 PropertyData.PropertyCont = "１文字のピクセル数を元にしたGlyphの幅"
                 ' プロパティの値
-                PropertyData.PropertyValue = CStr(LineDisplay.GlyphWidth)
+                PropertyData.PropertyValue = CStr(objDisplay.GlyphWidth)
             Case "MaximumX", 58
                 ' プロパティ名
                 PropertyData.PropertyName = "MaximumX"
                 ' プロパティの説明
                 PropertyData.PropertyCont = "水平方向のピクセル数"
                 ' プロパティの値
-                PropertyData.PropertyValue = CStr(LineDisplay.MaximumX)
+                PropertyData.PropertyValue = CStr(objDisplay.MaximumX)
             Case "MaximumY", 59
                 ' プロパティ名
                 PropertyData.PropertyName = "MaximumY"
                 ' プロパティの説明
                 PropertyData.PropertyCont = "垂直方向のピクセル数"
                 ' プロパティの値
-                PropertyData.PropertyValue = CStr(LineDisplay.MaximumY)
+                PropertyData.PropertyValue = CStr(objDisplay.MaximumY)
             Case "ScreenModeList", 60
                 ' プロパティ名
                 PropertyData.PropertyName = "ScreenModeList"
                 ' プロパティの説明
                 PropertyData.PropertyCont = "スクリーンモード一覧"
                 ' プロパティの値
-                PropertyData.PropertyValue = OposProperty.ConvListProperty(LineDisplay.ScreenModeList)
+                PropertyData.PropertyValue = OposProperty.ConvListProperty(objDisplay.ScreenModeList)
 
             Case "CapStatisticsReporting", 61
                 ' プロパティ名
@@ -909,7 +909,7 @@ Partial Module OposMacro
                 ' プロパティの説明
                 PropertyData.PropertyCont = "統計レポート取得"
                 ' プロパティの値
-                Select Case LineDisplay.CapStatisticsReporting
+                Select Case objDisplay.CapStatisticsReporting
                     Case True
                         ' プロパティの値
                         PropertyData.PropertyValue = "True"
@@ -925,7 +925,7 @@ Partial Module OposMacro
                 ' プロパティの説明
                 PropertyData.PropertyCont = "統計のアップデート"
                 ' プロパティの値
-                Select Case LineDisplay.CapUpdateStatistics
+                Select Case objDisplay.CapUpdateStatistics
                     Case True
                         ' プロパティの値
                         PropertyData.PropertyValue = "True"
