@@ -110,9 +110,7 @@ Partial Module OposMacro
                 If intListForm = 0 Then
                     ' In the category form the value comes from mac_PrintData(1), so the macro
                     ' must pass at least two elements.
-                    Dim obj As Object = mac_PrintData(1)
-
-                    posPrinterX.UpdateStatistics(statsnum, obj)
+                    posPrinterX.UpdateStatistics(statsnum, mac_PrintData(1))
                 Else
                     posPrinterX.UpdateStatistics(macStat)
                 End If
@@ -144,8 +142,7 @@ Partial Module OposMacro
                 fMainForm.dicErrCode(1).ResultCodeExtended = 0
 
                 If intListForm = 0 Then
-                    Dim obj As Object = mac_PrintData(1)
-                    cashDrawerX.UpdateStatistics(statsnum, obj)
+                    cashDrawerX.UpdateStatistics(statsnum, mac_PrintData(1))
                 Else
                     cashDrawerX.UpdateStatistics(macStat)
                 End If
@@ -177,8 +174,7 @@ Partial Module OposMacro
                 fMainForm.dicErrCode(2).ResultCodeExtended = 0
 
                 If intListForm = 0 Then
-                    Dim obj As Object = mac_PrintData(1)
-                    lineDispX.UpdateStatistics(statsnum, obj)
+                    lineDispX.UpdateStatistics(statsnum, mac_PrintData(1))
                 Else
                     lineDispX.UpdateStatistics(macStat)
                 End If
@@ -278,7 +274,7 @@ Partial Module OposMacro
         ' The on-screen line carries a time prefix. For example, devtype "Drawer" and property X
         ' give "Name: Drawer_X". An unknown object type leaves devtype empty, giving "_X".
         exString = ""
-        exString = exString & Date.Now.ToLongTimeString.ToString & " "
+        exString = exString & Date.Now.ToLongTimeString & " "
         exString = exString & "PropertyData "
         exString = exString & "Name: "
         exString = exString & devtype & "_" & PropertyData.PropertyName
@@ -354,7 +350,7 @@ Partial Module OposMacro
             fMainForm.dicErrCode(2).ResultCode = ErrorCode.Success
             fMainForm.dicErrCode(2).ResultCodeExtended = 0
 
-            lineDispX.BlinkRate = CInt(bdata)
+            lineDispX.BlinkRate = bdata
 
         Catch ex As PosControlException
             fMainForm.dicErrCode(2).ResultCode = ex.ErrorCode
@@ -395,7 +391,7 @@ Partial Module OposMacro
             fMainForm.dicErrCode(2).ResultCode = ErrorCode.Success
             fMainForm.dicErrCode(2).ResultCodeExtended = 0
 
-            lineDispX.CurrentWindow = CInt(bdata)
+            lineDispX.CurrentWindow = bdata
 
         Catch ex As PosControlException
             fMainForm.dicErrCode(2).ResultCode = ex.ErrorCode
@@ -433,7 +429,7 @@ Partial Module OposMacro
             fMainForm.dicErrCode(2).ResultCode = ErrorCode.Success
             fMainForm.dicErrCode(2).ResultCodeExtended = 0
 
-            lineDispX.CursorColumn = CInt(bdata)
+            lineDispX.CursorColumn = bdata
 
         Catch ex As PosControlException
             fMainForm.dicErrCode(2).ResultCode = ex.ErrorCode
@@ -471,7 +467,7 @@ Partial Module OposMacro
             fMainForm.dicErrCode(2).ResultCode = ErrorCode.Success
             fMainForm.dicErrCode(2).ResultCodeExtended = 0
 
-            lineDispX.CursorRow = CInt(bdata)
+            lineDispX.CursorRow = bdata
 
         Catch ex As PosControlException
             fMainForm.dicErrCode(2).ResultCode = ex.ErrorCode
@@ -608,7 +604,7 @@ Partial Module OposMacro
             fMainForm.dicErrCode(2).ResultCode = ErrorCode.Success
             fMainForm.dicErrCode(2).ResultCodeExtended = 0
 
-            lineDispX.DeviceBrightness = CInt(bdata)
+            lineDispX.DeviceBrightness = bdata
 
         Catch ex As PosControlException
             fMainForm.dicErrCode(2).ResultCode = ex.ErrorCode
@@ -646,7 +642,7 @@ Partial Module OposMacro
             fMainForm.dicErrCode(2).ResultCode = ErrorCode.Success
             fMainForm.dicErrCode(2).ResultCodeExtended = 0
 
-            lineDispX.InterCharacterWait = CInt(bdata)
+            lineDispX.InterCharacterWait = bdata
 
         Catch ex As PosControlException
             fMainForm.dicErrCode(2).ResultCode = ex.ErrorCode

@@ -583,11 +583,8 @@ Partial Module OposMacro
         '****************************************************************************
 
 
-        '----- Set Message -----
-        Dim mac_Message As String = mac_PrintData(0)
-
         '----- Display the message -----
-        MsgBox(mac_Message, MsgBoxStyle.Information, My.Application.Info.Title)
+        MsgBox(mac_PrintData(0), MsgBoxStyle.Information, My.Application.Info.Title)
 
     End Sub
 
@@ -700,7 +697,7 @@ Partial Module OposMacro
                                     ' as a byte through the display's code page. Only the first of
                                     ' the array's two elements is decoded. A code outside 0-255
                                     ' makes CByte throw, and nothing here catches it.
-                                    mac_Chr = New Byte((2) - 1) {}
+                                    mac_Chr = New Byte(1) {}
                                     mac_Chr(0) = CByte(Val(mac_CodeText))
                                     Dim mac_Encoding As Text.Encoding
                                     Try
@@ -796,10 +793,8 @@ Partial Module OposMacro
             Loop
         End If
 
-        mac_CodeText = mac_Data
-
         '-----  Macro End -----
-        Return mac_CodeText
+        Return mac_Data
 
     End Function
 

@@ -106,10 +106,9 @@ Partial Module OposMacro
 
     Public Sub Mac_OutLog(ByRef OutData As String)
 
-        ' Clearing first makes the file write carry only this message, e.g. "Open" becomes "Open"
-        ' & vbCrLf.
-        comOposLog.Outlog_2 = ""
-        comOposLog.Outlog_2 = comOposLog.Outlog_2 & OutData & vbCrLf
+        ' Outlog_2 is replaced, so the file write carries only this message, e.g. "Open" becomes
+        ' "Open" & vbCrLf.
+        comOposLog.Outlog_2 = OutData & vbCrLf
 
         Call comOposLog.comOutLogFile(2, comOposLog.Outlog_2)
         LogBuff = LogBuff & comOposLog.Outlog_2

@@ -247,11 +247,9 @@ Partial Module OposMacro
             Case "CapCharacterSet", "18"
                 PropertyData.PropertyName = "CapCharacterSet"
                 PropertyData.PropertyCont = "印刷可能な文字設定"
-                ' This rc is local to its Case block, so the separate rc declared under
-                ' CharacterSet does not clash with it. Only the exact values 1, 998, 10 and 11 are
-                ' mapped. Any other value leaves the value fields unchanged.
-                Dim rc As Integer = objOpos.CapCharacterSet
-                Select Case rc
+                ' Only the exact values 1, 998, 10 and 11 are mapped. Any other value leaves the
+                ' value fields unchanged.
+                Select Case objOpos.CapCharacterSet
                     Case 1 '    1(アルファベット、数字の印字可)
                         PropertyData.PropertyValue = "PTR_CCS_ALPHA"
                         PropertyData.PropertyValueCont = "アルファベット等"

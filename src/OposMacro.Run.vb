@@ -258,11 +258,10 @@ Partial Module OposMacro
     ''' </summary>
     Sub LogDisp(ByRef logstr_name As String, ByRef logstr_ret As String, ByRef logstr_Res As String, ByRef ex_code As String)
         Dim logstr As String
-        Dim ErrCode As Integer
 
         ' Only the screen line carries a timestamp. Its format follows the current culture's long
         ' time pattern.
-        logstr = Date.Now.ToLongTimeString.ToString & " "
+        logstr = Date.Now.ToLongTimeString & " "
 
         logstr = logstr & logstr_name & ":"
         ' Outlog_2 is rebuilt from scratch on every call, so it holds only the latest entry. Its
@@ -299,8 +298,7 @@ Partial Module OposMacro
 
         fMainForm.frmMacroLog.txtMacrolog.Text = LogBuff
         ' Every entry goes to the log file with mode 2, whatever the step's result.
-        ErrCode = 2
-        comOutLogFile(ErrCode, Outlog_2)
+        comOutLogFile(2, Outlog_2)
     End Sub
 
     ''' <summary>
@@ -309,18 +307,14 @@ Partial Module OposMacro
     ''' </summary>
     Sub Mac_LogFile(ByRef Fname As String)
         Dim LogFilePath As String
-        Dim LogMode As Integer
 
         If Fname = "" Then
-            LogMode = 2
-            comSetLogFile(Fname, LogMode)
+            comSetLogFile(Fname, 2)
         Else
             ' The name is appended to the application folder, with a separator put before it
             ' when it has none, so "\macro.log" and "macro.log" both name the same file.
             LogFilePath = My.Application.Info.DirectoryPath & IIf(Left(Fname, 1) = "\", "", "\") & Fname
-            ' Both branches use the same mode; only the path passed differs.
-            LogMode = 2
-            comSetLogFile(LogFilePath, LogMode)
+            comSetLogFile(LogFilePath, 2)
         End If
     End Sub
 
