@@ -38,7 +38,7 @@ Partial Module OposMacro
             Try
                 ' Both codes are cleared before the call so that a success reads back as 0, not as
                 ' the code left by an earlier failing step.
-                fMainForm.dicErrCode(0).ResultCode = 0
+                fMainForm.dicErrCode(0).ResultCode = ErrorCode.Success
                 fMainForm.dicErrCode(0).ResultCodeExtended = 0
                 ' Only PosControlException is caught. Any other exception leaves this Sub before
                 ' the log line, so the step goes unlogged.
@@ -65,7 +65,7 @@ Partial Module OposMacro
             objDisplay = fMainForm.frmOposLDisplay.diclDisplay.Item(strDeviceName)
             '-------------------------------------------------------------
             Try
-                fMainForm.dicErrCode(2).ResultCode = 0
+                fMainForm.dicErrCode(2).ResultCode = ErrorCode.Success
                 fMainForm.dicErrCode(2).ResultCodeExtended = 0
                 objDisplay.MapCharacterSet = bData
             Catch oExcept As PosControlException
@@ -116,7 +116,7 @@ Partial Module OposMacro
         objDisplay = fMainForm.frmOposLDisplay.diclDisplay.Item(strDeviceName)
         '-------------------------------------------------------------
         Try
-            fMainForm.dicErrCode(2).ResultCode = 0
+            fMainForm.dicErrCode(2).ResultCode = ErrorCode.Success
             fMainForm.dicErrCode(2).ResultCodeExtended = 0
             objDisplay.MarqueeFormat = nData
         Catch oExcept As PosControlException
@@ -156,7 +156,7 @@ Partial Module OposMacro
         objDisplay = fMainForm.frmOposLDisplay.diclDisplay.Item(strDeviceName)
         '-------------------------------------------------------------
         Try
-            fMainForm.dicErrCode(2).ResultCode = 0
+            fMainForm.dicErrCode(2).ResultCode = ErrorCode.Success
             fMainForm.dicErrCode(2).ResultCodeExtended = 0
             objDisplay.MarqueeRepeatWait = nData
         Catch oExcept As PosControlException
@@ -210,7 +210,7 @@ Partial Module OposMacro
         objDisplay = fMainForm.frmOposLDisplay.diclDisplay.Item(strDeviceName)
         '-------------------------------------------------------------
         Try
-            fMainForm.dicErrCode(2).ResultCode = 0
+            fMainForm.dicErrCode(2).ResultCode = ErrorCode.Success
             fMainForm.dicErrCode(2).ResultCodeExtended = 0
             objDisplay.MarqueeType = nData
         Catch oExcept As PosControlException
@@ -250,7 +250,7 @@ Partial Module OposMacro
         objDisplay = fMainForm.frmOposLDisplay.diclDisplay.Item(strDeviceName)
         '-------------------------------------------------------------
         Try
-            fMainForm.dicErrCode(2).ResultCode = 0
+            fMainForm.dicErrCode(2).ResultCode = ErrorCode.Success
             fMainForm.dicErrCode(2).ResultCodeExtended = 0
             objDisplay.MarqueeUnitWait = nData
         Catch oExcept As PosControlException
@@ -289,7 +289,7 @@ Partial Module OposMacro
         objDisplay = fMainForm.frmOposLDisplay.diclDisplay.Item(strDeviceName)
         '-------------------------------------------------------------
         Try
-            fMainForm.dicErrCode(2).ResultCode = 0
+            fMainForm.dicErrCode(2).ResultCode = ErrorCode.Success
             fMainForm.dicErrCode(2).ResultCodeExtended = 0
             objDisplay.ScreenMode = nData
         Catch oExcept As PosControlException
@@ -328,7 +328,7 @@ Partial Module OposMacro
         objDisplay = fMainForm.frmOposLDisplay.diclDisplay.Item(strDeviceName)
         '-------------------------------------------------------------
         Try
-            fMainForm.dicErrCode(2).ResultCode = 0
+            fMainForm.dicErrCode(2).ResultCode = ErrorCode.Success
             fMainForm.dicErrCode(2).ResultCodeExtended = 0
             objDisplay.ClearDescriptors()
         Catch oExcept As PosControlException
@@ -367,7 +367,7 @@ Partial Module OposMacro
         objDisplay = fMainForm.frmOposLDisplay.diclDisplay.Item(strDeviceName)
         '-------------------------------------------------------------
         Try
-            fMainForm.dicErrCode(2).ResultCode = 0
+            fMainForm.dicErrCode(2).ResultCode = ErrorCode.Success
             fMainForm.dicErrCode(2).ResultCodeExtended = 0
             objDisplay.ClearText()
         Catch oExcept As PosControlException
@@ -418,7 +418,7 @@ Partial Module OposMacro
         objDisplay = fMainForm.frmOposLDisplay.diclDisplay.Item(strDeviceName)
         '-------------------------------------------------------------
         Try
-            fMainForm.dicErrCode(2).ResultCode = 0
+            fMainForm.dicErrCode(2).ResultCode = ErrorCode.Success
             fMainForm.dicErrCode(2).ResultCodeExtended = 0
             objDisplay.CreateWindow(nViewportRow, nViewportColumn, nViewportHeight, nViewportWidth, nWindowHeight, nWindowWidth)
         Catch oExcept As PosControlException
@@ -468,7 +468,7 @@ Partial Module OposMacro
         objDisplay = fMainForm.frmOposLDisplay.diclDisplay.Item(strDeviceName)
         '-------------------------------------------------------------
         Try
-            fMainForm.dicErrCode(2).ResultCode = 0
+            fMainForm.dicErrCode(2).ResultCode = ErrorCode.Success
             fMainForm.dicErrCode(2).ResultCodeExtended = 0
             objDisplay.DefineGlyph(nDefinition, bBitmap)
         Catch oExcept As PosControlException
@@ -508,7 +508,7 @@ Partial Module OposMacro
         objDisplay = fMainForm.frmOposLDisplay.diclDisplay.Item(strDeviceName)
         '-------------------------------------------------------------
         Try
-            fMainForm.dicErrCode(2).ResultCode = 0
+            fMainForm.dicErrCode(2).ResultCode = ErrorCode.Success
             fMainForm.dicErrCode(2).ResultCodeExtended = 0
             objDisplay.DestroyWindow()
         Catch oExcept As PosControlException
@@ -581,7 +581,7 @@ Partial Module OposMacro
         objDisplay = fMainForm.frmOposLDisplay.diclDisplay.Item(strDeviceName)
         '-------------------------------------------------------------
         Try
-            fMainForm.dicErrCode(2).ResultCode = 0
+            fMainForm.dicErrCode(2).ResultCode = ErrorCode.Success
             fMainForm.dicErrCode(2).ResultCodeExtended = 0
             objDisplay.DisplayBitmap(strFileName, nWidth, nAlignmentX, nAlignmentY)
         Catch oExcept As PosControlException

@@ -96,13 +96,13 @@ Partial Module OposMacro
         ' that device's characters.
         mac_Data = Mac_GetPrintData(mac_PrintData(0), mac_CharacterSet)
         If (mac_PrintData(1) = "DISP_DT_NORMAL") Then
-            mac_Attribute = 0
+            mac_Attribute = DisplayTextMode.Normal
         ElseIf (mac_PrintData(1) = "DISP_DT_BLINK") Then
-            mac_Attribute = 1
+            mac_Attribute = DisplayTextMode.Blink
         ElseIf (mac_PrintData(1) = "DISP_DT_REVERSE") Then
-            mac_Attribute = 2
+            mac_Attribute = DisplayTextMode.Reverse
         ElseIf (mac_PrintData(1) = "DISP_DT_BLINK_REVERSE") Then
-            mac_Attribute = 3
+            mac_Attribute = DisplayTextMode.BlinkReverse
         Else
             ' Any other value is taken as a number. Val returns 0 for non-numeric text, so an
             ' unknown name displays with the normal attribute.
@@ -218,13 +218,13 @@ Partial Module OposMacro
         mac_Data = Mac_GetPrintData(mac_PrintData(2), mac_CharacterSet)
         ' The same name-to-value mapping as DisplayText, read from element 3.
         If (mac_PrintData(3) = "DISP_DT_NORMAL") Then
-            mac_Attribute = 0
+            mac_Attribute = DisplayTextMode.Normal
         ElseIf (mac_PrintData(3) = "DISP_DT_BLINK") Then
-            mac_Attribute = 1
+            mac_Attribute = DisplayTextMode.Blink
         ElseIf (mac_PrintData(3) = "DISP_DT_REVERSE") Then
-            mac_Attribute = 2
+            mac_Attribute = DisplayTextMode.Reverse
         ElseIf (mac_PrintData(3) = "DISP_DT_BLINK_REVERSE") Then
-            mac_Attribute = 3
+            mac_Attribute = DisplayTextMode.BlinkReverse
         Else
             mac_Attribute = Val(Trim$(mac_PrintData(3)))
         End If
@@ -442,13 +442,13 @@ Partial Module OposMacro
         If (mac_PrintData(0) = "DISP_ST_UP") Then
             ' The names map to 1-4 as listed in the header. Any other text goes through Val, and
             ' non-numeric text becomes 0.
-            mac_Direction = 1
+            mac_Direction = DisplayScrollText.Up
         ElseIf (mac_PrintData(0) = "DISP_ST_DOWN") Then
-            mac_Direction = 2
+            mac_Direction = DisplayScrollText.Down
         ElseIf (mac_PrintData(0) = "DISP_ST_LEFT") Then
-            mac_Direction = 3
+            mac_Direction = DisplayScrollText.Left
         ElseIf (mac_PrintData(0) = "DISP_ST_RIGHT") Then
-            mac_Direction = 4
+            mac_Direction = DisplayScrollText.Right
         Else
             mac_Direction = Val(Trim$(mac_PrintData(0)))
         End If
@@ -532,11 +532,11 @@ Partial Module OposMacro
         ' DISP_SD_OFF maps to 0, the same value Val gives for unrecognized text, so an unknown
         ' attribute name turns the descriptor off.
         If (mac_PrintData(1) = "DISP_SD_ON") Then
-            mac_Attribute = 1
+            mac_Attribute = DisplaySetDescriptor.On
         ElseIf (mac_PrintData(1) = "DISP_SD_BLINK") Then
-            mac_Attribute = 2
+            mac_Attribute = DisplaySetDescriptor.Blink
         ElseIf (mac_PrintData(1) = "DISP_SD_OFF") Then
-            mac_Attribute = 0
+            mac_Attribute = DisplaySetDescriptor.Off
         Else
             mac_Attribute = Val(Trim$(mac_PrintData(1)))
         End If

@@ -298,16 +298,16 @@ Partial Module OposMacro
                 ' プロパティの説明
                 PropertyData.PropertyCont = "文字ブリンクの種別"
                 ' プロパティの値
-                Select Case CInt(objDisplay.CapBlink)
-                    Case 0
+                Select Case objDisplay.CapBlink
+                    Case DisplayBlink.None
                         ' プロパティの値
                         PropertyData.PropertyValue = "DISP_CB_NOBLINK"
                         PropertyData.PropertyValueCont = "ブリンキングはサポートされない"
-                    Case 1
+                    Case DisplayBlink.All
                         ' プロパティの値
                         PropertyData.PropertyValue = "DISP_CB_BLINKALL"
                         PropertyData.PropertyValueCont = "全ての文字が同時にブリンクするか、またはブリンクしない"
-                    Case 2
+                    Case DisplayBlink.Each
                         ' プロパティの値
                         PropertyData.PropertyValue = "DISP_CB_BLINKEACH"
                         PropertyData.PropertyValueCont = "任意の文字単位にブリンク可能"
@@ -366,24 +366,24 @@ Partial Module OposMacro
                 ' プロパティの説明
                 PropertyData.PropertyCont = "デフォルトで表示可能な文字の種別"
                 ' プロパティの値
-                Select Case CInt(objDisplay.CapCharacterSet)
-                    Case 0
+                Select Case objDisplay.CapCharacterSet
+                    Case CharacterSetCapability.Numeric
                         ' プロパティの値
                         PropertyData.PropertyValue = "DISP_CCS_NUMERIC"
-                    Case 1
+                    Case CharacterSetCapability.Alpha
                         ' プロパティの値
                         PropertyData.PropertyValue = "DISP_CCS_ALPHA"
                     ' 998 sits among small numbers here, but the order of cases has no effect
                     ' because each number appears once. 998 is also the number the CharacterSet
                     ' block below explains as ASCII. No explanation text is written for these
                     ' values.
-                    Case 998
+                    Case CharacterSetCapability.Ascii
                         ' プロパティの値
                         PropertyData.PropertyValue = "DISP_CCS_ASCII"
-                    Case 10
+                    Case CharacterSetCapability.Kana
                         ' プロパティの値
                         PropertyData.PropertyValue = "DISP_CCS_KANA"
-                    Case 11
+                    Case CharacterSetCapability.Kanji
                         ' プロパティの値
                         PropertyData.PropertyValue = "DISP_CCS_KANJI"
                 End Select
@@ -397,25 +397,25 @@ Partial Module OposMacro
                     ' Only single values are listed. A value that combines several, such as 2 + 8
                     ' = 10, matches no case and leaves PropertyValue as passed in. No explanation
                     ' text is written for any of these values.
-                    Case 0
+                    Case DisplayCursors.None
                         ' プロパティの値
                         PropertyData.PropertyValue = "DISP_CCT_NONE"
                     Case 1
                         ' プロパティの値
                         PropertyData.PropertyValue = "DISP_CCT_PROPERTYVALUE"
-                    Case 2
+                    Case DisplayCursors.Block
                         ' プロパティの値
                         PropertyData.PropertyValue = "DISP_CCT_BLOCK"
-                    Case 4
+                    Case DisplayCursors.HalfBlock
                         ' プロパティの値
                         PropertyData.PropertyValue = "DISP_CCT_HALFBLOCK"
-                    Case 8
+                    Case DisplayCursors.Underline
                         ' プロパティの値
                         PropertyData.PropertyValue = "DISP_CCT_UNDERLINE"
-                    Case 16
+                    Case DisplayCursors.Reverse
                         ' プロパティの値
                         PropertyData.PropertyValue = "DISP_CCT_REVERSE"
-                    Case 32
+                    Case DisplayCursors.Other
                         ' プロパティの値
                         PropertyData.PropertyValue = "DISP_CCT_OTHER"
                 End Select
@@ -505,12 +505,12 @@ Partial Module OposMacro
                 ' プロパティの説明
                 PropertyData.PropertyCont = "表示された文字の読み取り能力の種別"
                 ' プロパティの値
-                Select Case CInt(objDisplay.CapReadBack)
-                    Case 0
+                Select Case objDisplay.CapReadBack
+                    Case DisplayReadBack.None
                         ' プロパティの値
                         PropertyData.PropertyValue = "DISP_CRB_NONE"
                         PropertyData.PropertyValueCont = "サポートしません"
-                    Case 1
+                    Case DisplayReadBack.Single
                         ' プロパティの値
                         PropertyData.PropertyValue = "DISP_CRB_SINGLE"
                         PropertyData.PropertyValueCont = "１度に１文字の読み取りをサポートします"
@@ -521,16 +521,16 @@ Partial Module OposMacro
                 ' プロパティの説明
                 PropertyData.PropertyCont = "反転表示の種別"
                 ' プロパティの値
-                Select Case CInt(objDisplay.CapReverse)
-                    Case 0
+                Select Case objDisplay.CapReverse
+                    Case DisplayReverse.None
                         ' プロパティの値
                         PropertyData.PropertyValue = "DISP_CR_NONE"
                         PropertyData.PropertyValueCont = "サポートしません"
-                    Case 1
+                    Case DisplayReverse.All
                         ' プロパティの値
                         PropertyData.PropertyValue = "DISP_CR_REVERSEALL"
                         PropertyData.PropertyValueCont = "ディスプレイ上の全ての文字が同時に反転するか、または反転しません"
-                    Case 2
+                    Case DisplayReverse.Each
                         ' プロパティの値
                         PropertyData.PropertyValue = "DISP_CR_REVERSEEACH"
                         PropertyData.PropertyValueCont = "任意の文字単位に反転が可能"
@@ -635,15 +635,15 @@ Partial Module OposMacro
                         ' プロパティの値
                         PropertyData.PropertyValue = Str(objDisplay.CharacterSet)
                         PropertyData.PropertyValueCont = "Code Page、または、標準の値"
-                    Case 997
+                    Case LineDisplay.CharacterSetUnicode
                         ' プロパティの値
                         PropertyData.PropertyValue = Str(objDisplay.CharacterSet)
                         PropertyData.PropertyValueCont = "Unicode(997)"
-                    Case 998
+                    Case LineDisplay.CharacterSetAscii
                         ' プロパティの値
                         PropertyData.PropertyValue = Str(objDisplay.CharacterSet)
                         PropertyData.PropertyValueCont = "ASCII(0x20～0x7Fの間のASCII)"
-                    Case 999
+                    Case LineDisplay.CharacterSetAnsi
                         ' プロパティの値
                         PropertyData.PropertyValue = Str(objDisplay.CharacterSet)
                         PropertyData.PropertyValueCont = "WindowsANSI"
@@ -722,31 +722,31 @@ Partial Module OposMacro
                 ' プロパティの説明
                 PropertyData.PropertyCont = "カレントウィンドのカーソルタイプ"
                 ' プロパティの値
-                Select Case CInt(objDisplay.CursorType)
+                Select Case objDisplay.CursorType
                     ' This block lists 0 and the powers of two from 2 to 32, with no case for 1,
                     ' unlike CapCursorType above. A value of 1, or a combined value such as 6,
                     ' leaves PropertyValue and PropertyValueCont as passed in.
-                    Case 0
+                    Case DisplayCursors.None
                         ' プロパティの値
                         PropertyData.PropertyValue = "DISP_CT_NONE"
                         PropertyData.PropertyValueCont = "カーソルを表示しません"
-                    Case 2
+                    Case DisplayCursors.Block
                         ' プロパティの値
                         PropertyData.PropertyValue = "DISP_CT_BLOCK"
                         PropertyData.PropertyValueCont = "ブロック型のカーソルを表示します"
-                    Case 4
+                    Case DisplayCursors.HalfBlock
                         ' プロパティの値
                         PropertyData.PropertyValue = "DISP_CT_HALFBLOCK"
                         PropertyData.PropertyValueCont = "ハーフブロック型のカーソルを表示します"
-                    Case 8
+                    Case DisplayCursors.Underline
                         ' プロパティの値
                         PropertyData.PropertyValue = "DISP_CT_UNDERLINE"
                         PropertyData.PropertyValueCont = "アンダーライン型のカーソルを表示します"
-                    Case 16
+                    Case DisplayCursors.Reverse
                         ' プロパティの値
                         PropertyData.PropertyValue = "DISP_CT_REVERSE"
                         PropertyData.PropertyValueCont = "文字反転型のカーソルを表示します"
-                    Case 32
+                    Case DisplayCursors.Other
                         ' プロパティの値
                         PropertyData.PropertyValue = "DISP_CT_OTHER"
                         PropertyData.PropertyValueCont = "その他の型のカーソルを表示します"
@@ -773,30 +773,30 @@ Partial Module OposMacro
                 ' プロパティの説明
                 PropertyData.PropertyCont = "カレントウィンドのマーキースクロールタイプ"
                 ' プロパティの値
-                Select Case CInt(objDisplay.MarqueeType)
-                    Case 0
+                Select Case objDisplay.MarqueeType
+                    Case DisplayMarqueeType.None
                         ' プロパティの値
                         PropertyData.PropertyValue = "DISP_MT_NONE"
                         PropertyData.PropertyValueCont = "スクロールしません"
                     ' 5 is listed before 1 to 4. Moving it would not change the result, since each
                     ' number appears only once.
-                    Case 5
+                    Case DisplayMarqueeType.Init
                         ' プロパティの値
                         PropertyData.PropertyValue = "DISP_MT_INIT"
                         PropertyData.PropertyValueCont = "マーキー初期化モード"
-                    Case 1
+                    Case DisplayMarqueeType.Up
                         ' プロパティの値
                         PropertyData.PropertyValue = "DISP_MT_UP"
                         PropertyData.PropertyValueCont = "上方向にスクロールします"
-                    Case 2
+                    Case DisplayMarqueeType.Down
                         ' プロパティの値
                         PropertyData.PropertyValue = "DISP_MT_DOWN"
                         PropertyData.PropertyValueCont = "下方向にスクロールします"
-                    Case 3
+                    Case DisplayMarqueeType.Left
                         ' プロパティの値
                         PropertyData.PropertyValue = "DISP_MT_LEFT"
                         PropertyData.PropertyValueCont = "左方向にスクロールします"
-                    Case 4
+                    Case DisplayMarqueeType.Right
                         ' プロパティの値
                         PropertyData.PropertyValue = "DISP_MT_RIGHT"
                         PropertyData.PropertyValueCont = "右方向にスクロールします"
@@ -807,12 +807,12 @@ Partial Module OposMacro
                 ' プロパティの説明
                 PropertyData.PropertyCont = "カレントウィンドのマーキースクロールの型設定"
                 ' プロパティの値
-                Select Case CInt(objDisplay.MarqueeFormat)
-                    Case 0
+                Select Case objDisplay.MarqueeFormat
+                    Case DisplayMarqueeFormat.Walk
                         ' プロパティの値
                         PropertyData.PropertyValue = "DISP_MF_WALK"
                         PropertyData.PropertyValueCont = "反対側からデータを置き進めることによりマーキーストロークが開始されます"
-                    Case 1
+                    Case DisplayMarqueeFormat.Place
                         ' プロパティの値
                         PropertyData.PropertyValue = "DISP_MF_PLACE"
                         PropertyData.PropertyValueCont = "文字を置くようにマーキーストロークを開始します"

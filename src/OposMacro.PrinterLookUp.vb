@@ -49,13 +49,13 @@ Partial Module OposMacro
                 ' Select, so PropertyValue and PropertyValueCont keep the caller's earlier text
                 ' while the name and description are already replaced.
                 Select Case objOpos.CapPowerReporting
-                    Case 0
+                    Case PowerReporting.None
                         PropertyData.PropertyValue = "OPOS_PR_NONE"
                         PropertyData.PropertyValueCont = "機能無し"
-                    Case 1
+                    Case PowerReporting.Standard
                         PropertyData.PropertyValue = "OPOS_PR_STANDARD"
                         PropertyData.PropertyValueCont = "２種通知"
-                    Case 2
+                    Case PowerReporting.Advanced
                         PropertyData.PropertyValue = "OPOS_PR_ADVANCED"
                         PropertyData.PropertyValueCont = "３種通知"
                 End Select
@@ -117,10 +117,10 @@ Partial Module OposMacro
                 PropertyData.PropertyCont = "アプリケーションから設定された電源通知機能"
                 ' Only 0 and 1 are mapped. Any other reading leaves both value fields unchanged.
                 Select Case objOpos.PowerNotify
-                    Case 0
+                    Case PowerNotification.Disabled
                         PropertyData.PropertyValue = "OPOS_PN_DISABLED"
                         PropertyData.PropertyValueCont = "非通知"
-                    Case 1
+                    Case PowerNotification.Enabled
                         PropertyData.PropertyValue = "OPOS_PN_ENABLED"
                         PropertyData.PropertyValueCont = "通知"
                 End Select
@@ -130,19 +130,19 @@ Partial Module OposMacro
                 ' Only the five values 2000 to 2004 are mapped. A reading outside that span falls
                 ' through, and the value fields keep the caller's text.
                 Select Case objOpos.PowerState
-                    Case 2000
+                    Case PowerState.Unknown
                         PropertyData.PropertyValue = "OPOS_PS_UNKNOWN"
                         PropertyData.PropertyValueCont = "不明"
-                    Case 2001
+                    Case PowerState.Online
                         PropertyData.PropertyValue = "OPOS_PS_ONLINE"
                         PropertyData.PropertyValueCont = "オンライン"
-                    Case 2002
+                    Case PowerState.Off
                         PropertyData.PropertyValue = "OPOS_PS_OFF"
                         PropertyData.PropertyValueCont = "電源オフ"
-                    Case 2003
+                    Case PowerState.Offline
                         PropertyData.PropertyValue = "OPOS_PS_OFFLINE"
                         PropertyData.PropertyValueCont = "オフライン"
-                    Case 2004
+                    Case PowerState.OffOffline
                         PropertyData.PropertyValue = "OPOS_PS_OFF_OFFLINE"
                         PropertyData.PropertyValueCont = "オフラインOR電源オフ"
                 End Select
@@ -202,16 +202,16 @@ Partial Module OposMacro
                 ' Only the four states 1 to 4 are mapped. Any other value leaves both value fields
                 ' unchanged.
                 Select Case objOpos.State
-                    Case 1
+                    Case ControlState.Closed
                         PropertyData.PropertyValue = "OPOS_S_CLOSED"
                         PropertyData.PropertyValueCont = "クローズ"
-                    Case 2
+                    Case ControlState.Idle
                         PropertyData.PropertyValue = "OPOS_S_IDLE"
                         PropertyData.PropertyValueCont = "正常"
-                    Case 3
+                    Case ControlState.Busy
                         PropertyData.PropertyValue = "OPOS_S_BUSY"
                         PropertyData.PropertyValueCont = "ビジー"
-                    Case 4
+                    Case ControlState.Error
                         PropertyData.PropertyValue = "OPOS_S_ERROR"
                         PropertyData.PropertyValueCont = "エラー"
                 End Select
@@ -250,16 +250,16 @@ Partial Module OposMacro
                 ' Only the exact values 1, 998, 10 and 11 are mapped. Any other value leaves the
                 ' value fields unchanged.
                 Select Case objOpos.CapCharacterSet
-                    Case 1 '    1(アルファベット、数字の印字可)
+                    Case CharacterSetCapability.Alpha '    1(アルファベット、数字の印字可)
                         PropertyData.PropertyValue = "PTR_CCS_ALPHA"
                         PropertyData.PropertyValueCont = "アルファベット等"
-                    Case 998 ' 998(ASCII印字可)
+                    Case CharacterSetCapability.Ascii ' 998(ASCII印字可)
                         PropertyData.PropertyValue = "PTR_CCS_ASCII"
                         PropertyData.PropertyValueCont = "ASCII"
-                    Case 10
+                    Case CharacterSetCapability.Kana
                         PropertyData.PropertyValue = "PTR_CCS_KANA"
                         PropertyData.PropertyValueCont = "半角カタカナ"
-                    Case 11 '   11(漢字印字可)
+                    Case CharacterSetCapability.Kanji '   11(漢字印字可)
                         PropertyData.PropertyValue = "PTR_CCS_KANJI"
                         PropertyData.PropertyValueCont = "漢字"
                 End Select
@@ -355,48 +355,48 @@ Partial Module OposMacro
                 PropertyData.PropertyCont = "ジャーナルカラー印刷"
                 ' Color support is matched as one exact value, not bit by bit. 0 means no color
                 ' support. The values 1, 2, 4, 8, 16, 32, 64, 256, 512 and 1024 each have a single
-                ' bit set. Integer.MinValue is the value with only bit 31 set. A printer reporting
+                ' bit set. PrinterColors.Full is the value with only bit 31 set. A printer reporting
                 ' more than one of these fails every case. Example: primary plus cyan is 1 + 256 =
                 ' 257, which matches nothing, so PropertyValue and PropertyValueCont keep the
                 ' caller's earlier text.
                 Select Case objOpos.CapJrnColor
-                    Case 0
+                    Case PrinterColors.None
                         PropertyData.PropertyValue = "0"
                         PropertyData.PropertyValueCont = "ジャーナルカラー印刷はサポートされていません"
-                    Case 1
+                    Case PrinterColors.Primary
                         PropertyData.PropertyValue = "PTR_COLOR_PRIMARY"
                         PropertyData.PropertyValueCont = "プライマリカートリッジ搭載"
-                    Case 2
+                    Case PrinterColors.Custom1
                         PropertyData.PropertyValue = "PTR_COLOR_CUSTOM1"
                         PropertyData.PropertyValueCont = "カスタムカートリッジ１搭載"
-                    Case 4
+                    Case PrinterColors.Custom2
                         PropertyData.PropertyValue = "PTR_COLOR_CUSTOM2"
                         PropertyData.PropertyValueCont = "カスタムカートリッジ２搭載"
-                    Case 8
+                    Case PrinterColors.Custom3
                         PropertyData.PropertyValue = "PTR_COLOR_CUSTOM3"
                         PropertyData.PropertyValueCont = "カスタムカートリッジ３搭載"
-                    Case 16
+                    Case PrinterColors.Custom4
                         PropertyData.PropertyValue = "PTR_COLOR_CUSTOM4"
                         PropertyData.PropertyValueCont = "カスタムカートリッジ４搭載"
-                    Case 32
+                    Case PrinterColors.Custom5
                         PropertyData.PropertyValue = "PTR_COLOR_CUSTOM5"
                         PropertyData.PropertyValueCont = "カスタムカートリッジ５搭載"
-                    Case 64
+                    Case PrinterColors.Custom6
                         PropertyData.PropertyValue = "PTR_COLOR_CUSTOM6"
                         PropertyData.PropertyValueCont = "カスタムカートリッジ６搭載"
-                    Case 256
+                    Case PrinterColors.Cyan
                         PropertyData.PropertyValue = "PTR_COLOR_CYAN"
                         PropertyData.PropertyValueCont = "シアンカートリッジ搭載"
-                    Case 512
+                    Case PrinterColors.Magenta
                         PropertyData.PropertyValue = "PTR_COLOR_MAGENTA"
                         PropertyData.PropertyValueCont = "マジェンダ搭載"
-                    Case 1024
+                    Case PrinterColors.Yellow
                         PropertyData.PropertyValue = "PTR_COLOR_YELLOW"
                         PropertyData.PropertyValueCont = "イエローカートリッジ搭載"
-                    ' Integer.MinValue is -2147483648, which is bit 31 alone. It is matched
+                    ' PrinterColors.Full is -2147483648, which is bit 31 alone. It is matched
                     ' exactly, like the other flags. A full-color value combined with any other
                     ' bit does not reach this branch.
-                    Case Integer.MinValue
+                    Case PrinterColors.Full
                         PropertyData.PropertyValue = "PTR_COLOR_FULL"
                         PropertyData.PropertyValueCont = "フルカラー印字可"
                 End Select
@@ -558,40 +558,40 @@ Partial Module OposMacro
                 ' unsupported, each other case is a single flag, and combined flags such as 1 +
                 ' 512 = 513 match no branch.
                 Select Case objOpos.CapRecColor
-                    Case 0
+                    Case PrinterColors.None
                         PropertyData.PropertyValue = "0"
                         PropertyData.PropertyValueCont = "レシートカラー印刷はサポートされていません"
-                    Case 1
+                    Case PrinterColors.Primary
                         PropertyData.PropertyValue = "PTR_COLOR_PRIMARY"
                         PropertyData.PropertyValueCont = "プライマリカートリッジ搭載"
-                    Case 2
+                    Case PrinterColors.Custom1
                         PropertyData.PropertyValue = "PTR_COLOR_CUSTOM1"
                         PropertyData.PropertyValueCont = "カスタムカートリッジ１搭載"
-                    Case 4
+                    Case PrinterColors.Custom2
                         PropertyData.PropertyValue = "PTR_COLOR_CUSTOM2"
                         PropertyData.PropertyValueCont = "カスタムカートリッジ２搭載"
-                    Case 8
+                    Case PrinterColors.Custom3
                         PropertyData.PropertyValue = "PTR_COLOR_CUSTOM3"
                         PropertyData.PropertyValueCont = "カスタムカートリッジ３搭載"
-                    Case 16
+                    Case PrinterColors.Custom4
                         PropertyData.PropertyValue = "PTR_COLOR_CUSTOM4"
                         PropertyData.PropertyValueCont = "カスタムカートリッジ４搭載"
-                    Case 32
+                    Case PrinterColors.Custom5
                         PropertyData.PropertyValue = "PTR_COLOR_CUSTOM5"
                         PropertyData.PropertyValueCont = "カスタムカートリッジ５搭載"
-                    Case 64
+                    Case PrinterColors.Custom6
                         PropertyData.PropertyValue = "PTR_COLOR_CUSTOM6"
                         PropertyData.PropertyValueCont = "カスタムカートリッジ６搭載"
-                    Case 256
+                    Case PrinterColors.Cyan
                         PropertyData.PropertyValue = "PTR_COLOR_CYAN"
                         PropertyData.PropertyValueCont = "シアンカートリッジ搭載"
-                    Case 512
+                    Case PrinterColors.Magenta
                         PropertyData.PropertyValue = "PTR_COLOR_MAGENTA"
                         PropertyData.PropertyValueCont = "マジェンダ搭載"
-                    Case 1024
+                    Case PrinterColors.Yellow
                         PropertyData.PropertyValue = "PTR_COLOR_YELLOW"
                         PropertyData.PropertyValueCont = "イエローカートリッジ搭載"
-                    Case Integer.MinValue
+                    Case PrinterColors.Full
                         PropertyData.PropertyValue = "PTR_COLOR_FULL"
                         PropertyData.PropertyValueCont = "フルカラー印字可"
                 End Select
@@ -668,19 +668,19 @@ Partial Module OposMacro
                 ' printer able to feed both to take-up and to the cutter reports 1 + 2 = 3. That
                 ' value matches no branch.
                 Select Case objOpos.CapRecMarkFeed
-                    Case 0
+                    Case PrinterMarkFeeds.None
                         PropertyData.PropertyValue = "0"
                         PropertyData.PropertyValueCont = "マーク付き用紙の制御機能はサポートされていません"
-                    Case 1
+                    Case PrinterMarkFeeds.ToTakeup
                         PropertyData.PropertyValue = "PTR_MF_TO_TAKEUP"
                         PropertyData.PropertyValueCont = "取り出せる位置までフィード可"
-                    Case 2
+                    Case PrinterMarkFeeds.ToCutter
                         PropertyData.PropertyValue = "PTR_MF_TO_CUTTER"
                         PropertyData.PropertyValueCont = "自動カッターのカット位置までフィード可"
-                    Case 4
+                    Case PrinterMarkFeeds.ToCurrentTopOfForm
                         PropertyData.PropertyValue = "PTR_MF_TO_CURRENT_TOF"
                         PropertyData.PropertyValueCont = "先頭へフィード"
-                    Case 8
+                    Case PrinterMarkFeeds.ToNextTopOfForm
                         PropertyData.PropertyValue = "PTR_MF_TO_NEXT_TOF"
                         PropertyData.PropertyValueCont = "次の先頭へフィード"
                 End Select
@@ -853,40 +853,40 @@ Partial Module OposMacro
                 ' The slip uses the same exact-value color mapping as the journal and receipt. A
                 ' value that combines flags leaves both value fields unchanged.
                 Select Case objOpos.CapSlpColor
-                    Case 0
+                    Case PrinterColors.None
                         PropertyData.PropertyValue = "0"
                         PropertyData.PropertyValueCont = "スリップカラー印刷はサポートされていません"
-                    Case 1
+                    Case PrinterColors.Primary
                         PropertyData.PropertyValue = "PTR_COLOR_PRIMARY"
                         PropertyData.PropertyValueCont = "プライマリカートリッジ搭載"
-                    Case 2
+                    Case PrinterColors.Custom1
                         PropertyData.PropertyValue = "PTR_COLOR_CUSTOM1"
                         PropertyData.PropertyValueCont = "カスタムカートリッジ１搭載"
-                    Case 4
+                    Case PrinterColors.Custom2
                         PropertyData.PropertyValue = "PTR_COLOR_CUSTOM2"
                         PropertyData.PropertyValueCont = "カスタムカートリッジ２搭載"
-                    Case 8
+                    Case PrinterColors.Custom3
                         PropertyData.PropertyValue = "PTR_COLOR_CUSTOM3"
                         PropertyData.PropertyValueCont = "カスタムカートリッジ３搭載"
-                    Case 16
+                    Case PrinterColors.Custom4
                         PropertyData.PropertyValue = "PTR_COLOR_CUSTOM4"
                         PropertyData.PropertyValueCont = "カスタムカートリッジ４搭載"
-                    Case 32
+                    Case PrinterColors.Custom5
                         PropertyData.PropertyValue = "PTR_COLOR_CUSTOM5"
                         PropertyData.PropertyValueCont = "カスタムカートリッジ５搭載"
-                    Case 64
+                    Case PrinterColors.Custom6
                         PropertyData.PropertyValue = "PTR_COLOR_CUSTOM6"
                         PropertyData.PropertyValueCont = "カスタムカートリッジ６搭載"
-                    Case 256
+                    Case PrinterColors.Cyan
                         PropertyData.PropertyValue = "PTR_COLOR_CYAN"
                         PropertyData.PropertyValueCont = "シアンカートリッジ搭載"
-                    Case 512
+                    Case PrinterColors.Magenta
                         PropertyData.PropertyValue = "PTR_COLOR_MAGENTA"
                         PropertyData.PropertyValueCont = "マジェンダ搭載"
-                    Case 1024
+                    Case PrinterColors.Yellow
                         PropertyData.PropertyValue = "PTR_COLOR_YELLOW"
                         PropertyData.PropertyValueCont = "イエローカートリッジ搭載"
-                    Case Integer.MinValue
+                    Case PrinterColors.Full
                         PropertyData.PropertyValue = "PTR_COLOR_FULL"
                         PropertyData.PropertyValueCont = "フルカラー印字可"
                 End Select
@@ -1038,10 +1038,10 @@ Partial Module OposMacro
                 PropertyData.PropertyCont = "カートリッジの状態通知機能"
                 ' Only 0 and 1 are mapped. Any other value leaves both value fields unchanged.
                 Select Case objOpos.CartridgeNotify
-                    Case 0
+                    Case PrinterCartridgeNotify.Disabled
                         PropertyData.PropertyValue = "PTR_CN_DISABLED"
                         PropertyData.PropertyValueCont = "無効"
-                    Case 1
+                    Case PrinterCartridgeNotify.Enabled
                         PropertyData.PropertyValue = "PTR_CN_ENABLED"
                         PropertyData.PropertyValueCont = "有効"
                 End Select
@@ -1052,13 +1052,13 @@ Partial Module OposMacro
                 ' as a number. This rc is scoped to this Case block only.
                 Dim rc As Integer = objOpos.CharacterSet
                 Select Case rc
-                    Case 997
+                    Case PosPrinter.CharacterSetUnicode
                         PropertyData.PropertyValue = "PTR_CS_UNICODE"
                         PropertyData.PropertyValueCont = "UNICODEを設定"
-                    Case 998
+                    Case PosPrinter.CharacterSetAscii
                         PropertyData.PropertyValue = "PTR_CS_ASCII"
                         PropertyData.PropertyValueCont = "ASCIIを設定"
-                    Case 999
+                    Case PosPrinter.CharacterSetAnsi
                         PropertyData.PropertyValue = "PTR_CS_WINDOWS"
                         PropertyData.PropertyValueCont = "WINDOWS ANSIを設定"
                     ' The exact values 997, 998 and 999 are above 990, so they never overlap the
@@ -1104,13 +1104,13 @@ Partial Module OposMacro
                 ' Only levels 1 to 3 are mapped. Any other level leaves the value fields
                 ' unchanged.
                 Select Case objOpos.ErrorLevel
-                    Case 1
+                    Case PrinterErrorLevel.None
                         PropertyData.PropertyValue = "PTR_EL_NONE"
                         PropertyData.PropertyValueCont = "正常"
-                    Case 2
+                    Case PrinterErrorLevel.Recoverable
                         PropertyData.PropertyValue = "PTR_EL_RECOVERABLE"
                         PropertyData.PropertyValueCont = "復帰可能エラー"
-                    Case 3
+                    Case PrinterErrorLevel.Fatal
                         PropertyData.PropertyValue = "PTR_EL_FATAL"
                         PropertyData.PropertyValueCont = "復帰不可能エラー"
                 End Select
@@ -1123,13 +1123,13 @@ Partial Module OposMacro
                 ' Each case is an exact value, so the order of the Case lines has no effect.
                 ' PropertyValueCont is emptied in every listed branch.
                 Select Case objOpos.ErrorStation
-                    Case 1
+                    Case PrinterStation.Journal
                         PropertyData.PropertyValue = "PTR_S_JOURNAL"
                         PropertyData.PropertyValueCont = ""
-                    Case 2
+                    Case PrinterStation.Receipt
                         PropertyData.PropertyValue = "PTR_S_RECEIPT"
                         PropertyData.PropertyValueCont = ""
-                    Case 4
+                    Case PrinterStation.Slip
                         PropertyData.PropertyValue = "PTR_S_SLIP"
                         PropertyData.PropertyValueCont = ""
                     Case 3
@@ -1141,13 +1141,13 @@ Partial Module OposMacro
                     Case 6
                         PropertyData.PropertyValue = "PTR_S_RECEIPT_SLIP"
                         PropertyData.PropertyValueCont = ""
-                    Case 32771
+                    Case PrinterStation.TwoReceiptJournal
                         PropertyData.PropertyValue = "PTR_TWO_RECEIPT_JOURNAL"
                         PropertyData.PropertyValueCont = ""
-                    Case 32773
+                    Case PrinterStation.TwoSlipJournal
                         PropertyData.PropertyValue = "PTR_TWO_SLIP_JOURNAL"
                         PropertyData.PropertyValueCont = ""
-                    Case 32774
+                    Case PrinterStation.TwoSlipReceipt
                         PropertyData.PropertyValue = "PTR_TWO_SLIP_RECEIPT"
                         PropertyData.PropertyValueCont = ""
                 End Select
@@ -1178,10 +1178,9 @@ Partial Module OposMacro
                 PropertyData.PropertyName = "JrnCartridgeState"
                 PropertyData.PropertyCont = "ジャーナルのカートリッジ状態"
                 ' Each state is matched as one exact value, so the order of these Case lines has
-                ' no effect. 0 is OK, and &H10000000 is unknown. A value not listed here leaves
-                ' the value fields from the caller.
+                ' no effect. A value not listed here leaves the value fields from the caller.
                 Select Case objOpos.JrnCartridgeState
-                    Case &H10000000
+                    Case PrinterCartridgeStates.Unknown
                         PropertyData.PropertyValue = "PTR_CART_UNKNOWN"
                         PropertyData.PropertyValueCont = "カートリッジ状態を決定できない。"
                     Case 1
@@ -1196,7 +1195,7 @@ Partial Module OposMacro
                     Case 4
                         PropertyData.PropertyValue = "PTR_CART_NEAREND"
                         PropertyData.PropertyValueCont = "カートリッジがニアエンド。"
-                    Case 0
+                    Case PrinterCartridgeStates.OK
                         PropertyData.PropertyValue = "PTR_CART_OK"
                         PropertyData.PropertyValueCont = "カートリッジは正常。"
                 End Select
@@ -1280,16 +1279,16 @@ Partial Module OposMacro
                 ' For example, 720 in PTR_MM_TWIPS is half an inch, and 500 in PTR_MM_ENGLISH is
                 ' also half an inch.
                 Select Case objOpos.MapMode
-                    Case 1
+                    Case MapMode.Dots
                         PropertyData.PropertyValue = "PTR_MM_DOTS"
                         PropertyData.PropertyValueCont = "POSPrinterのドット幅"
-                    Case 2
+                    Case MapMode.Twips
                         PropertyData.PropertyValue = "PTR_MM_TWIPS"
                         PropertyData.PropertyValueCont = "1インチの1/1440"
-                    Case 3
+                    Case MapMode.English
                         PropertyData.PropertyValue = "PTR_MM_ENGLISH"
                         PropertyData.PropertyValueCont = "0.001インチ"
-                    Case 4
+                    Case MapMode.Metric
                         PropertyData.PropertyValue = "PTR_MM_METRIC"
                         PropertyData.PropertyValueCont = "0.01ミリメータ"
                 End Select
@@ -1304,7 +1303,7 @@ Partial Module OposMacro
                 ' The receipt uses the same exact-value state mapping as the journal. Unlisted
                 ' values leave both value fields unchanged.
                 Select Case objOpos.RecCartridgeState
-                    Case &H10000000
+                    Case PrinterCartridgeStates.Unknown
                         PropertyData.PropertyValue = "PTR_CART_UNKNOWN"
                         PropertyData.PropertyValueCont = "カートリッジ状態を決定できない。"
                     Case 1
@@ -1319,7 +1318,7 @@ Partial Module OposMacro
                     Case 4
                         PropertyData.PropertyValue = "PTR_CART_NEAREND"
                         PropertyData.PropertyValueCont = "カートリッジがニアエンド。"
-                    Case 0
+                    Case PrinterCartridgeStates.OK
                         PropertyData.PropertyValue = "PTR_CART_OK"
                         PropertyData.PropertyValueCont = "カートリッジは正常。"
                 End Select
@@ -1409,16 +1408,16 @@ Partial Module OposMacro
                 ' Only 1 and 257 to 259 are mapped. Any other value leaves the value fields
                 ' unchanged.
                 Select Case objOpos.RotateSpecial
-                    Case 1
+                    Case PrintRotation.Normal
                         PropertyData.PropertyValue = "PTR_RP_NORMAL"
                         PropertyData.PropertyValueCont = "通常方向"
-                    Case 257
+                    Case PrintRotation.Right90
                         PropertyData.PropertyValue = "PTR_RP_RIGHT90"
                         PropertyData.PropertyValueCont = "右90度"
-                    Case 258
+                    Case PrintRotation.Left90
                         PropertyData.PropertyValue = "PTR_RP_LEFT90"
                         PropertyData.PropertyValueCont = "左90度"
-                    Case 259
+                    Case PrintRotation.Rotate180
                         PropertyData.PropertyValue = "PTR_RP_ROTATE180"
                         PropertyData.PropertyValueCont = "180度"
                 End Select
@@ -1432,7 +1431,7 @@ Partial Module OposMacro
                 PropertyData.PropertyCont = "スリップのカートリッジ状態"
                 ' The slip uses the same exact-value state mapping as the journal and receipt.
                 Select Case objOpos.SlpCartridgeState
-                    Case &H10000000
+                    Case PrinterCartridgeStates.Unknown
                         PropertyData.PropertyValue = "PTR_CART_UNKNOWN"
                         PropertyData.PropertyValueCont = "カートリッジ状態を決定できない。"
                     Case 1
@@ -1447,7 +1446,7 @@ Partial Module OposMacro
                     Case 4
                         PropertyData.PropertyValue = "PTR_CART_NEAREND"
                         PropertyData.PropertyValueCont = "カートリッジがニアエンド。"
-                    Case 0
+                    Case PrinterCartridgeStates.OK
                         PropertyData.PropertyValue = "PTR_CART_OK"
                         PropertyData.PropertyValueCont = "カートリッジは正常。"
                 End Select
@@ -1540,13 +1539,13 @@ Partial Module OposMacro
                 PropertyData.PropertyCont = "現在のスリップの印字面を保持"
                 ' Only 0 to 2 are mapped. 0 means no slip station is selected.
                 Select Case objOpos.SlpPrintSide
-                    Case 0
+                    Case PrinterSide.Unknown
                         PropertyData.PropertyValue = "PTR_PS_UNKNOWN"
                         PropertyData.PropertyValueCont = "スリップ印刷ステーションが選択されていない"
-                    Case 1
+                    Case PrinterSide.Side1
                         PropertyData.PropertyValue = "PTR_PS_SIDE1"
                         PropertyData.PropertyValueCont = "デフォルト印刷面"
-                    Case 2
+                    Case PrinterSide.Side2
                         PropertyData.PropertyValue = "PTR_PS_SIDE2"
                         PropertyData.PropertyValueCont = "裏側の面"
                 End Select
@@ -1618,7 +1617,7 @@ Partial Module OposMacro
                 ' to Case Else and is decoded bit by bit, so the result there depends only on bits
                 ' 1, 2, 4, 8 and 16.
                 Select Case objOpos.PageModeDescriptor
-                    Case 0
+                    Case PageModes.None
                         PropertyData.PropertyValue = "PageModeDescriptors.None"
                         PropertyData.PropertyValueCont = "未サポート"
                     Case Else
@@ -1630,10 +1629,10 @@ Partial Module OposMacro
                         ' "PTR_PM_BARCODE | PTR_PM_BC_ROTATE". A nonzero value that has none of
                         ' these five bits, such as 32, leaves both strings empty, and empty text
                         ' is written out.
-                        If (objOpos.PageModeDescriptor And 2) = 2 Then
+                        If (objOpos.PageModeDescriptor And PageModes.Barcode) = PageModes.Barcode Then
                             sCaption = "PTR_PM_BARCODE" : sCaptionCont = "バーコード印刷可能"
                         End If
-                        If (objOpos.PageModeDescriptor And 8) = 8 Then
+                        If (objOpos.PageModeDescriptor And PageModes.BarcodeRotate) = PageModes.BarcodeRotate Then
                             ' On a single-line If, every statement after Then belongs to the If,
                             ' including those after the colon. So the " | " separator is added to
                             ' both strings together, or to neither. This keeps the code names in
@@ -1644,15 +1643,15 @@ Partial Module OposMacro
                             If sCaption.Length > 0 Then sCaption &= " | " : sCaptionCont &= " | "
                             sCaption &= "PTR_PM_BC_ROTATE" : sCaptionCont &= "バーコードの回転印刷可能"
                         End If
-                        If (objOpos.PageModeDescriptor And 1) = 1 Then
+                        If (objOpos.PageModeDescriptor And PageModes.Bitmap) = PageModes.Bitmap Then
                             If sCaption.Length > 0 Then sCaption &= " | " : sCaptionCont &= " | "
                             sCaption &= "PTR_PM_BITMAP" : sCaptionCont &= "ビットマップ印刷可能"
                         End If
-                        If (objOpos.PageModeDescriptor And 4) = 4 Then
+                        If (objOpos.PageModeDescriptor And PageModes.BitmapRotate) = PageModes.BitmapRotate Then
                             If sCaption.Length > 0 Then sCaption &= " | " : sCaptionCont &= " | "
                             sCaption &= "PTR_PM_BM_ROTATE" : sCaptionCont &= "ビットマップの回転印刷可能"
                         End If
-                        If (objOpos.PageModeDescriptor And 16) = 16 Then
+                        If (objOpos.PageModeDescriptor And PageModes.Opaque) = PageModes.Opaque Then
                             If sCaption.Length > 0 Then sCaption &= " | " : sCaptionCont &= " | "
                             sCaption &= "PTR_PM_OPAQUE" : sCaptionCont &= "不透明印刷可能"
                         End If
@@ -1679,49 +1678,47 @@ Partial Module OposMacro
                 ' Only 0 to 4 are mapped. The Case lines are not in numeric order, but each is
                 ' matched exactly, so the order has no effect.
                 Select Case objOpos.PageModePrintDirection
-                    Case 2
+                    Case PageModePrintDirection.BottomToTop
                         PropertyData.PropertyValue = "PTR_PD_BOTTOM_TO_TOP"
                         PropertyData.PropertyValueCont = "下から上へ印刷"
-                    Case 1
+                    Case PageModePrintDirection.LeftToRight
                         PropertyData.PropertyValue = "PTR_PD_LEFT_TO_RIGHT"
                         PropertyData.PropertyValueCont = "左から右へ印刷"
-                    Case 0
+                    Case PageModePrintDirection.None
                         PropertyData.PropertyValue = "PageModePrintDirection.None"
                         PropertyData.PropertyValueCont = "無し"
-                    Case 3
+                    Case PageModePrintDirection.RightToLeft
                         PropertyData.PropertyValue = "PTR_PD_RIGHT_TO_LEFT"
                         PropertyData.PropertyValueCont = "右から左へ印刷"
-                    Case 4
+                    Case PageModePrintDirection.TopToBottom
                         PropertyData.PropertyValue = "PTR_PD_TOP_TO_BOTTOM"
                         PropertyData.PropertyValueCont = "上から下へ印刷"
                 End Select
             Case "PageModeStation", "137"
                 PropertyData.PropertyName = "PageModeStation"
                 PropertyData.PropertyCont = "ページモードの印刷ステーション"
-                ' PageModeStation is converted with CInt before matching, so the Integer literals
-                ' below compare as plain numbers. The station values follow the same scheme as
-                ' ErrorStation: single stations 1, 2 and 4, and the bit-15 pairs 32771, 32773 and
-                ' 32774.
-                Select Case CInt(objOpos.PageModeStation)
-                    Case 1
+                ' The station values follow the same scheme as ErrorStation: single stations 1, 2
+                ' and 4, and the bit-15 pairs 32771, 32773 and 32774.
+                Select Case objOpos.PageModeStation
+                    Case PrinterStation.Journal
                         PropertyData.PropertyValue = "PTR_S_JOURNAL"
                         PropertyData.PropertyValueCont = "ジャーナル"
-                    Case 2
+                    Case PrinterStation.Receipt
                         PropertyData.PropertyValue = "PTR_S_RECEIPT"
                         PropertyData.PropertyValueCont = "レシート"
-                    Case 4
+                    Case PrinterStation.Slip
                         PropertyData.PropertyValue = "PTR_S_SLIP"
                         PropertyData.PropertyValueCont = "スリップ"
-                    Case 32771
+                    Case PrinterStation.TwoReceiptJournal
                         PropertyData.PropertyValue = "PTR_TWO_RECEIPT_JOURNAL"
                         PropertyData.PropertyValueCont = "レシート,ジャーナル"
-                    Case 32773
+                    Case PrinterStation.TwoSlipJournal
                         PropertyData.PropertyValue = "PTR_TWO_SLIP_JOURNAL"
                         PropertyData.PropertyValueCont = "スリップ,ジャーナル"
-                    Case 32774
+                    Case PrinterStation.TwoSlipReceipt
                         PropertyData.PropertyValue = "PTR_TWO_SLIP_RECEIPT"
                         PropertyData.PropertyValueCont = "スリップ,レシート"
-                    Case &H0I
+                    Case PrinterStation.None
                         PropertyData.PropertyValue = "PrinterStation.None"
                         PropertyData.PropertyValueCont = "ステーション無し"
                 End Select
