@@ -26,7 +26,6 @@ Partial Module OposMacro
             nListIndex = fMainForm.frmOposPrinter.cmbDeviceName(0).SelectedIndex
             strDeviceName = fMainForm.frmOposPrinter.dicPrinterlist.Item(nListIndex)
             '-------------------------------------------------------------
-            'ñ≥Ç©ÇÍÇŒê∂ê¨
             If fMainForm.frmOposPrinter.dicPrinter.Count <= 0 Or fMainForm.frmOposPrinter.dicPrinter.ContainsKey(strDeviceName) = False Then
                 Call fMainForm.posPrinterDic(strDeviceName)
                 Call fMainForm.errCodeDic()
@@ -56,7 +55,6 @@ Partial Module OposMacro
             nListIndex = fMainForm.frmOposLDisplay.cmbDeviceName(2).SelectedIndex
             strDeviceName = fMainForm.frmOposLDisplay.diclDisplaylist.Item(nListIndex)
             '-------------------------------------------------------------
-            'ñ≥Ç©ÇÍÇŒê∂ê¨
             If fMainForm.frmOposLDisplay.diclDisplay.Count <= 0 Or fMainForm.frmOposLDisplay.diclDisplay.ContainsKey(strDeviceName) = False Then
                 Call fMainForm.LinedisplayDic(strDeviceName)
                 Call fMainForm.errCodeDic()
@@ -107,7 +105,6 @@ Partial Module OposMacro
         nListIndex = fMainForm.frmOposLDisplay.cmbDeviceName(2).SelectedIndex
         strDeviceName = fMainForm.frmOposLDisplay.diclDisplaylist.Item(nListIndex)
         '-------------------------------------------------------------
-        'ñ≥Ç©ÇÍÇŒê∂ê¨
         If fMainForm.frmOposLDisplay.diclDisplay.Count <= 0 Or fMainForm.frmOposLDisplay.diclDisplay.ContainsKey(strDeviceName) = False Then
             Call fMainForm.LinedisplayDic(strDeviceName)
             Call fMainForm.errCodeDic()
@@ -147,7 +144,6 @@ Partial Module OposMacro
         nListIndex = fMainForm.frmOposLDisplay.cmbDeviceName(2).SelectedIndex
         strDeviceName = fMainForm.frmOposLDisplay.diclDisplaylist.Item(nListIndex)
         '-------------------------------------------------------------
-        'ñ≥Ç©ÇÍÇŒê∂ê¨
         If fMainForm.frmOposLDisplay.diclDisplay.Count <= 0 Or fMainForm.frmOposLDisplay.diclDisplay.ContainsKey(strDeviceName) = False Then
             Call fMainForm.LinedisplayDic(strDeviceName)
             Call fMainForm.errCodeDic()
@@ -201,7 +197,6 @@ Partial Module OposMacro
         nListIndex = fMainForm.frmOposLDisplay.cmbDeviceName(2).SelectedIndex
         strDeviceName = fMainForm.frmOposLDisplay.diclDisplaylist.Item(nListIndex)
         '-------------------------------------------------------------
-        'ñ≥Ç©ÇÍÇŒê∂ê¨
         If fMainForm.frmOposLDisplay.diclDisplay.Count <= 0 Or fMainForm.frmOposLDisplay.diclDisplay.ContainsKey(strDeviceName) = False Then
             Call fMainForm.LinedisplayDic(strDeviceName)
             Call fMainForm.errCodeDic()
@@ -241,7 +236,6 @@ Partial Module OposMacro
         nListIndex = fMainForm.frmOposLDisplay.cmbDeviceName(2).SelectedIndex
         strDeviceName = fMainForm.frmOposLDisplay.diclDisplaylist.Item(nListIndex)
         '-------------------------------------------------------------
-        'ñ≥Ç©ÇÍÇŒê∂ê¨
         If fMainForm.frmOposLDisplay.diclDisplay.Count <= 0 Or fMainForm.frmOposLDisplay.diclDisplay.ContainsKey(strDeviceName) = False Then
             Call fMainForm.LinedisplayDic(strDeviceName)
             Call fMainForm.errCodeDic()
@@ -280,7 +274,6 @@ Partial Module OposMacro
         nListIndex = fMainForm.frmOposLDisplay.cmbDeviceName(2).SelectedIndex
         strDeviceName = fMainForm.frmOposLDisplay.diclDisplaylist.Item(nListIndex)
         '-------------------------------------------------------------
-        'ñ≥Ç©ÇÍÇŒê∂ê¨
         If fMainForm.frmOposLDisplay.diclDisplay.Count <= 0 Or fMainForm.frmOposLDisplay.diclDisplay.ContainsKey(strDeviceName) = False Then
             Call fMainForm.LinedisplayDic(strDeviceName)
             Call fMainForm.errCodeDic()
@@ -308,18 +301,14 @@ Partial Module OposMacro
     ''' </summary>
     Public Sub Mac_ClearDescriptors()
         '-------------------------------------------------------------
-        Dim nData As Integer
         Dim nListIndex As Short
         Dim strDeviceName As String
         Dim objDisplay As LineDisplay
         Dim nResultCode As Integer
         '-------------------------------------------------------------
-        nData = 0
-        '-------------------------------------------------------------
         nListIndex = fMainForm.frmOposLDisplay.cmbDeviceName(2).SelectedIndex
         strDeviceName = fMainForm.frmOposLDisplay.diclDisplaylist.Item(nListIndex)
         '-------------------------------------------------------------
-        'ñ≥Ç©ÇÍÇŒê∂ê¨
         If fMainForm.frmOposLDisplay.diclDisplay.Count <= 0 Or fMainForm.frmOposLDisplay.diclDisplay.ContainsKey(strDeviceName) = False Then
             Call fMainForm.LinedisplayDic(strDeviceName)
             Call fMainForm.errCodeDic()
@@ -347,18 +336,14 @@ Partial Module OposMacro
     ''' </summary>
     Public Sub Mac_ClearText()
         '-------------------------------------------------------------
-        Dim nData As Integer
         Dim nListIndex As Short
         Dim strDeviceName As String
         Dim objDisplay As LineDisplay
         Dim nResultCode As Integer
         '-------------------------------------------------------------
-        nData = 0
-        '-------------------------------------------------------------
         nListIndex = fMainForm.frmOposLDisplay.cmbDeviceName(2).SelectedIndex
         strDeviceName = fMainForm.frmOposLDisplay.diclDisplaylist.Item(nListIndex)
         '-------------------------------------------------------------
-        'ñ≥Ç©ÇÍÇŒê∂ê¨
         If fMainForm.frmOposLDisplay.diclDisplay.Count <= 0 Or fMainForm.frmOposLDisplay.diclDisplay.ContainsKey(strDeviceName) = False Then
             Call fMainForm.LinedisplayDic(strDeviceName)
             Call fMainForm.errCodeDic()
@@ -409,7 +394,6 @@ Partial Module OposMacro
         nListIndex = fMainForm.frmOposLDisplay.cmbDeviceName(2).SelectedIndex
         strDeviceName = fMainForm.frmOposLDisplay.diclDisplaylist.Item(nListIndex)
         '-------------------------------------------------------------
-        'ñ≥Ç©ÇÍÇŒê∂ê¨
         If fMainForm.frmOposLDisplay.diclDisplay.Count <= 0 Or fMainForm.frmOposLDisplay.diclDisplay.ContainsKey(strDeviceName) = False Then
             Call fMainForm.LinedisplayDic(strDeviceName)
             Call fMainForm.errCodeDic()
@@ -459,7 +443,6 @@ Partial Module OposMacro
         nListIndex = fMainForm.frmOposLDisplay.cmbDeviceName(2).SelectedIndex
         strDeviceName = fMainForm.frmOposLDisplay.diclDisplaylist.Item(nListIndex)
         '-------------------------------------------------------------
-        'ñ≥Ç©ÇÍÇŒê∂ê¨
         If fMainForm.frmOposLDisplay.diclDisplay.Count <= 0 Or fMainForm.frmOposLDisplay.diclDisplay.ContainsKey(strDeviceName) = False Then
             Call fMainForm.LinedisplayDic(strDeviceName)
             Call fMainForm.errCodeDic()
@@ -499,7 +482,6 @@ Partial Module OposMacro
         nListIndex = fMainForm.frmOposLDisplay.cmbDeviceName(2).SelectedIndex
         strDeviceName = fMainForm.frmOposLDisplay.diclDisplaylist.Item(nListIndex)
         '-------------------------------------------------------------
-        'ñ≥Ç©ÇÍÇŒê∂ê¨
         If fMainForm.frmOposLDisplay.diclDisplay.Count <= 0 Or fMainForm.frmOposLDisplay.diclDisplay.ContainsKey(strDeviceName) = False Then
             Call fMainForm.LinedisplayDic(strDeviceName)
             Call fMainForm.errCodeDic()
@@ -572,7 +554,6 @@ Partial Module OposMacro
         nListIndex = fMainForm.frmOposLDisplay.cmbDeviceName(2).SelectedIndex
         strDeviceName = fMainForm.frmOposLDisplay.diclDisplaylist.Item(nListIndex)
         '-------------------------------------------------------------
-        'ñ≥Ç©ÇÍÇŒê∂ê¨
         If fMainForm.frmOposLDisplay.diclDisplay.Count <= 0 Or fMainForm.frmOposLDisplay.diclDisplay.ContainsKey(strDeviceName) = False Then
             Call fMainForm.LinedisplayDic(strDeviceName)
             Call fMainForm.errCodeDic()

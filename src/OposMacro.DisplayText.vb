@@ -1,11 +1,6 @@
 Option Strict Off
 Option Explicit On
 
-Imports Microsoft.VisualBasic.Compatibility
-Imports System.Exception
-Imports System.Text
-Imports System.Collections.Generic
-Imports System.Drawing.Printing
 Imports Microsoft.PointOfService
 
 

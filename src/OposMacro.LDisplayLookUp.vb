@@ -166,8 +166,6 @@ Partial Module OposMacro
                 ' プロパティの説明
                 PropertyData.PropertyCont = "Property変更時の戻り値の取得"
                 ' プロパティの値
-                Select Case fMainForm.dicErrCode(2).ResultCode
-                End Select
                 PropertyData.PropertyValue = OposErrorContents(fMainForm.dicErrCode(2).ResultCode)
 
             ' ResultCode and ResultCodeExtended are read from the error record dicErrCode(2), not

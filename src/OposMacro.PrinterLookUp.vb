@@ -149,8 +149,6 @@ Partial Module OposMacro
             Case "ResultCode", "9"
                 PropertyData.PropertyName = "ResultCode"
                 PropertyData.PropertyCont = "Property変更時の戻り値の取得"
-                Select Case fMainForm.dicErrCode.Item(0).ResultCode
-                End Select
                 PropertyData.PropertyValue = OposErrorContents(fMainForm.dicErrCode.Item(0).ResultCode)
             Case "ResultCodeExtended", "10"
                 PropertyData.PropertyName = "ResultCodeExtended"

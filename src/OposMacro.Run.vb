@@ -1,10 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-Imports VB = Microsoft.VisualBasic
 Imports Microsoft.PointOfService
-Imports Microsoft.Win32
-Imports System.Data.OleDb
 
 Partial Module OposMacro
 
