@@ -48,7 +48,7 @@ Module comOposLog
         ' Appends OutData to the file registered for LogNumber through comSetLogFile. Neither
         ' argument is changed, even though both are passed ByRef.
         Dim FileNumber As Short
-        Dim LogFileData As String
+        Dim LogFileName As String
 
         ' Same 1 to 10 range as comSetLogFile. A number outside it shows a message box and writes
         ' nothing.
@@ -65,10 +65,10 @@ Module comOposLog
 
         FileNumber = FreeFile()
 
-        LogFileData = comLogFile(LogNumber - 1)
+        LogFileName = comLogFile(LogNumber - 1)
 
         Dim dirpath As String
-        dirpath = System.IO.Path.GetDirectoryName(LogFileData)
+        dirpath = System.IO.Path.GetDirectoryName(LogFileName)
 
         ' GetDirectoryName returns an empty string for a bare file name. In that case nothing is
         ' created and the file is written relative to the current directory. CreateDirectory
@@ -83,7 +83,7 @@ Module comOposLog
         ' when the write fails, so earlier contents are kept and nothing stays open between writes. Print adds no line
         ' break, so OutData has to carry its own. There is no handler here, so any file error
         ' reaches the caller.
-        FileOpen(LogNumber, LogFileData, OpenMode.Append)
+        FileOpen(LogNumber, LogFileName, OpenMode.Append)
         Try
             Print(LogNumber, OutData)
         Finally
@@ -895,12 +895,12 @@ Module comOposLog
             ResultData = ResultData & vbTab & "OutputID" & " : " & Str(psprinter.OutputId) & vbNewLine
             ResultData = ResultData & vbTab & "PageModeArea" & " : " & psprinter.PageModeArea.ToString() & vbNewLine
             i = psprinter.PageModeDescriptor()
-            Dim existFlg As Integer
+            Dim intLabelLength As Integer
             ResultData = ResultData & vbTab & "PageModeDescriptor : "
-            existFlg = ResultData.Length
+            intLabelLength = ResultData.Length
             ' PageModeDescriptor is a bit set, so each flag is tested on its own and every match
-            ' is appended. existFlg is a character count, not a flag: it holds the text length
-            ' just after the label, and once the text has grown past it a " | " goes before the
+            ' is appended. intLabelLength holds the text length just after the label, and once
+            ' the text has grown past it a " | " goes before the
             ' next name. Example: with Barcode and Bitmap set the line reads
             ' "PageModeDescriptors.Barcode | PageModeDescriptors.Bitmap". Bits other than these
             ' five are not shown, and if only such bits are set the value after the colon stays
@@ -912,25 +912,25 @@ Module comOposLog
                     ResultData = ResultData & "PageModeDescriptors.Barcode"
                 End If
                 If (i And PageModes.BarcodeRotate) = PageModes.BarcodeRotate Then
-                    If ResultData.Length > existFlg Then
+                    If ResultData.Length > intLabelLength Then
                         ResultData = ResultData & " | "
                     End If
                     ResultData = ResultData & "PageModeDescriptors.BarcodeRotate"
                 End If
                 If (i And PageModes.Bitmap) = PageModes.Bitmap Then
-                    If ResultData.Length > existFlg Then
+                    If ResultData.Length > intLabelLength Then
                         ResultData = ResultData & " | "
                     End If
                     ResultData = ResultData & "PageModeDescriptors.Bitmap"
                 End If
                 If (i And PageModes.BitmapRotate) = PageModes.BitmapRotate Then
-                    If ResultData.Length > existFlg Then
+                    If ResultData.Length > intLabelLength Then
                         ResultData = ResultData & " | "
                     End If
                     ResultData = ResultData & "PageModeDescriptors.BitmapRotate"
                 End If
                 If (i And PageModes.Opaque) = PageModes.Opaque Then
-                    If ResultData.Length > existFlg Then
+                    If ResultData.Length > intLabelLength Then
                         ResultData = ResultData & " | "
                     End If
                     ResultData = ResultData & "PageModeDescriptors.Opaque"

@@ -21,14 +21,14 @@ Module OposProperty
         Dim LDisplayKey As String
 
         '初回起動時、0をセット。
-        Dim sndObjIdx As Short = CType(fMainForm.frmOposProp.lstProperties.SelectedIndex, Short)
+        Dim intSelectedIndex As Short = CType(fMainForm.frmOposProp.lstProperties.SelectedIndex, Short)
 
         ' SelectedIndex is -1 when no row is selected. Falling back to 0 selects the first row
         ' once the list is refilled, as long as the list is not left empty. The narrowing CType to
         ' Short would raise OverflowException only above 32767 rows, far more than the three fixed
         ' sections can add.
-        If sndObjIdx = -1 Then
-            sndObjIdx = 0
+        If intSelectedIndex = -1 Then
+            intSelectedIndex = 0
         End If
 
         ' The list is cleared before any device is read. If a read outside a Try raises later on,
@@ -217,11 +217,11 @@ Module OposProperty
                     ' sign in that position instead.
                     fMainForm.frmOposProp.lstProperties.Items.Add("AsyncMode : " & Str(objPrinter.AsyncMode))
 
-                    ' writHex holds each enum as an Integer, so every Select compares numbers. The
+                    ' intValue holds each enum as an Integer, so every Select compares numbers. The
                     ' figures in parentheses are part of the literal text, not read from the enum.
                     ' A value matching no Case is shown as its bare number.
-                    Dim writHex As Integer = objPrinter.CapCharacterSet
-                    Select Case writHex
+                    Dim intValue As Integer = objPrinter.CapCharacterSet
+                    Select Case intValue
                         Case CharacterSetCapability.Alpha
                             fMainForm.frmOposProp.lstProperties.Items.Add("CapCharacterSet : CharacterSetCapability.Alpha (1)")
 
@@ -238,7 +238,7 @@ Module OposProperty
                             fMainForm.frmOposProp.lstProperties.Items.Add("CapCharacterSet : CharacterSetCapability.Unicode (997)")
 
                         Case Else
-                            fMainForm.frmOposProp.lstProperties.Items.Add("CapCharacterSet : " & CStr(writHex))
+                            fMainForm.frmOposProp.lstProperties.Items.Add("CapCharacterSet : " & CStr(intValue))
                     End Select
 
                     fMainForm.frmOposProp.lstProperties.Items.Add("CapConcurrentJrnRec : " & Str(objPrinter.CapConcurrentJrnRec))
@@ -249,8 +249,8 @@ Module OposProperty
                     fMainForm.frmOposProp.lstProperties.Items.Add("CapJrn2Color : " & Str(objPrinter.CapJrn2Color))
                     fMainForm.frmOposProp.lstProperties.Items.Add("CapJrnBold : " & Str(objPrinter.CapJrnBold))
 
-                    writHex = objPrinter.CapJrnCartridgeSensor
-                    Select Case writHex
+                    intValue = objPrinter.CapJrnCartridgeSensor
+                    Select Case intValue
                         Case PrinterCartridgeSensors.None
                             fMainForm.frmOposProp.lstProperties.Items.Add("CapJrnCartridgeSensor : PrinterCartridgeSensors.None")
                         Case PrinterCartridgeSensors.Removed
@@ -262,11 +262,11 @@ Module OposProperty
                         Case PrinterCartridgeSensors.Cleaning
                             fMainForm.frmOposProp.lstProperties.Items.Add("CapJrnCartridgeSensor : PrinterCartridgeSensors.Cleaning")
                         Case Else
-                            fMainForm.frmOposProp.lstProperties.Items.Add("CapJrnCartridgeSensor : " & CStr(writHex))
+                            fMainForm.frmOposProp.lstProperties.Items.Add("CapJrnCartridgeSensor : " & CStr(intValue))
                     End Select
 
-                    writHex = objPrinter.CapJrnColor
-                    Select Case writHex
+                    intValue = objPrinter.CapJrnColor
+                    Select Case intValue
                         Case PrinterColors.None
                             fMainForm.frmOposProp.lstProperties.Items.Add("CapJrnColor : PrinterColors.None")
                         Case PrinterColors.Primary
@@ -292,7 +292,7 @@ Module OposProperty
                         Case PrinterColors.Full
                             fMainForm.frmOposProp.lstProperties.Items.Add("CapJrnColor : PrinterColors.Full")
                         Case Else
-                            fMainForm.frmOposProp.lstProperties.Items.Add("CapJrnColor : " & CStr(writHex))
+                            fMainForm.frmOposProp.lstProperties.Items.Add("CapJrnColor : " & CStr(intValue))
                     End Select
 
                     fMainForm.frmOposProp.lstProperties.Items.Add("CapJrnDhigh : " & Str(objPrinter.CapJrnDHigh))
@@ -311,8 +311,8 @@ Module OposProperty
                     If objPrinter.ServiceObjectVersion.CompareTo(New Version(1, 12)) >= 0 Then _
                     fMainForm.frmOposProp.lstProperties.Items.Add("CapStatisticsReporting : " & Str(objPrinter.CapStatisticsReporting))
 
-                    writHex = objPrinter.CapPowerReporting
-                    Select Case writHex
+                    intValue = objPrinter.CapPowerReporting
+                    Select Case intValue
                         Case PowerReporting.None
                             fMainForm.frmOposProp.lstProperties.Items.Add("CapPowerReporting : PowerReporting.None")
                         Case PowerReporting.Standard
@@ -320,7 +320,7 @@ Module OposProperty
                         Case PowerReporting.Advanced
                             fMainForm.frmOposProp.lstProperties.Items.Add("CapPowerReporting : PowerReporting.Advanced")
                         Case Else
-                            fMainForm.frmOposProp.lstProperties.Items.Add("CapPowerReporting : " & CStr(writHex))
+                            fMainForm.frmOposProp.lstProperties.Items.Add("CapPowerReporting : " & CStr(intValue))
                     End Select
 
                     fMainForm.frmOposProp.lstProperties.Items.Add("CapRec2Color : " & Str(objPrinter.CapRec2Color))
@@ -328,8 +328,8 @@ Module OposProperty
                     fMainForm.frmOposProp.lstProperties.Items.Add("CapRecBitmap : " & Str(objPrinter.CapRecBitmap))
                     fMainForm.frmOposProp.lstProperties.Items.Add("CapRecBold : " & Str(objPrinter.CapRecBold))
 
-                    writHex = objPrinter.CapRecCartridgeSensor
-                    Select Case writHex
+                    intValue = objPrinter.CapRecCartridgeSensor
+                    Select Case intValue
                         Case PrinterCartridgeSensors.None
                             fMainForm.frmOposProp.lstProperties.Items.Add("CapRecCartridgeSensor : PrinterCartridgeSensors.None")
                         Case PrinterCartridgeSensors.Removed
@@ -341,11 +341,11 @@ Module OposProperty
                         Case PrinterCartridgeSensors.Cleaning
                             fMainForm.frmOposProp.lstProperties.Items.Add("CapRecCartridgeSensor : PrinterCartridgeSensors.Cleaning")
                         Case Else
-                            fMainForm.frmOposProp.lstProperties.Items.Add("CapRecCartridgeSensor : " & CStr(writHex))
+                            fMainForm.frmOposProp.lstProperties.Items.Add("CapRecCartridgeSensor : " & CStr(intValue))
                     End Select
 
-                    writHex = objPrinter.CapRecColor
-                    Select Case writHex
+                    intValue = objPrinter.CapRecColor
+                    Select Case intValue
                         Case PrinterColors.None
                             fMainForm.frmOposProp.lstProperties.Items.Add("CapRecColor : PrinterColors.None")
                         Case PrinterColors.Primary
@@ -371,7 +371,7 @@ Module OposProperty
                         Case PrinterColors.Full
                             fMainForm.frmOposProp.lstProperties.Items.Add("CapRecColor : PrinterColors.Full")
                         Case Else
-                            fMainForm.frmOposProp.lstProperties.Items.Add("CapRecColor : " & CStr(writHex))
+                            fMainForm.frmOposProp.lstProperties.Items.Add("CapRecColor : " & CStr(intValue))
                     End Select
 
                     fMainForm.frmOposProp.lstProperties.Items.Add("CapRecDhigh : " & Str(objPrinter.CapRecDHigh))
@@ -381,8 +381,8 @@ Module OposProperty
                     fMainForm.frmOposProp.lstProperties.Items.Add("CapRecItalic : " & Str(objPrinter.CapRecItalic))
                     fMainForm.frmOposProp.lstProperties.Items.Add("CapRecLeft90 : " & Str(objPrinter.CapRecLeft90))
 
-                    writHex = objPrinter.CapRecMarkFeed
-                    Select Case writHex
+                    intValue = objPrinter.CapRecMarkFeed
+                    Select Case intValue
                         Case PrinterMarkFeeds.None
                             fMainForm.frmOposProp.lstProperties.Items.Add("CapRecMarkFeed : PrinterMarkFeeds.None")
                         Case PrinterMarkFeeds.ToTakeup
@@ -394,7 +394,7 @@ Module OposProperty
                         Case PrinterMarkFeeds.ToNextTopOfForm
                             fMainForm.frmOposProp.lstProperties.Items.Add("CapRecMarkFeed : PrinterMarkFeeds.NextTopOfForm")
                         Case Else
-                            fMainForm.frmOposProp.lstProperties.Items.Add("CapRecMarkFeed : " & CStr(writHex))
+                            fMainForm.frmOposProp.lstProperties.Items.Add("CapRecMarkFeed : " & CStr(intValue))
                     End Select
 
                     fMainForm.frmOposProp.lstProperties.Items.Add("CapRecNearEndSensor : " & Str(objPrinter.CapRecNearEndSensor))
@@ -411,8 +411,8 @@ Module OposProperty
                     fMainForm.frmOposProp.lstProperties.Items.Add("CapSlpBold : " & Str(objPrinter.CapSlpBold))
                     fMainForm.frmOposProp.lstProperties.Items.Add("CapSlpBothSidesPrint : " & Str(objPrinter.CapSlpBothSidesPrint))
 
-                    writHex = objPrinter.CapSlpCartridgeSensor
-                    Select Case writHex
+                    intValue = objPrinter.CapSlpCartridgeSensor
+                    Select Case intValue
                         Case PrinterCartridgeSensors.None
                             fMainForm.frmOposProp.lstProperties.Items.Add("CapSlpCartridgeSensor : PrinterCartridgeSensors.None")
                         Case PrinterCartridgeSensors.Removed
@@ -424,11 +424,11 @@ Module OposProperty
                         Case PrinterCartridgeSensors.Cleaning
                             fMainForm.frmOposProp.lstProperties.Items.Add("CapSlpCartridgeSensor : PrinterCartridgeSensors.Cleaning")
                         Case Else
-                            fMainForm.frmOposProp.lstProperties.Items.Add("CapSlpCartridgeSensor : " & CStr(writHex))
+                            fMainForm.frmOposProp.lstProperties.Items.Add("CapSlpCartridgeSensor : " & CStr(intValue))
                     End Select
 
-                    writHex = objPrinter.CapSlpColor
-                    Select Case writHex
+                    intValue = objPrinter.CapSlpColor
+                    Select Case intValue
                         Case PrinterColors.None
                             fMainForm.frmOposProp.lstProperties.Items.Add("CapSlpColor : PrinterColors.None")
                         Case PrinterColors.Primary
@@ -454,7 +454,7 @@ Module OposProperty
                         Case PrinterColors.Full
                             fMainForm.frmOposProp.lstProperties.Items.Add("CapSlpColor : PrinterColors.Full")
                         Case Else
-                            fMainForm.frmOposProp.lstProperties.Items.Add("CapSlpColor : " & CStr(writHex))
+                            fMainForm.frmOposProp.lstProperties.Items.Add("CapSlpColor : " & CStr(intValue))
                     End Select
 
 
@@ -480,21 +480,21 @@ Module OposProperty
                     If objPrinter.ServiceObjectVersion.CompareTo(New Version(1, 12)) >= 0 Then _
                     fMainForm.frmOposProp.lstProperties.Items.Add("CapUpdateStatistics : " & Str(objPrinter.CapUpdateStatistics))
 
-                    writHex = objPrinter.CartridgeNotify
-                    Select Case writHex
+                    intValue = objPrinter.CartridgeNotify
+                    Select Case intValue
                         Case PrinterCartridgeNotify.Disabled
                             fMainForm.frmOposProp.lstProperties.Items.Add("CartridgeNotify : PrinterCartridgeNotify.Disabled")
                         Case PrinterCartridgeNotify.Enabled
                             fMainForm.frmOposProp.lstProperties.Items.Add("CartridgeNotify : PrinterCartridgeNotify.Enabled")
                         Case Else
-                            fMainForm.frmOposProp.lstProperties.Items.Add("CartridgeNotify : " & CStr(writHex))
+                            fMainForm.frmOposProp.lstProperties.Items.Add("CartridgeNotify : " & CStr(intValue))
                     End Select
 
                     ' The Catch swallows any exception from the read and writes the name with an
                     ' empty value, so the rows after it still appear.
                     Try
-                        writHex = objPrinter.CharacterSet
-                        Select Case writHex
+                        intValue = objPrinter.CharacterSet
+                        Select Case intValue
                             ' These three are compared as literal numbers, not as enum members.
                             ' Each label names the constant and repeats its number.
                             Case 997
@@ -504,7 +504,7 @@ Module OposProperty
                             Case 999
                                 fMainForm.frmOposProp.lstProperties.Items.Add("CharacterSet : CharacterSetAnsi (999)")
                             Case Else
-                                fMainForm.frmOposProp.lstProperties.Items.Add("CharacterSet : " & CStr(writHex))
+                                fMainForm.frmOposProp.lstProperties.Items.Add("CharacterSet : " & CStr(intValue))
                         End Select
                     Catch ex As Exception
                         fMainForm.frmOposProp.lstProperties.Items.Add("CharacterSet : ")
@@ -536,8 +536,8 @@ Module OposProperty
                     fMainForm.frmOposProp.lstProperties.Items.Add("ErrorCode : " & CType(fMainForm.dicErrCode(ErrDevice.ePOSPrinter).ResultCode, Microsoft.PointOfService.ErrorCode).ToString())
                     fMainForm.frmOposProp.lstProperties.Items.Add("ErrorCodeExtended : " & fMainForm.dicErrCode(ErrDevice.ePOSPrinter).ResultCodeExtended.ToString())
 
-                    writHex = objPrinter.ErrorLevel
-                    Select Case writHex
+                    intValue = objPrinter.ErrorLevel
+                    Select Case intValue
                         Case PrinterErrorLevel.None
                             fMainForm.frmOposProp.lstProperties.Items.Add("ErrorLevel : PrinterErrorLevel.None")
                         Case PrinterErrorLevel.Recoverable
@@ -545,11 +545,11 @@ Module OposProperty
                         Case PrinterErrorLevel.Fatal
                             fMainForm.frmOposProp.lstProperties.Items.Add("ErrorLevel : PrinterErrorLevel.Fatal")
                         Case Else
-                            fMainForm.frmOposProp.lstProperties.Items.Add("ErrorLevel : " & CStr(writHex))
+                            fMainForm.frmOposProp.lstProperties.Items.Add("ErrorLevel : " & CStr(intValue))
                     End Select
 
-                    writHex = objPrinter.ErrorStation
-                    Select Case writHex
+                    intValue = objPrinter.ErrorStation
+                    Select Case intValue
                         Case PrinterStation.Journal
                             fMainForm.frmOposProp.lstProperties.Items.Add("ErrorStation : PrinterStation.Journal")
                         Case PrinterStation.Receipt
@@ -572,7 +572,7 @@ Module OposProperty
                         Case PrinterStation.TwoSlipReceipt
                             fMainForm.frmOposProp.lstProperties.Items.Add("ErrorStation : PrinterStation.TwoSlipReceipt")
                         Case Else
-                            fMainForm.frmOposProp.lstProperties.Items.Add("ErrorStation : " & CStr(writHex))
+                            fMainForm.frmOposProp.lstProperties.Items.Add("ErrorStation : " & CStr(intValue))
                     End Select
 
                     fMainForm.frmOposProp.lstProperties.Items.Add("ErrorString : " & objPrinter.ErrorString)
@@ -583,8 +583,8 @@ Module OposProperty
                     fMainForm.frmOposProp.lstProperties.Items.Add("FreezeEvents : " & Str(objPrinter.FreezeEvents))
 
                     Try
-                        writHex = objPrinter.JrnCartridgeState
-                        Select Case writHex
+                        intValue = objPrinter.JrnCartridgeState
+                        Select Case intValue
                             Case PrinterCartridgeStates.Unknown
                                 fMainForm.frmOposProp.lstProperties.Items.Add("JrnCartridgeState : PrinterCartridgeStates.Unknown")
                             Case PrinterCartridgeStates.OK
@@ -598,7 +598,7 @@ Module OposProperty
                             Case PrinterCartridgeStates.Cleaning
                                 fMainForm.frmOposProp.lstProperties.Items.Add("JrnCartridgeState : PrinterCartridgeStates.Cleaning")
                             Case Else
-                                fMainForm.frmOposProp.lstProperties.Items.Add("JrnCartridgeState : " & CStr(writHex))
+                                fMainForm.frmOposProp.lstProperties.Items.Add("JrnCartridgeState : " & CStr(intValue))
                         End Select
                     Catch ex As Exception
                         fMainForm.frmOposProp.lstProperties.Items.Add("JrnCartridgeState : ")
@@ -662,8 +662,8 @@ Module OposProperty
                     If objPrinter.ServiceObjectVersion.CompareTo(New Version(1, 12)) >= 0 Then _
                     fMainForm.frmOposProp.lstProperties.Items.Add("MapCharacterSet : " & Str(objPrinter.MapCharacterSet))
 
-                    writHex = objPrinter.MapMode
-                    Select Case writHex
+                    intValue = objPrinter.MapMode
+                    Select Case intValue
                         Case Microsoft.PointOfService.MapMode.Dots
                             fMainForm.frmOposProp.lstProperties.Items.Add("MapMode : MapMode.Dots")
                         Case Microsoft.PointOfService.MapMode.Twips
@@ -673,7 +673,7 @@ Module OposProperty
                         Case Microsoft.PointOfService.MapMode.Metric
                             fMainForm.frmOposProp.lstProperties.Items.Add("MapMode : MapMode.Metric")
                         Case Else
-                            fMainForm.frmOposProp.lstProperties.Items.Add("MapMode : " & CStr(writHex))
+                            fMainForm.frmOposProp.lstProperties.Items.Add("MapMode : " & CStr(intValue))
                     End Select
 
                     fMainForm.frmOposProp.lstProperties.Items.Add("OutputID : " & Str(objPrinter.OutputId))
@@ -740,8 +740,8 @@ Label3:
                     fMainForm.frmOposProp.lstProperties.Items.Add("PageModePrintArea : " & _
                     objPrinter.PageModePrintArea.ToString())
 
-                    writHex = objPrinter.PageModePrintDirection
-                    Select Case writHex
+                    intValue = objPrinter.PageModePrintDirection
+                    Select Case intValue
 
                         Case PageModePrintDirection.BottomToTop
                             fMainForm.frmOposProp.lstProperties.Items.Add("PageModePrintDirection : PageModePrintDirection.BottomToTop")
@@ -757,11 +757,11 @@ Label3:
                             fMainForm.frmOposProp.lstProperties.Items.Add( _
                     "PageModePrintDirection : PageModePrintDirection.TopToBottom")
                         Case Else
-                            fMainForm.frmOposProp.lstProperties.Items.Add("PageModePrintDirection : " & CStr(writHex))
+                            fMainForm.frmOposProp.lstProperties.Items.Add("PageModePrintDirection : " & CStr(intValue))
                     End Select
 
-                    writHex = objPrinter.PageModeStation
-                    Select Case writHex
+                    intValue = objPrinter.PageModeStation
+                    Select Case intValue
                         Case PrinterStation.Journal
                             fMainForm.frmOposProp.lstProperties.Items.Add("PageModeStation : PrinterStation.Journal")
                         Case PrinterStation.None
@@ -777,23 +777,23 @@ Label3:
                         Case PrinterStation.TwoSlipReceipt
                             fMainForm.frmOposProp.lstProperties.Items.Add("PageModeStation : PrinterStation.TwoSlipReceipt")
                         Case Else
-                            fMainForm.frmOposProp.lstProperties.Items.Add("PageModeStation : " & CStr(writHex))
+                            fMainForm.frmOposProp.lstProperties.Items.Add("PageModeStation : " & CStr(intValue))
                     End Select
 
                     fMainForm.frmOposProp.lstProperties.Items.Add("PageModeVerticalPosition : " & Str(objPrinter.PageModeVerticalPosition))
 
-                    writHex = objPrinter.PowerNotify
-                    Select Case writHex
+                    intValue = objPrinter.PowerNotify
+                    Select Case intValue
                         Case PowerNotification.Disabled
                             fMainForm.frmOposProp.lstProperties.Items.Add("PowerNotify : PowerNotification.Disabled")
                         Case PowerNotification.Enabled
                             fMainForm.frmOposProp.lstProperties.Items.Add("PowerNotify : PowerNotification.Enabled")
                         Case Else
-                            fMainForm.frmOposProp.lstProperties.Items.Add("PowerNotify : " & CStr(writHex))
+                            fMainForm.frmOposProp.lstProperties.Items.Add("PowerNotify : " & CStr(intValue))
                     End Select
 
-                    writHex = objPrinter.PowerState
-                    Select Case writHex
+                    intValue = objPrinter.PowerState
+                    Select Case intValue
                         Case PowerState.Unknown
                             fMainForm.frmOposProp.lstProperties.Items.Add("PowerState : PowerState.Unknown")
                         Case PowerState.Online
@@ -805,7 +805,7 @@ Label3:
                         Case PowerState.OffOffline
                             fMainForm.frmOposProp.lstProperties.Items.Add("PowerState : PowerState.OffOffline")
                         Case Else
-                            fMainForm.frmOposProp.lstProperties.Items.Add("PowerState : " & CStr(writHex))
+                            fMainForm.frmOposProp.lstProperties.Items.Add("PowerState : " & CStr(intValue))
                     End Select
 
                     intProp = objPrinter.RecBarCodeRotationList
@@ -819,9 +819,9 @@ Label3:
                     End If
 
                     Try
-                        writHex = objPrinter.RecCartridgeState
+                        intValue = objPrinter.RecCartridgeState
 
-                        Select Case writHex
+                        Select Case intValue
                             Case PrinterCartridgeStates.Unknown
                                 fMainForm.frmOposProp.lstProperties.Items.Add("RecCartridgeState : PrinterCartridgeStates.Unknown")
                             Case PrinterCartridgeStates.OK
@@ -835,7 +835,7 @@ Label3:
                             Case PrinterCartridgeStates.Cleaning
                                 fMainForm.frmOposProp.lstProperties.Items.Add("RecCartridgeState : PrinterCartridgeStates.Cleaning")
                             Case Else
-                                fMainForm.frmOposProp.lstProperties.Items.Add("RecCartridgeState : " & CStr(writHex))
+                                fMainForm.frmOposProp.lstProperties.Items.Add("RecCartridgeState : " & CStr(intValue))
                         End Select
 
                     Catch ex As Exception
@@ -911,8 +911,8 @@ Label3:
                         fMainForm.frmOposProp.lstProperties.Items.Add("RecSidewaysMaxLines : ")
                     End Try
 
-                    writHex = objPrinter.RotateSpecial
-                    Select Case writHex
+                    intValue = objPrinter.RotateSpecial
+                    Select Case intValue
                         Case Rotation.Normal
                             fMainForm.frmOposProp.lstProperties.Items.Add("RotateSpecial : Rotation.Normal")
                         Case Rotation.Right90
@@ -922,7 +922,7 @@ Label3:
                         Case Rotation.Rotate180
                             fMainForm.frmOposProp.lstProperties.Items.Add("RotateSpecial : Rotation.Rotate180")
                         Case Else
-                            fMainForm.frmOposProp.lstProperties.Items.Add("RotateSpecial : " & CStr(writHex))
+                            fMainForm.frmOposProp.lstProperties.Items.Add("RotateSpecial : " & CStr(intValue))
                     End Select
 
                     fMainForm.frmOposProp.lstProperties.Items.Add("ServiceObjectDescription : " & _
@@ -948,8 +948,8 @@ Label3:
                     End If
 
                     Try
-                        writHex = objPrinter.SlpCartridgeState
-                        Select Case writHex
+                        intValue = objPrinter.SlpCartridgeState
+                        Select Case intValue
                             Case PrinterCartridgeStates.Unknown
                                 fMainForm.frmOposProp.lstProperties.Items.Add("SlpCartridgeState : PrinterCartridgeStates.Unknown")
                             Case PrinterCartridgeStates.OK
@@ -963,7 +963,7 @@ Label3:
                             Case PrinterCartridgeStates.Cleaning
                                 fMainForm.frmOposProp.lstProperties.Items.Add("SlpCartridgeState : PrinterCartridgeStates.Cleaning")
                             Case Else
-                                fMainForm.frmOposProp.lstProperties.Items.Add("SlpCartridgeState : " & CStr(writHex))
+                                fMainForm.frmOposProp.lstProperties.Items.Add("SlpCartridgeState : " & CStr(intValue))
                         End Select
                     Catch ex As Exception
                         fMainForm.frmOposProp.lstProperties.Items.Add("SlpCartridgeState : ")
@@ -1055,8 +1055,8 @@ Label3:
 
                     ' Every section, open or closed, ends with its State row. A value outside the
                     ' four listed states prints as a number.
-                    writHex = objPrinter.State
-                    Select Case writHex
+                    intValue = objPrinter.State
+                    Select Case intValue
                         Case ControlState.Closed
                             fMainForm.frmOposProp.lstProperties.Items.Add("State : ControlState.Closed")
                         Case ControlState.Idle
@@ -1066,7 +1066,7 @@ Label3:
                         Case ControlState.Error
                             fMainForm.frmOposProp.lstProperties.Items.Add("State : ControlState.Error")
                         Case Else
-                            fMainForm.frmOposProp.lstProperties.Items.Add("State : " & CStr(writHex))
+                            fMainForm.frmOposProp.lstProperties.Items.Add("State : " & CStr(intValue))
                     End Select
                 End If
             End If
@@ -1121,10 +1121,10 @@ Label3:
                     ' printer's, and kept in its own pair of fields.
                     oposDrwDevDescriptionFullString = CashDrawer.DeviceDescription
                     oposDrwDevDescriptionMyString = Left(oposDrwDevDescriptionFullString, 15)
-                    Dim writHex As Integer
+                    Dim intValue As Integer
 
-                    writHex = CashDrawer.CapPowerReporting
-                    Select Case writHex
+                    intValue = CashDrawer.CapPowerReporting
+                    Select Case intValue
                         Case PowerReporting.None
                             fMainForm.frmOposProp.lstProperties.Items.Add("CapPowerReporting : PowerReporting.None")
                         Case PowerReporting.Standard
@@ -1161,18 +1161,18 @@ Label3:
                     fMainForm.frmOposProp.lstProperties.Items.Add("ErrorCodeExtended : " & fMainForm.dicErrCode(ErrDevice.eCashDrawer).ResultCodeExtended.ToString())
                     fMainForm.frmOposProp.lstProperties.Items.Add("FreezeEvents : " & Str(CashDrawer.FreezeEvents))
 
-                    writHex = CashDrawer.PowerNotify
-                    Select Case writHex
+                    intValue = CashDrawer.PowerNotify
+                    Select Case intValue
                         Case PowerNotification.Disabled
                             fMainForm.frmOposProp.lstProperties.Items.Add("PowerNotify : PowerNotification.Disabled")
                         Case PowerNotification.Enabled
                             fMainForm.frmOposProp.lstProperties.Items.Add("PowerNotify : PowerNotification.Enabled")
                         Case Else
-                            fMainForm.frmOposProp.lstProperties.Items.Add("PowerNotify : " & CStr(writHex))
+                            fMainForm.frmOposProp.lstProperties.Items.Add("PowerNotify : " & CStr(intValue))
                     End Select
 
-                    writHex = CashDrawer.PowerState
-                    Select Case writHex
+                    intValue = CashDrawer.PowerState
+                    Select Case intValue
                         Case PowerState.Unknown
                             fMainForm.frmOposProp.lstProperties.Items.Add("PowerState : PowerState.Unknown")
                         Case PowerState.Online
@@ -1184,7 +1184,7 @@ Label3:
                         Case PowerState.OffOffline
                             fMainForm.frmOposProp.lstProperties.Items.Add("PowerState : PowerState.OffOffline")
                         Case Else
-                            fMainForm.frmOposProp.lstProperties.Items.Add("PowerState : " & CStr(writHex))
+                            fMainForm.frmOposProp.lstProperties.Items.Add("PowerState : " & CStr(intValue))
                     End Select
 
                     fMainForm.frmOposProp.lstProperties.Items.Add("ServiceObjectDescription : " & _
@@ -1192,8 +1192,8 @@ Label3:
                     fMainForm.frmOposProp.lstProperties.Items.Add("ServiceObjectVersion : " & _
                     CashDrawer.ServiceObjectVersion.ToString())
 
-                    writHex = CashDrawer.State
-                    Select Case writHex
+                    intValue = CashDrawer.State
+                    Select Case intValue
                         Case ControlState.Closed
                             fMainForm.frmOposProp.lstProperties.Items.Add("State : ControlState.Closed")
                         Case ControlState.Idle
@@ -1203,7 +1203,7 @@ Label3:
                         Case ControlState.Error
                             fMainForm.frmOposProp.lstProperties.Items.Add("State : ControlState.Error")
                         Case Else
-                            fMainForm.frmOposProp.lstProperties.Items.Add("State : " & CStr(writHex))
+                            fMainForm.frmOposProp.lstProperties.Items.Add("State : " & CStr(intValue))
                     End Select
                 End If
             End If
@@ -1299,10 +1299,10 @@ Label3:
 
                     fMainForm.frmOposProp.lstProperties.Items.Add("BlinkRate : " & Str(LDisplay.BlinkRate))
                     fMainForm.frmOposProp.lstProperties.Items.Add("CapBitmap : " & Str(LDisplay.CapBitmap))
-                    Dim writHex As Integer
+                    Dim intValue As Integer
 
-                    writHex = LDisplay.CapBlink
-                    Select Case writHex
+                    intValue = LDisplay.CapBlink
+                    Select Case intValue
                         Case DisplayBlink.None
                             fMainForm.frmOposProp.lstProperties.Items.Add("CapBlink : DisplayBlink.None")
                         Case DisplayBlink.All
@@ -1310,14 +1310,14 @@ Label3:
                         Case DisplayBlink.Each
                             fMainForm.frmOposProp.lstProperties.Items.Add("CapBlink : DisplayBlink.Each")
                         Case Else
-                            fMainForm.frmOposProp.lstProperties.Items.Add("CapBlink : " & CStr(writHex))
+                            fMainForm.frmOposProp.lstProperties.Items.Add("CapBlink : " & CStr(intValue))
                     End Select
 
                     fMainForm.frmOposProp.lstProperties.Items.Add("CapBlinkRate : " & Str(LDisplay.CapBlinkRate))
                     fMainForm.frmOposProp.lstProperties.Items.Add("CapBrightness : " & Str(LDisplay.CapBrightness))
 
-                    writHex = LDisplay.CapCharacterSet
-                    Select Case writHex
+                    intValue = LDisplay.CapCharacterSet
+                    Select Case intValue
                         Case CharacterSetCapability.Numeric
                             fMainForm.frmOposProp.lstProperties.Items.Add("CapCharacterSet : CharacterSetCapability.Numeric")
                         Case CharacterSetCapability.Alpha
@@ -1329,11 +1329,11 @@ Label3:
                         Case CharacterSetCapability.Kanji
                             fMainForm.frmOposProp.lstProperties.Items.Add("CapCharacterSet : CharacterSetCapability.Kanji")
                         Case Else
-                            fMainForm.frmOposProp.lstProperties.Items.Add("CapCharacterSet : " & CStr(writHex))
+                            fMainForm.frmOposProp.lstProperties.Items.Add("CapCharacterSet : " & CStr(intValue))
                     End Select
 
-                    writHex = LDisplay.CapCursorType
-                    Select Case writHex
+                    intValue = LDisplay.CapCursorType
+                    Select Case intValue
                         Case DisplayCursors.None
                             fMainForm.frmOposProp.lstProperties.Items.Add("CapCursorType : DisplayCursors.None")
                         Case DisplayCursors.Fixed
@@ -1349,7 +1349,7 @@ Label3:
                         Case DisplayCursors.Other
                             fMainForm.frmOposProp.lstProperties.Items.Add("CapCursorType : DisplayCursors.Other")
                         Case Else
-                            fMainForm.frmOposProp.lstProperties.Items.Add("CapCursorType : " & CStr(writHex))
+                            fMainForm.frmOposProp.lstProperties.Items.Add("CapCursorType : " & CStr(intValue))
                     End Select
 
                     fMainForm.frmOposProp.lstProperties.Items.Add("CapCustomGlyph : " & Str(LDisplay.CapCustomGlyph))
@@ -1358,8 +1358,8 @@ Label3:
                     fMainForm.frmOposProp.lstProperties.Items.Add("CapICharWait : " & Str(LDisplay.CapICharWait))
                     fMainForm.frmOposProp.lstProperties.Items.Add("CapMapCharacterSet : " & Str(LDisplay.CapMapCharacterSet))
 
-                    writHex = LDisplay.CapPowerReporting
-                    Select Case writHex
+                    intValue = LDisplay.CapPowerReporting
+                    Select Case intValue
                         Case PowerReporting.None
                             fMainForm.frmOposProp.lstProperties.Items.Add("CapPowerReporting : PowerReporting.None")
                         Case PowerReporting.Standard
@@ -1367,21 +1367,21 @@ Label3:
                         Case PowerReporting.Advanced
                             fMainForm.frmOposProp.lstProperties.Items.Add("CapPowerReporting : PowerReporting.Advanced")
                         Case Else
-                            fMainForm.frmOposProp.lstProperties.Items.Add("CapPowerReporting : " & CStr(writHex))
+                            fMainForm.frmOposProp.lstProperties.Items.Add("CapPowerReporting : " & CStr(intValue))
                     End Select
 
-                    writHex = LDisplay.CapReadBack
-                    Select Case writHex
+                    intValue = LDisplay.CapReadBack
+                    Select Case intValue
                         Case DisplayReadBack.None
                             fMainForm.frmOposProp.lstProperties.Items.Add("CapReadBack : DisplayReadBack.None")
                         Case DisplayReadBack.Single
                             fMainForm.frmOposProp.lstProperties.Items.Add("CapReadBack : DisplayReadBack.Single")
                         Case Else
-                            fMainForm.frmOposProp.lstProperties.Items.Add("CapReadBack : " & CStr(writHex))
+                            fMainForm.frmOposProp.lstProperties.Items.Add("CapReadBack : " & CStr(intValue))
                     End Select
 
-                    writHex = LDisplay.CapReverse
-                    Select Case writHex
+                    intValue = LDisplay.CapReverse
+                    Select Case intValue
                         Case DisplayReverse.None
                             fMainForm.frmOposProp.lstProperties.Items.Add("CapReverse : DisplayReverse.None")
                         Case DisplayReverse.All
@@ -1389,7 +1389,7 @@ Label3:
                         Case DisplayReverse.Each
                             fMainForm.frmOposProp.lstProperties.Items.Add("CapReverse : DisplayReverse.Each")
                         Case Else
-                            fMainForm.frmOposProp.lstProperties.Items.Add("CapReverse : " & CStr(writHex))
+                            fMainForm.frmOposProp.lstProperties.Items.Add("CapReverse : " & CStr(intValue))
                     End Select
 
                     fMainForm.frmOposProp.lstProperties.Items.Add("CapScreenMode : " & Str(LDisplay.CapScreenMode))
@@ -1407,10 +1407,10 @@ Label3:
 
                     fMainForm.frmOposProp.lstProperties.Items.Add("CapVMarquee : " & Str(LDisplay.CapVMarquee))
 
-                    writHex = LDisplay.CharacterSet
-                    Select Case writHex
+                    intValue = LDisplay.CharacterSet
+                    Select Case intValue
                         ' These LineDisplay members are referenced through the class and compared
-                        ' numerically against writHex, like the enum cases above.
+                        ' numerically against intValue, like the enum cases above.
                         Case LineDisplay.CharacterSetUnicode
                             fMainForm.frmOposProp.lstProperties.Items.Add("CharacterSet : LineDisplay.CharacterSetUnicode")
                         Case LineDisplay.CharacterSetAscii
@@ -1418,7 +1418,7 @@ Label3:
                         Case LineDisplay.CharacterSetAnsi
                             fMainForm.frmOposProp.lstProperties.Items.Add("CharacterSet : LineDisplay.CharacterSetAnsi")
                         Case Else
-                            fMainForm.frmOposProp.lstProperties.Items.Add("CharacterSet : " & CStr(writHex))
+                            fMainForm.frmOposProp.lstProperties.Items.Add("CharacterSet : " & CStr(intValue))
                     End Select
 
                     fMainForm.frmOposProp.lstProperties.Items.Add("CharacterSetList : " & ConvListProperty( _
@@ -1431,8 +1431,8 @@ Label3:
                     fMainForm.frmOposProp.lstProperties.Items.Add("CursorColumn : " & Str(LDisplay.CursorColumn))
                     fMainForm.frmOposProp.lstProperties.Items.Add("CursorRow : " & Str(LDisplay.CursorRow))
 
-                    writHex = LDisplay.CursorType
-                    Select Case writHex
+                    intValue = LDisplay.CursorType
+                    Select Case intValue
                         Case DisplayCursors.None
                             fMainForm.frmOposProp.lstProperties.Items.Add("CursorType : DisplayCursors.None")
                         Case DisplayCursors.Block
@@ -1446,7 +1446,7 @@ Label3:
                         Case DisplayCursors.Other
                             fMainForm.frmOposProp.lstProperties.Items.Add("CursorType : DisplayCursors.Other")
                         Case Else
-                            fMainForm.frmOposProp.lstProperties.Items.Add("CursorType : " & CStr(writHex))
+                            fMainForm.frmOposProp.lstProperties.Items.Add("CursorType : " & CStr(intValue))
                     End Select
 
                     fMainForm.frmOposProp.lstProperties.Items.Add("CursorUpdate : " & Str(LDisplay.CursorUpdate))
@@ -1474,20 +1474,20 @@ Label3:
 
                     fMainForm.frmOposProp.lstProperties.Items.Add("MapCharacterSet : " & Str(LDisplay.MapCharacterSet))
 
-                    writHex = LDisplay.MarqueeFormat
-                    Select Case writHex
+                    intValue = LDisplay.MarqueeFormat
+                    Select Case intValue
                         Case DisplayMarqueeFormat.Walk
                             fMainForm.frmOposProp.lstProperties.Items.Add("MarqueeFormat : DisplayMarqueeFormat.Walk")
                         Case DisplayMarqueeFormat.Place
                             fMainForm.frmOposProp.lstProperties.Items.Add("MarqueeFormat : DisplayMarqueeFormat.Place")
                         Case Else
-                            fMainForm.frmOposProp.lstProperties.Items.Add("MarqueeFormat : " & CStr(writHex))
+                            fMainForm.frmOposProp.lstProperties.Items.Add("MarqueeFormat : " & CStr(intValue))
                     End Select
 
                     fMainForm.frmOposProp.lstProperties.Items.Add("MarqueeRepeatWait : " & Str(LDisplay.MarqueeRepeatWait))
 
-                    writHex = LDisplay.MarqueeType
-                    Select Case writHex
+                    intValue = LDisplay.MarqueeType
+                    Select Case intValue
                         Case DisplayMarqueeType.None
                             fMainForm.frmOposProp.lstProperties.Items.Add("MarqueeType : DisplayMarqueeType.None")
                         Case DisplayMarqueeType.Init
@@ -1501,26 +1501,26 @@ Label3:
                         Case DisplayMarqueeType.Right
                             fMainForm.frmOposProp.lstProperties.Items.Add("MarqueeType : DisplayMarqueeType.Right")
                         Case Else
-                            fMainForm.frmOposProp.lstProperties.Items.Add("MarqueeType : " & CStr(writHex))
+                            fMainForm.frmOposProp.lstProperties.Items.Add("MarqueeType : " & CStr(intValue))
                     End Select
 
                     fMainForm.frmOposProp.lstProperties.Items.Add("MarqueeUnitWait : " & Str(LDisplay.MarqueeUnitWait))
                     fMainForm.frmOposProp.lstProperties.Items.Add("MaximumX : " & Str(LDisplay.MaximumX))
                     fMainForm.frmOposProp.lstProperties.Items.Add("MaximumY : " & Str(LDisplay.MaximumY))
 
-                    writHex = LDisplay.PowerNotify
-                    Select Case writHex
+                    intValue = LDisplay.PowerNotify
+                    Select Case intValue
                         Case PowerNotification.Disabled
                             fMainForm.frmOposProp.lstProperties.Items.Add("PowerNotify : PowerNotification.Disabled")
                         Case PowerNotification.Enabled
                             fMainForm.frmOposProp.lstProperties.Items.Add("PowerNotify : PowerNotification.Enabled")
                         Case Else
-                            fMainForm.frmOposProp.lstProperties.Items.Add("PowerNotify : " & CStr(writHex))
+                            fMainForm.frmOposProp.lstProperties.Items.Add("PowerNotify : " & CStr(intValue))
                     End Select
 
 
-                    writHex = LDisplay.PowerState
-                    Select Case writHex
+                    intValue = LDisplay.PowerState
+                    Select Case intValue
                         Case PowerState.Unknown
                             fMainForm.frmOposProp.lstProperties.Items.Add("PowerState : PowerState.Unknown")
                         Case PowerState.Online
@@ -1532,7 +1532,7 @@ Label3:
                         Case PowerState.OffOffline
                             fMainForm.frmOposProp.lstProperties.Items.Add("PowerState : PowerState.OffOffline")
                         Case Else
-                            fMainForm.frmOposProp.lstProperties.Items.Add("PowerState : " & CStr(writHex))
+                            fMainForm.frmOposProp.lstProperties.Items.Add("PowerState : " & CStr(intValue))
                     End Select
 
                     fMainForm.frmOposProp.lstProperties.Items.Add("Rows : " & Str(LDisplay.Rows))
@@ -1543,8 +1543,8 @@ Label3:
                     fMainForm.frmOposProp.lstProperties.Items.Add("ServiceObjectVersion : " & _
                     LDisplay.ServiceObjectVersion.ToString())
 
-                    writHex = LDisplay.State
-                    Select Case writHex
+                    intValue = LDisplay.State
+                    Select Case intValue
                         Case ControlState.Closed
                             fMainForm.frmOposProp.lstProperties.Items.Add("State : ControlState.Closed")
                         Case ControlState.Idle
@@ -1554,7 +1554,7 @@ Label3:
                         Case ControlState.Error
                             fMainForm.frmOposProp.lstProperties.Items.Add("State : ControlState.Error")
                         Case Else
-                            fMainForm.frmOposProp.lstProperties.Items.Add("State : " & CStr(writHex))
+                            fMainForm.frmOposProp.lstProperties.Items.Add("State : " & CStr(intValue))
                     End Select
 
                 End If
@@ -1565,9 +1565,9 @@ Label3:
         ' device, or a service object on the other side of the 1.12 version test, changes which
         ' property sits at a given row. The same index can therefore land on a different property,
         ' and if the list is now shorter than the index, nothing is selected.
-        If sndObjIdx < fMainForm.frmOposProp.lstProperties.Items.Count Then
-            fMainForm.frmOposProp.lstProperties.SelectedIndex = sndObjIdx
-            fMainForm.frmOposProp.lstProperties.SetSelected(sndObjIdx, True)
+        If intSelectedIndex < fMainForm.frmOposProp.lstProperties.Items.Count Then
+            fMainForm.frmOposProp.lstProperties.SelectedIndex = intSelectedIndex
+            fMainForm.frmOposProp.lstProperties.SetSelected(intSelectedIndex, True)
         End If
     End Sub
 
