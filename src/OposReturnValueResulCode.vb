@@ -58,28 +58,28 @@ Module OposReturnValueResulCode
         If intNotifyMode = 0 Then
             If fMainForm.dicErrCode.Item(0).ResultCode <> ErrorCode.Extended Then
                 ' Str adds a leading space for values that are not negative. Str(106) is " 106",
-                ' so the bracket shows "[ 106]" and CInt parses it back to 106.
-                fMainForm.frmOposResults.Results.Items.Add(TimeOfDay & " " & strMethodName & "-> " & OposErrorContents(CInt(Str(lngResult))) & "[" & Str(lngResult) & "]")
-                Outlog_1 = strMethodName & "-> " & OposErrorContents(CInt(Str(lngResult))) & "[" & Str(lngResult) & "]" & vbCrLf
+                ' so the bracket shows "[ 106]".
+                fMainForm.frmOposResults.Results.Items.Add(TimeOfDay & " " & strMethodName & "-> " & OposErrorContents(lngResult) & "[" & Str(lngResult) & "]")
+                Outlog_1 = strMethodName & "-> " & OposErrorContents(lngResult) & "[" & Str(lngResult) & "]" & vbCrLf
 
             Else
-                fMainForm.frmOposResults.Results.Items.Add(TimeOfDay & " " & strMethodName & "-> " & OposErrorContents(CInt(Str(lngResult))) & "[" & Str(lngResult) & "] EX=" & CStr(fMainForm.dicErrCode.Item(0).ResultCodeExtended))
-                Outlog_1 = strMethodName & "-> " & OposErrorContents(CInt(Str(lngResult))) & "[" & Str(lngResult) & "] EX=" & CStr(fMainForm.dicErrCode.Item(0).ResultCodeExtended) & vbCrLf
+                fMainForm.frmOposResults.Results.Items.Add(TimeOfDay & " " & strMethodName & "-> " & OposErrorContents(lngResult) & "[" & Str(lngResult) & "] EX=" & CStr(fMainForm.dicErrCode.Item(0).ResultCodeExtended))
+                Outlog_1 = strMethodName & "-> " & OposErrorContents(lngResult) & "[" & Str(lngResult) & "] EX=" & CStr(fMainForm.dicErrCode.Item(0).ResultCodeExtended) & vbCrLf
             End If
         ElseIf intNotifyMode = 1 Then
             Select Case strDeviceClassName
                 Case "PRN"
-                    fMainForm.frmOposResults.Results.Items.Add(TimeOfDay & " " & strMethodName & "-> " & OposErrorContents(CInt(Str(lngResult))) & "[" & Str(lngResult) & "]::EC=" & CStr(fMainForm.dicErrCode.Item(0).ResultCode) & " EX=" & fMainForm.dicErrCode.Item(0).ResultCodeExtended.ToString)
+                    fMainForm.frmOposResults.Results.Items.Add(TimeOfDay & " " & strMethodName & "-> " & OposErrorContents(lngResult) & "[" & Str(lngResult) & "]::EC=" & CStr(fMainForm.dicErrCode.Item(0).ResultCode) & " EX=" & fMainForm.dicErrCode.Item(0).ResultCodeExtended.ToString)
 
-                    Outlog_1 = "PRINTER " & strMethodName & "-> " & OposErrorContents(CInt(Str(lngResult))) & "[" & Str(lngResult) & "]::EC=" & CStr(fMainForm.dicErrCode.Item(0).ResultCode) & " EX=" & fMainForm.dicErrCode.Item(0).ResultCodeExtended.ToString & vbCrLf
+                    Outlog_1 = "PRINTER " & strMethodName & "-> " & OposErrorContents(lngResult) & "[" & Str(lngResult) & "]::EC=" & CStr(fMainForm.dicErrCode.Item(0).ResultCode) & " EX=" & fMainForm.dicErrCode.Item(0).ResultCodeExtended.ToString & vbCrLf
 
                 Case "DRW"
-                    fMainForm.frmOposResults.Results.Items.Add(TimeOfDay & " " & strMethodName & "-> " & OposErrorContents(CInt(Str(lngResult))) & "[" & Str(lngResult) & "]::EC=" & CStr(fMainForm.dicErrCode.Item(1).ResultCode) & " EX=" & fMainForm.dicErrCode.Item(1).ResultCodeExtended.ToString)
-                    Outlog_1 = "DRAWER " & strMethodName & "-> " & OposErrorContents(CInt(Str(lngResult))) & "[" & Str(lngResult) & "]::EC=" & CStr(fMainForm.dicErrCode.Item(1).ResultCode) & " EX=" & fMainForm.dicErrCode.Item(1).ResultCodeExtended.ToString & vbCrLf
+                    fMainForm.frmOposResults.Results.Items.Add(TimeOfDay & " " & strMethodName & "-> " & OposErrorContents(lngResult) & "[" & Str(lngResult) & "]::EC=" & CStr(fMainForm.dicErrCode.Item(1).ResultCode) & " EX=" & fMainForm.dicErrCode.Item(1).ResultCodeExtended.ToString)
+                    Outlog_1 = "DRAWER " & strMethodName & "-> " & OposErrorContents(lngResult) & "[" & Str(lngResult) & "]::EC=" & CStr(fMainForm.dicErrCode.Item(1).ResultCode) & " EX=" & fMainForm.dicErrCode.Item(1).ResultCodeExtended.ToString & vbCrLf
                 Case "DSP"
-                    fMainForm.frmOposResults.Results.Items.Add(TimeOfDay & " " & strMethodName & "-> " & OposErrorContents(CInt(Str(lngResult))) & "[" & Str(lngResult) & "]::EC=" & CStr(fMainForm.dicErrCode.Item(2).ResultCode) & " EX=" & fMainForm.dicErrCode.Item(2).ResultCodeExtended.ToString)
+                    fMainForm.frmOposResults.Results.Items.Add(TimeOfDay & " " & strMethodName & "-> " & OposErrorContents(lngResult) & "[" & Str(lngResult) & "]::EC=" & CStr(fMainForm.dicErrCode.Item(2).ResultCode) & " EX=" & fMainForm.dicErrCode.Item(2).ResultCodeExtended.ToString)
 
-                    Outlog_1 = "DISPLAY " & strMethodName & "-> " & OposErrorContents(CInt(Str(lngResult))) & "[" & Str(lngResult) & "]::EC=" & CStr(fMainForm.dicErrCode.Item(2).ResultCode) & " EX=" & fMainForm.dicErrCode.Item(2).ResultCodeExtended.ToString & vbCrLf
+                    Outlog_1 = "DISPLAY " & strMethodName & "-> " & OposErrorContents(lngResult) & "[" & Str(lngResult) & "]::EC=" & CStr(fMainForm.dicErrCode.Item(2).ResultCode) & " EX=" & fMainForm.dicErrCode.Item(2).ResultCodeExtended.ToString & vbCrLf
                 ' An unknown class name returns before the log write, so neither the list nor the
                 ' file gets a line.
                 Case Else
@@ -97,9 +97,6 @@ Module OposReturnValueResulCode
     ''' handled; "DRW" and any other name return without listing or logging.
     ''' </summary>
     Public Sub CheckHealthResult(ByRef strDeviceClassName As String, ByRef strMethodName As String, ByRef errCode As Integer, ByRef exCode As Integer, ByRef sResult As String)
-        Dim s1 As Integer
-        s1 = 1
-
         Select Case strDeviceClassName
             Case "PRN"
                 fMainForm.frmOposResults.Results.Items.Add(TimeOfDay & " " & strMethodName & "-> " & OposErrorContents(errCode) & "[" & Str(errCode) & "] EX=" & exCode.ToString & " RC=" & sResult)
@@ -111,8 +108,7 @@ Module OposReturnValueResulCode
             Case Else
                 Exit Sub
         End Select
-        ' s1 is always 1, the same first argument OposResult passes to comOutLogFile.
-        comOutLogFile(s1, Outlog_1)
+        comOutLogFile(1, Outlog_1)
     End Sub
 
 End Module

@@ -1135,7 +1135,7 @@ Label3:
                             ' Case Else here formats through System.Enum.ToString, which prints
                             ' the member name if one exists and the number otherwise. The other
                             ' Case Else branches print with CStr instead.
-                            fMainForm.frmOposProp.lstProperties.Items.Add("CapPowerReporting : " & CType(CashDrawer.CapPowerReporting, System.Enum).ToString())
+                            fMainForm.frmOposProp.lstProperties.Items.Add("CapPowerReporting : " & CashDrawer.CapPowerReporting.ToString())
                     End Select
 
                     ' These drawer rows follow the same 1.12 test as the printer rows, and are
