@@ -47,7 +47,6 @@ Module comOposLog
 
         ' Appends OutData to the file registered for LogNumber through comSetLogFile. Neither
         ' argument is changed, even though both are passed ByRef.
-        Dim FileNumber As Short
         Dim LogFileName As String
 
         ' Same 1 to 10 range as comSetLogFile. A number outside it shows a message box and writes
@@ -62,8 +61,6 @@ Module comOposLog
         If comLogFile(LogNumber - 1) = "" Or OutData = "" Then
             Exit Sub
         End If
-
-        FileNumber = FreeFile()
 
         LogFileName = comLogFile(LogNumber - 1)
 
