@@ -193,22 +193,20 @@ Module comOposLog
             End Select
             i = lnDisplay.CapReadBack
             Select Case i
-                ' CapReadBack and CapReverse are matched against literal numbers. The enum-style
-                ' names in the output are text labels only.
-                Case 0
+                Case DisplayReadBack.None
                     ResultData = ResultData & vbTab & "CapReadBack : DisplayReadBack.None" & vbNewLine
-                Case 1
+                Case DisplayReadBack.Single
                     ResultData = ResultData & vbTab & "CapReadBack : DisplayReadBack.DispCrbSingle" & vbNewLine
                 Case Else
                     ResultData = ResultData & vbTab & "CapReadBack : " & i & vbNewLine
             End Select
             i = lnDisplay.CapReverse
             Select Case i
-                Case 0
+                Case DisplayReverse.None
                     ResultData = ResultData & vbTab & "CapReverse : DisplayReverse.None" & vbNewLine
-                Case 1
+                Case DisplayReverse.All
                     ResultData = ResultData & vbTab & "CapReverse : DisplayReverse.All" & vbNewLine
-                Case 2
+                Case DisplayReverse.Each
                     ResultData = ResultData & vbTab & "CapReverse : DisplayReverse.Each" & vbNewLine
                 Case Else
                     ResultData = ResultData & vbTab & "CapReverse : " & i & vbNewLine
@@ -793,13 +791,11 @@ Module comOposLog
                     ResultData = ResultData & vbTab & "ErrorStation : PrinterStation.Journal Or PrinterStation.Slip" & vbNewLine
                 Case PrinterStation.Receipt Or PrinterStation.Slip
                     ResultData = ResultData & vbTab & "ErrorStation : PrinterStation.Receipt Or PrinterStation.Slip" & vbNewLine
-                ' These literal values are matched directly and labelled with the names in the
-                ' text. They are not taken from PrinterStation members.
-                Case 32771
+                Case PrinterStation.TwoReceiptJournal
                     ResultData = ResultData & vbTab & "ErrorStation : PrinterStation.TwoReceiptJournal" & vbNewLine
-                Case 32773
+                Case PrinterStation.TwoSlipJournal
                     ResultData = ResultData & vbTab & "ErrorStation : PrinterStation.TwoSlipJournal" & vbNewLine
-                Case 32774
+                Case PrinterStation.TwoSlipReceipt
                     ResultData = ResultData & vbTab & "ErrorStation : PrinterStation.TwoSlipReceipt" & vbNewLine
                 Case Else
                     ResultData = ResultData & vbTab & "ErrorStation : " & CStr(i) & vbNewLine
@@ -961,11 +957,11 @@ Module comOposLog
                     ResultData = ResultData & vbTab & "PageModeStation : PrinterStation.Receipt" & vbNewLine
                 Case PrinterStation.Slip
                     ResultData = ResultData & vbTab & "PageModeStation : PrinterStation.Slip" & vbNewLine
-                Case 32771
+                Case PrinterStation.TwoReceiptJournal
                     ResultData = ResultData & vbTab & "PageModeStation : PrinterStation.TwoReceiptJournal" & vbNewLine
-                Case 32773
+                Case PrinterStation.TwoSlipJournal
                     ResultData = ResultData & vbTab & "PageModeStation : PrinterStation.TwoSlipJournal" & vbNewLine
-                Case 32774
+                Case PrinterStation.TwoSlipReceipt
                     ResultData = ResultData & vbTab & "PageModeStation : PrinterStation.TwoSlipReceipt" & vbNewLine
                 Case Else
                     ResultData = ResultData & vbTab & "PageModeStation : " & CStr(i) & vbNewLine

@@ -495,13 +495,13 @@ Module OposProperty
                     Try
                         intValue = objPrinter.CharacterSet
                         Select Case intValue
-                            ' These three are compared as literal numbers, not as enum members.
+                            ' These three are the PosPrinter character set constants.
                             ' Each label names the constant and repeats its number.
-                            Case 997
+                            Case PosPrinter.CharacterSetUnicode
                                 fMainForm.frmOposProp.lstProperties.Items.Add("CharacterSet : CharacterSetUnicode (997)")
-                            Case 998
+                            Case PosPrinter.CharacterSetAscii
                                 fMainForm.frmOposProp.lstProperties.Items.Add("CharacterSet : CharacterSetAscii (998)")
-                            Case 999
+                            Case PosPrinter.CharacterSetAnsi
                                 fMainForm.frmOposProp.lstProperties.Items.Add("CharacterSet : CharacterSetAnsi (999)")
                             Case Else
                                 fMainForm.frmOposProp.lstProperties.Items.Add("CharacterSet : " & CStr(intValue))
@@ -685,19 +685,20 @@ Module OposProperty
 
                     ' PageModeDescriptor is read as a bit set. Zero is written as None, and GoTo
                     ' Label3 skips the generic Add below, so the row still appears only once.
-                    If intDescriptor = 0 Then
+                    If intDescriptor = PageModes.None Then
                         fMainForm.frmOposProp.lstProperties.Items.Add(strPageModeDescriptor & "PageModeDescriptors.None")
                         GoTo Label3
                     End If
 
-                    ' Bits are tested in the order 2, 8, 1, 4, 16, and that order sets the order
-                    ' of the names in the row. For example, a descriptor of 10 (bits 2 and 8)
+                    ' Bits are tested in the order Barcode, BarcodeRotate, Bitmap, BitmapRotate,
+                    ' Opaque, and that order sets the order of the names in the row. For example,
+                    ' a descriptor with Barcode and BarcodeRotate set
                     ' gives "PageModeDescriptor : PageModeDescriptors.Barcode |
                     ' PageModeDescriptors.BarcodeRotate".
-                    If (intDescriptor And 2) = 2 Then _
+                    If (intDescriptor And PageModes.Barcode) = PageModes.Barcode Then _
                     strPageModeDescriptor = strPageModeDescriptor & "PageModeDescriptors.Barcode"
 
-                    If (intDescriptor And 8) = 8 Then
+                    If (intDescriptor And PageModes.BarcodeRotate) = PageModes.BarcodeRotate Then
                         ' The prefix "PageModeDescriptor : " is exactly 21 characters long. A
                         ' longer string therefore means a name has already been appended, and " |
                         ' " is added before the next one. If the prefix text ever changes, this 21
@@ -708,28 +709,28 @@ Module OposProperty
                         strPageModeDescriptor = strPageModeDescriptor & "PageModeDescriptors.BarcodeRotate"
                     End If
 
-                    If (intDescriptor And 1) = 1 Then
+                    If (intDescriptor And PageModes.Bitmap) = PageModes.Bitmap Then
                         If strPageModeDescriptor.Length > 21 Then _
                         strPageModeDescriptor = strPageModeDescriptor & " | "
 
                         strPageModeDescriptor = strPageModeDescriptor & "PageModeDescriptors.Bitmap"
                     End If
 
-                    If (intDescriptor And 4) = 4 Then
+                    If (intDescriptor And PageModes.BitmapRotate) = PageModes.BitmapRotate Then
                         If strPageModeDescriptor.Length > 21 Then _
                         strPageModeDescriptor = strPageModeDescriptor & " | "
 
                         strPageModeDescriptor = strPageModeDescriptor & "PageModeDescriptors.BitmapRotate"
                     End If
 
-                    If (intDescriptor And 16) = 16 Then
+                    If (intDescriptor And PageModes.Opaque) = PageModes.Opaque Then
                         If strPageModeDescriptor.Length > 21 Then _
                         strPageModeDescriptor = strPageModeDescriptor & " | "
 
                         strPageModeDescriptor = strPageModeDescriptor & "PageModeDescriptors.Opaque"
                     End If
 
-                    ' Only bits 1, 2, 4, 8 and 16 get a name. A nonzero value that carries only
+                    ' Only these five bits get a name. A nonzero value that carries only
                     ' other bits, 32 for example, gives a row with the prefix and nothing after
                     ' it.
                     fMainForm.frmOposProp.lstProperties.Items.Add(strPageModeDescriptor)
@@ -1718,21 +1719,21 @@ Label3:
                             chrResult = objPrinter.SlpLineSpacing
 
                         Case "RotateSpecial"
-                            ' Only 1, 257, 258 and 259 move a radio button on the printer form,
-                            ' each to the option matching the Rotation member it assigns. Any
+                            ' Only the four Rotation members move a radio button on the printer
+                            ' form, each to the option matching the member it assigns. Any
                             ' other number goes straight to the property and leaves the radio
                             ' buttons as they were.
                             Select Case CType(SetValue, Integer)
-                                Case 1
+                                Case Rotation.Normal
                                     objPrinter.RotateSpecial = Rotation.Normal
                                     fMainForm.frmOposPrinter.optRpNormal.Checked = True 'True
-                                Case 257
+                                Case Rotation.Right90
                                     objPrinter.RotateSpecial = Rotation.Right90
                                     fMainForm.frmOposPrinter.optRpR90.Checked = True 'True
-                                Case 258
+                                Case Rotation.Left90
                                     objPrinter.RotateSpecial = Rotation.Left90
                                     fMainForm.frmOposPrinter.optRpL90.Checked = True 'True
-                                Case 259
+                                Case Rotation.Rotate180
                                     objPrinter.RotateSpecial = Rotation.Rotate180
                                     fMainForm.frmOposPrinter.optRp180.Checked = True 'True
                                 Case Else
@@ -1817,19 +1818,19 @@ Label3:
                             chrResult = objPrinter.PageModePrintArea.ToString()
 
                         Case "PageModePrintDirection"
-                            ' Numbers 0 to 4 are assigned as the named PageModePrintDirection
+                            ' Each value is assigned as one of the named PageModePrintDirection
                             ' members. Case Else passes any other number through the same implicit
                             ' conversion. The read-back logs the number, not the member name.
                             Select Case CType(SetValue, Integer)
-                                Case 2
+                                Case PageModePrintDirection.BottomToTop
                                     objPrinter.PageModePrintDirection = PageModePrintDirection.BottomToTop
-                                Case 1
+                                Case PageModePrintDirection.LeftToRight
                                     objPrinter.PageModePrintDirection = PageModePrintDirection.LeftToRight
-                                Case 0
+                                Case PageModePrintDirection.None
                                     objPrinter.PageModePrintDirection = PageModePrintDirection.None
-                                Case 3
+                                Case PageModePrintDirection.RightToLeft
                                     objPrinter.PageModePrintDirection = PageModePrintDirection.RightToLeft
-                                Case 4
+                                Case PageModePrintDirection.TopToBottom
                                     objPrinter.PageModePrintDirection = PageModePrintDirection.TopToBottom
                                 Case Else
                                     objPrinter.PageModePrintDirection = CType(SetValue, Integer)
