@@ -49,9 +49,9 @@ Module OposModule
     Public lngTextPosition As Integer
     Public lngBarcodeAlignment As Integer
     Public lngRotation As Integer
-    Public intPrnNameListCount As Short
-    Public intDrwNameListCount As Short
-    Public intDspNameListCount As Short
+    Public intPrnHeaderIndex As Short
+    Public intDrwHeaderIndex As Short
+    Public intDspHeaderIndex As Short
 
 #Region " API Definitions"
     Public Declare Function GetOpenFileName Lib "comdlg32.dll" Alias "GetOpenFileNameA" (ByRef pOpenfilename As OPENFILENAME) As Integer
@@ -184,27 +184,27 @@ Module OposModule
 
                 'パラメーターシートのファイルをオープン
                 Dim ds As New DataSet
-                Dim dt1 As DataTable, dt2 As DataTable, dt3 As DataTable
-                Dim dr1() As DataRow, dr2() As DataRow, dr3() As DataRow
+                Dim dtDevice As DataTable, dtProperty As DataTable, dtServiceObject As DataTable
+                Dim drDevice() As DataRow, drProperty() As DataRow, drServiceObject() As DataRow
                 ds.ReadXml(ParaFileName)
 
                 'ServiceObject_Idを求める
-                dt3 = ds.Tables("ServiceObject")
+                dtServiceObject = ds.Tables("ServiceObject")
                 ' The selected entry is comma-separated: field 2 is the service object name and
                 ' field 0 is the hardware path. These locate the ServiceObject row, then the
                 ' Device row, then the Property row.
-                dr3 = dt3.Select("Type = 'PosPrinter' And Name = '" & strSelectPrn.Split(",")(2) & "'")
-                Dim ServiceObject_Id As Integer = CInt(dr3(0).Item("ServiceObject_Id"))
+                drServiceObject = dtServiceObject.Select("Type = 'PosPrinter' And Name = '" & strSelectPrn.Split(",")(2) & "'")
+                Dim ServiceObject_Id As Integer = CInt(drServiceObject(0).Item("ServiceObject_Id"))
 
                 'Device_Idを求める
-                dt1 = ds.Tables("Device")
-                dr1 = dt1.Select("ServiceObject_Id = " & ServiceObject_Id.ToString & " And HardwarePath = '" & strSelectPrn.Split(",")(0) & "'")
-                Dim Device_Id As Integer = CInt(dr1(0).Item("Device_Id"))
+                dtDevice = ds.Tables("Device")
+                drDevice = dtDevice.Select("ServiceObject_Id = " & ServiceObject_Id.ToString & " And HardwarePath = '" & strSelectPrn.Split(",")(0) & "'")
+                Dim Device_Id As Integer = CInt(drDevice(0).Item("Device_Id"))
 
                 'プロパティのValueを求める
-                dt2 = ds.Tables("Property")
-                dr2 = dt2.Select("Device_Id = " & Device_Id.ToString & " And Name = '" & ValueName & "'")
-                StrUseNVRAM = CStr(dr2(0).Item("Value"))
+                dtProperty = ds.Tables("Property")
+                drProperty = dtProperty.Select("Device_Id = " & Device_Id.ToString & " And Name = '" & ValueName & "'")
+                StrUseNVRAM = CStr(drProperty(0).Item("Value"))
             Catch
 
             End Try
@@ -229,16 +229,16 @@ Module OposModule
         frm.Text = My.Resources.ResourceManager.GetString("str" & CShort(frm.Tag))
 
         'コントロールをロード
-        Dim objFontName As Object = frm.Font
+        Dim objFont As Object = frm.Font
 
         Dim strControlName As String
-        Dim HeaderText As Short
+        Dim intResNo As Short
         Dim OwnerCtl As Control
 
         ' Only the form's direct child controls are visited; controls inside containers keep their
         ' text and font.
         For Each OwnerCtl In frm.Controls
-            OwnerCtl.Font = objFontName
+            OwnerCtl.Font = objFont
             ' TypeName gives the runtime class name, so a class derived from Label or Button falls
             ' to Case Else.
             strControlName = TypeName(OwnerCtl)
@@ -301,24 +301,24 @@ Module OposModule
                         li.Text = My.Resources.ResourceManager.GetString("str" & CShort(li.Tag))
                     Next
                 Case "Button"
-                    HeaderText = 0
+                    intResNo = 0
                     ' Val returns 0 for a missing or non-numeric Tag, and such controls keep their
                     ' text.
-                    HeaderText = Val(OwnerCtl.Tag)
-                    If HeaderText > 0 Then
-                        OwnerCtl.Text = My.Resources.ResourceManager.GetString("str" & CStr(HeaderText))
+                    intResNo = Val(OwnerCtl.Tag)
+                    If intResNo > 0 Then
+                        OwnerCtl.Text = My.Resources.ResourceManager.GetString("str" & CStr(intResNo))
                     End If
                 Case "ListBox"
-                    HeaderText = 0
-                    HeaderText = Val(OwnerCtl.Tag)
-                    If HeaderText > 0 Then
-                        OwnerCtl.Text = My.Resources.ResourceManager.GetString("str" & CStr(HeaderText))
+                    intResNo = 0
+                    intResNo = Val(OwnerCtl.Tag)
+                    If intResNo > 0 Then
+                        OwnerCtl.Text = My.Resources.ResourceManager.GetString("str" & CStr(intResNo))
                     End If
                 Case Else
-                    HeaderText = 0
-                    HeaderText = Val(OwnerCtl.Tag)
-                    If HeaderText > 0 Then
-                        OwnerCtl.Text = My.Resources.ResourceManager.GetString("str" & CStr(HeaderText))
+                    intResNo = 0
+                    intResNo = Val(OwnerCtl.Tag)
+                    If intResNo > 0 Then
+                        OwnerCtl.Text = My.Resources.ResourceManager.GetString("str" & CStr(intResNo))
                     End If
             End Select
         Next
@@ -344,11 +344,11 @@ Module OposModule
     Public Sub Wait(ByRef PauseTime As Integer)
         If 0 = PauseTime Then Return
 
-        Dim cnt As Integer = CInt(DateAndTime.Timer())
+        Dim lngStart As Integer = CInt(DateAndTime.Timer())
         ' Timer counts seconds since midnight, and CInt rounds the start to a whole second. The
         ' real pause can be up to half a second off: starting at 100.4 s with 500 ms ends at 100.5
         ' s (0.1 s), while 100.6 s rounds to 101 and ends at 101.5 s (0.9 s).
-        Do While DateAndTime.Timer < cnt + PauseTime / 1000.0#
+        Do While DateAndTime.Timer < lngStart + PauseTime / 1000.0#
 
             ' DoEvents keeps the forms responsive during the pause, so CancelPrint can run and set
             ' intCancelWaitFlag. The flag is not reset here, so once set it cuts short every later
@@ -356,14 +356,14 @@ Module OposModule
             System.Windows.Forms.Application.DoEvents()
             If intCancelWaitFlag = 1 Then Exit Do
             ' Timer starts again from 0 at midnight; the start moves back a day with it.
-            If DateAndTime.Timer < cnt - 1 Then cnt = cnt - 86400
+            If DateAndTime.Timer < lngStart - 1 Then lngStart = lngStart - 86400
         Loop
     End Sub
 
     '=================== メインFORMの関数 =======================
 
     '============== Shift_JISの文字列の長さ =============
-    Public Function LenMbcs(ByVal Str_Renamed As String) As Object
+    Public Function LenMbcs(ByVal strText As String) As Object
         Dim enc As System.Text.Encoding
 
         'Shift JIS (コードページ932)
@@ -371,7 +371,7 @@ Module OposModule
 
         ' This gives the byte count in Shift_JIS (code page 932): one byte per ASCII character and
         ' two per full-width Japanese character, so "ab" plus one kanji counts 4.
-        LenMbcs = enc.GetByteCount(Str_Renamed)
+        LenMbcs = enc.GetByteCount(strText)
     End Function
 
 
@@ -383,13 +383,13 @@ Module OposModule
         fMainForm.sbStatusBar.Items(0).Text = "InputData: " & Str(textLength) & " byte"
     End Sub
 
-    Public Sub CheckKeyCode(ByRef KeyCode As Short)
+    Public Sub CheckKeyCode(ByRef KeyAscii As Short)
         ' Only digits and Backspace (8) pass. Any other key beeps and is zeroed through the ByRef
         ' argument, which the caller must apply.
-        If KeyCode < Convert.ToInt16("0"c) OrElse KeyCode > Convert.ToInt16("9"c) Then
-            If KeyCode <> 8 Then
+        If KeyAscii < Convert.ToInt16("0"c) OrElse KeyAscii > Convert.ToInt16("9"c) Then
+            If KeyAscii <> 8 Then
                 Beep()
-                KeyCode = 0
+                KeyAscii = 0
             End If
         End If
     End Sub
@@ -442,23 +442,23 @@ Module OposModule
     Public Sub PropDevNameSerch()
         Dim i As Short, strCategory As String
         ' A header missing from the list counts as past its last row.
-        intPrnNameListCount = fMainForm.frmOposProp.lstProperties.Items.Count
-        intDrwNameListCount = intPrnNameListCount
-        intDspNameListCount = intPrnNameListCount
+        intPrnHeaderIndex = fMainForm.frmOposProp.lstProperties.Items.Count
+        intDrwHeaderIndex = intPrnHeaderIndex
+        intDspHeaderIndex = intPrnHeaderIndex
         For i = 0 To fMainForm.frmOposProp.lstProperties.Items.Count - 1
             strCategory = Compatibility.VB6.Support.GetItemString(fMainForm.frmOposProp.lstProperties, i)
             ' If a header occurs more than once, its last index wins.
             If strCategory = "[ POSPRINTER PROPERTIES ]" Then
-                intPrnNameListCount = i
+                intPrnHeaderIndex = i
             ElseIf strCategory = "[ CHASHDRAWER PROPERTIES ]" Then
-                intDrwNameListCount = i
+                intDrwHeaderIndex = i
             ElseIf strCategory = "[ LINEDISPLAY PROPERTIES ]" Then
-                intDspNameListCount = i
+                intDspHeaderIndex = i
             End If
         Next i
     End Sub
 
-    Public Sub EditlstProperties(ByRef ListCount As Short, ByRef ListText As String)
+    Public Sub EditlstProperties(ByRef ListIndex As Short, ByRef ListText As String)
         Dim strDevice As String
         Dim intEndChars As Short
         Dim StrName As String = ""
@@ -469,9 +469,9 @@ Module OposModule
         ' A row is classed by the header above it in the list as it stands now: rows after the
         ' display header are DSP, rows after the drawer header DRW, and the rest PRN.
         Call PropDevNameSerch()
-        If ListCount > intDspNameListCount Then
+        If ListIndex > intDspHeaderIndex Then
             strDevice = "DSP"
-        ElseIf ListCount > intDrwNameListCount Then
+        ElseIf ListIndex > intDrwHeaderIndex Then
             strDevice = "DRW"
         Else
             strDevice = "PRN"

@@ -1,8 +1,8 @@
 Module OposPrinterRotateSpecial
     ''' <summary>
-    ''' Rotation is cast to the Rotation enumeration without any range check.
+    ''' intRotation is cast to the Rotation enumeration without any range check.
     ''' </summary>
-    Public Sub OPOS_PRINTER_ROTATESPECIAL_RW(ByRef Rotation As Integer)
+    Public Sub OPOS_PRINTER_ROTATESPECIAL_RW(ByRef intRotation As Integer)
         Dim intDevice As Short
         Dim strLogicalName As String
         Dim objPOSPrinter As Microsoft.PointOfService.PosPrinter
@@ -29,7 +29,7 @@ Module OposPrinterRotateSpecial
             fMainForm.dicErrCode(0).ResultCode = 0
             fMainForm.dicErrCode(0).ResultCodeExtended = 0
 
-            objPOSPrinter.RotateSpecial = CType(Rotation, Microsoft.PointOfService.Rotation)
+            objPOSPrinter.RotateSpecial = CType(intRotation, Microsoft.PointOfService.Rotation)
         Catch pose As Microsoft.PointOfService.PosControlException
             fMainForm.dicErrCode(0).ResultCode = pose.ErrorCode
             fMainForm.dicErrCode(0).ResultCodeExtended = pose.ErrorCodeExtended

@@ -230,15 +230,15 @@ L1:
     Public Sub mnuEditClaimTimeOut_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuEditClaimTimeOut.Click
         Dim varinput As Double
         Dim strInput As String
-        Dim lngInput As Integer
+        Dim lngOldTimeOut As Integer
         ' The old value is saved first so every rejected or cancelled entry can restore it.
-        lngInput = lngClaimTimeOut
+        lngOldTimeOut = lngClaimTimeOut
         strInput = InputBox(My.Resources.str2013 & "[msec]", My.Application.Info.Title, CStr(lngClaimTimeOut))
         varinput = Val(strInput)
         ' Val returns 0 for an empty string (what InputBox gives on Cancel), for text that does
         ' not start with a number, and for "0". All three keep the previous timeout.
         If varinput = 0 Then     'if cancel
-            lngClaimTimeOut = lngInput
+            lngClaimTimeOut = lngOldTimeOut
         Else
             ' The upper bound is Integer.MaxValue, so any accepted value fits the Integer field. A
             ' fractional entry such as 1500.5 passes and CInt rounds it, to even on .5, giving
@@ -247,7 +247,7 @@ L1:
                 lngClaimTimeOut = CInt(varinput)
             Else
                 MsgBox(My.Resources.str2014, MsgBoxStyle.Critical + MsgBoxStyle.OKOnly, My.Application.Info.DirectoryPath)
-                lngClaimTimeOut = lngInput
+                lngClaimTimeOut = lngOldTimeOut
             End If
         End If
     End Sub
@@ -775,52 +775,52 @@ L0:
 
     Public Sub posPrinterLstDic()
         Dim i As Int16 = 0
-        For Each document As Microsoft.PointOfService.DeviceInfo In frmOposPrinter.printerDevice
+        For Each devInfo As Microsoft.PointOfService.DeviceInfo In frmOposPrinter.printerDevice
             ' Key i counts from 0 in enumeration order. Each entry is
             ' "HardwarePath,HardwareId,ServiceObjectName", joined with commas.
-            frmOposPrinter.dicPrinterlist(i) = document.HardwarePath & "," & document.HardwareId & "," & document.ServiceObjectName
+            frmOposPrinter.dicPrinterlist(i) = devInfo.HardwarePath & "," & devInfo.HardwareId & "," & devInfo.ServiceObjectName
             i = i + 1
         Next
     End Sub
 
     Public Sub cashDrawerLstDic()
         Dim i As Int16 = 0
-        For Each document As Microsoft.PointOfService.DeviceInfo In frmOposDrawer.drawerDevice
-            frmOposDrawer.dicDrawerlist(i) = document.HardwarePath & "," & document.HardwareId & "," & document.ServiceObjectName
+        For Each devInfo As Microsoft.PointOfService.DeviceInfo In frmOposDrawer.drawerDevice
+            frmOposDrawer.dicDrawerlist(i) = devInfo.HardwarePath & "," & devInfo.HardwareId & "," & devInfo.ServiceObjectName
             i = i + 1
         Next
     End Sub
 
     Public Sub LinedisplayLstDic()
         Dim i As Int16 = 0
-        For Each document As Microsoft.PointOfService.DeviceInfo In frmOposLDisplay.ldisplayDevice
-            frmOposLDisplay.diclDisplaylist(i) = document.HardwarePath & "," & document.HardwareId & "," & document.ServiceObjectName
+        For Each devInfo As Microsoft.PointOfService.DeviceInfo In frmOposLDisplay.ldisplayDevice
+            frmOposLDisplay.diclDisplaylist(i) = devInfo.HardwarePath & "," & devInfo.HardwareId & "," & devInfo.ServiceObjectName
             i = i + 1
         Next
     End Sub
 
-    Public Sub posPrinterDic(ByRef Index As String)
-        If Not frmOposPrinter.dicPrinter.ContainsKey(Index) Then
+    Public Sub posPrinterDic(ByRef strName As String)
+        If Not frmOposPrinter.dicPrinter.ContainsKey(strName) Then
             ' An instance is created only the first time a key is seen. Later calls with the same
             ' key return the stored device even if the combo box selection has changed.
-            frmOposPrinter.dicPrinter(Index) = CType(frmOposPrinter.posExplorer.CreateInstance(frmOposPrinter.printerDevice.Item(frmOposPrinter.cmbDeviceName(0).SelectedIndex)), Microsoft.PointOfService.PosPrinter)
-            AddHandler frmOposPrinter.dicPrinter(Index).StatusUpdateEvent, AddressOf posPrinterStatusUpdateEvent
-            AddHandler frmOposPrinter.dicPrinter(Index).ErrorEvent, AddressOf posPrinterErrorEvent
-            AddHandler frmOposPrinter.dicPrinter(Index).OutputCompleteEvent, AddressOf posPrinterOutputCompleteEvent
+            frmOposPrinter.dicPrinter(strName) = CType(frmOposPrinter.posExplorer.CreateInstance(frmOposPrinter.printerDevice.Item(frmOposPrinter.cmbDeviceName(0).SelectedIndex)), Microsoft.PointOfService.PosPrinter)
+            AddHandler frmOposPrinter.dicPrinter(strName).StatusUpdateEvent, AddressOf posPrinterStatusUpdateEvent
+            AddHandler frmOposPrinter.dicPrinter(strName).ErrorEvent, AddressOf posPrinterErrorEvent
+            AddHandler frmOposPrinter.dicPrinter(strName).OutputCompleteEvent, AddressOf posPrinterOutputCompleteEvent
         End If
     End Sub
 
-    Public Sub cashDrawerDic(ByRef Index As String)
-        If Not frmOposDrawer.dicDrawer.ContainsKey(Index) Then
-            frmOposDrawer.dicDrawer(Index) = CType(frmOposDrawer.posExplorer.CreateInstance(frmOposDrawer.drawerDevice.Item(frmOposDrawer.cmbDeviceName(1).SelectedIndex)), Microsoft.PointOfService.CashDrawer)
-            AddHandler frmOposDrawer.dicDrawer(Index).StatusUpdateEvent, AddressOf csDrawerStatusUpdateEvent
+    Public Sub cashDrawerDic(ByRef strName As String)
+        If Not frmOposDrawer.dicDrawer.ContainsKey(strName) Then
+            frmOposDrawer.dicDrawer(strName) = CType(frmOposDrawer.posExplorer.CreateInstance(frmOposDrawer.drawerDevice.Item(frmOposDrawer.cmbDeviceName(1).SelectedIndex)), Microsoft.PointOfService.CashDrawer)
+            AddHandler frmOposDrawer.dicDrawer(strName).StatusUpdateEvent, AddressOf csDrawerStatusUpdateEvent
         End If
     End Sub
 
-    Public Sub LinedisplayDic(ByRef Index As String)
-        If Not frmOposLDisplay.diclDisplay.ContainsKey(Index) Then
-            frmOposLDisplay.diclDisplay(Index) = CType(frmOposLDisplay.posExplorer.CreateInstance(frmOposLDisplay.ldisplayDevice.Item(frmOposLDisplay.cmbDeviceName(2).SelectedIndex)), Microsoft.PointOfService.LineDisplay)
-            AddHandler frmOposLDisplay.diclDisplay(Index).StatusUpdateEvent, AddressOf posLDisplayStatusUpdateEvent
+    Public Sub LinedisplayDic(ByRef strName As String)
+        If Not frmOposLDisplay.diclDisplay.ContainsKey(strName) Then
+            frmOposLDisplay.diclDisplay(strName) = CType(frmOposLDisplay.posExplorer.CreateInstance(frmOposLDisplay.ldisplayDevice.Item(frmOposLDisplay.cmbDeviceName(2).SelectedIndex)), Microsoft.PointOfService.LineDisplay)
+            AddHandler frmOposLDisplay.diclDisplay(strName).StatusUpdateEvent, AddressOf posLDisplayStatusUpdateEvent
         End If
     End Sub
 

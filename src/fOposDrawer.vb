@@ -28,8 +28,8 @@ Friend Class fOposDrawer
         drawerDevice = posExplorer.GetDevices(DeviceType.CashDrawer)
         OposModule.fMainForm.frmOposDrawer = Me
         OposModule.fMainForm.cashDrawerLstDic()
-        For Each document As DeviceInfo In drawerDevice
-            _cmbDeviceName_1.Items.Add(document.ServiceObjectName)
+        For Each devInfo As DeviceInfo In drawerDevice
+            _cmbDeviceName_1.Items.Add(devInfo.ServiceObjectName)
         Next
         If _cmbDeviceName_1.Items.Count > 0 Then
             _cmbDeviceName_1.SelectedIndex = 0

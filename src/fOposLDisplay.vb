@@ -28,8 +28,8 @@ Friend Class fOposLDisplay
         ldisplayDevice = posExplorer.GetDevices(DeviceType.LineDisplay)
         OposModule.fMainForm.frmOposLDisplay = Me
         OposModule.fMainForm.LinedisplayLstDic()
-        For Each document As DeviceInfo In ldisplayDevice
-            _cmbDeviceName_2.Items.Add(document.ServiceObjectName)
+        For Each devInfo As DeviceInfo In ldisplayDevice
+            _cmbDeviceName_2.Items.Add(devInfo.ServiceObjectName)
         Next
         If _cmbDeviceName_2.Items.Count > 0 Then
             _cmbDeviceName_2.SelectedIndex = 0

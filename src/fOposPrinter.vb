@@ -38,8 +38,8 @@ Friend Class fOposPrinter
         printerDevice = posExplorer.GetDevices(DeviceType.PosPrinter)
         OposModule.fMainForm.frmOposPrinter = Me
         OposModule.fMainForm.posPrinterLstDic()
-        For Each document As DeviceInfo In printerDevice
-            _cmbDeviceName_0.Items.Add(document.ServiceObjectName)
+        For Each devInfo As DeviceInfo In printerDevice
+            _cmbDeviceName_0.Items.Add(devInfo.ServiceObjectName)
         Next
         If _cmbDeviceName_0.Items.Count > 0 Then
             _cmbDeviceName_0.SelectedIndex = 0

@@ -20,8 +20,8 @@ Friend Class fOposProp
         Dim drawerDevNo As Short
         Dim drawerName As String
         Dim cashDrawer As Microsoft.PointOfService.CashDrawer
-        Dim lloDeviceNo As Short
-        Dim lloDeviceName As String
+        Dim dspDeviceNo As Short
+        Dim dspDeviceName As String
         Dim lineDisplay As Microsoft.PointOfService.LineDisplay
 
         PosDevNo = OposModule.fMainForm.frmOposPrinter.cmbDeviceName(0).SelectedIndex
@@ -50,20 +50,20 @@ Friend Class fOposProp
         cashDrawer = OposModule.fMainForm.frmOposDrawer.dicDrawer.Item(drawerName)
 
 
-        lloDeviceNo = OposModule.fMainForm.frmOposLDisplay.cmbDeviceName(2).SelectedIndex
+        dspDeviceNo = OposModule.fMainForm.frmOposLDisplay.cmbDeviceName(2).SelectedIndex
 
         ' The display is optional. An index of -1 means none is selected, so lineDisplay stays
         ' Nothing and its properties are neither read nor logged.
-        If lloDeviceNo >= 0 Then
-            lloDeviceName = OposModule.fMainForm.frmOposLDisplay.diclDisplaylist.Item(lloDeviceNo)
+        If dspDeviceNo >= 0 Then
+            dspDeviceName = OposModule.fMainForm.frmOposLDisplay.diclDisplaylist.Item(dspDeviceNo)
 
             If OposModule.fMainForm.frmOposLDisplay.diclDisplay.Count <= 0 Or _
-                OposModule.fMainForm.frmOposLDisplay.diclDisplay.ContainsKey(lloDeviceName) = False Then
-                OposModule.fMainForm.LinedisplayDic(lloDeviceName)
+                OposModule.fMainForm.frmOposLDisplay.diclDisplay.ContainsKey(dspDeviceName) = False Then
+                OposModule.fMainForm.LinedisplayDic(dspDeviceName)
                 OposModule.fMainForm.errCodeDic()
             End If
 
-            lineDisplay = OposModule.fMainForm.frmOposLDisplay.diclDisplay.Item(lloDeviceName)
+            lineDisplay = OposModule.fMainForm.frmOposLDisplay.diclDisplay.Item(dspDeviceName)
         Else
             lineDisplay = Nothing
         End If
@@ -88,15 +88,15 @@ Friend Class fOposProp
     ''' selection it ends up empty.
     ''' </summary>
     Private Sub cmdPropertyCopy_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdPropertyCopy.Click
-        Dim kensu As Short
+        Dim intLast As Short
         Dim strCopy As String
 
         My.Computer.Clipboard.Clear()
         'クリップボード内容クリア
-        kensu = lstProperties.Items.Count - 1
+        intLast = lstProperties.Items.Count - 1
         strCopy = ""
         ' The counter is Short, so this covers lists of up to 32767 lines.
-        For i As Short = 0 To kensu
+        For i As Short = 0 To intLast
             If lstProperties.GetSelected(i) Then
                 strCopy = strCopy & VB6.GetItemString(lstProperties, i) & vbCrLf
             End If

@@ -20,14 +20,14 @@ Friend Class fOposResults
     ''' ends up empty, because SetText does not accept an empty string.
     ''' </summary>
     Private Sub cmdResultCopy_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdResultCopy.Click
-        Dim kensu As Short
+        Dim intLast As Short
         Dim strCopy As String
 
         My.Computer.Clipboard.Clear()
         'クリップボード内容クリア
-        kensu = Results.Items.Count - 1
+        intLast = Results.Items.Count - 1
         strCopy = ""
-        For i As Short = 0 To kensu
+        For i As Short = 0 To intLast
             If Results.GetSelected(i) Then
                 strCopy = strCopy & VB6.GetItemString(Results, i) & vbCrLf
             End If
