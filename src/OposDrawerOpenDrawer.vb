@@ -13,7 +13,7 @@ Module OposDrawerOpenDrawer
             fMainForm.dicErrCode.Item(1).ResultCodeExtended = 0
             objCashDrawer.OpenDrawer()
         Catch ex As PosControlException
-            fMainForm.dicErrCode.Item(1).ResultCode = CType(ex.ErrorCode, ErrorCode)
+            fMainForm.dicErrCode.Item(1).ResultCode = ex.ErrorCode
             fMainForm.dicErrCode.Item(1).ResultCodeExtended = ex.ErrorCodeExtended
         End Try
         OposResult("DRW", "DrawerOpenDrawer", fMainForm.dicErrCode.Item(1).ResultCode, 1)
@@ -32,7 +32,7 @@ Module OposDrawerOpenDrawer
             ' Returns once the drawer is shut.
             objCashDrawer.WaitForDrawerClose(lngBeepTimeout, lngBeepFrequency, lngBeepDuration, lngBeepDelay)
         Catch ex As PosControlException
-            fMainForm.dicErrCode.Item(1).ResultCode = CType(ex.ErrorCode, ErrorCode)
+            fMainForm.dicErrCode.Item(1).ResultCode = ex.ErrorCode
             fMainForm.dicErrCode.Item(1).ResultCodeExtended = ex.ErrorCodeExtended
         End Try
         OposResult("DRW", "DrawerWaitForDrawerClose", fMainForm.dicErrCode.Item(1).ResultCode, 1)

@@ -171,12 +171,10 @@ Module OposModule
             ' then stays empty, so the mode shown is unknown.
             Try
                 'レジストリキーを開いてからデータを取得する
-                Dim Key As String
                 Dim RegKey As Microsoft.Win32.RegistryKey
                 ' The POS for .NET registry key holds the path of its XML configuration file in
                 ' the value "Configuration".
-                Key = PosExplorer.PosRegistryKey
-                RegKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(Key)
+                RegKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(PosExplorer.PosRegistryKey)
 
                 'パラメーターシートのファイル名を取得
                 Dim ParaFileName As String = CStr(RegKey.GetValue("Configuration"))
@@ -602,10 +600,9 @@ Module OposModule
                 .Show()  '　誤って×ボタンを押すとまずいのでHideの前にShow
                 .lblCaption1.Text = strCaption1
                 .lblCaption2.Text = strCaption2
-                Dim i As Integer = 500
                 ' This pause is subject to Wait's whole-second rounding and ends early once
                 ' intCancelWaitFlag is set.
-                Wait(i) 'ユーザーの目に見えるように 0.5秒表示する
+                Wait(500) 'ユーザーの目に見えるように 0.5秒表示する
                 .ProgressBar.Enabled = False
                 .Hide() 'ProgressBar の非表示
             End With

@@ -10,7 +10,7 @@ Module OposPrinterClearOutput
             fMainForm.dicErrCode.Item(0).ResultCodeExtended = 0
             objPrinter.ClearOutput()
         Catch ex As PosControlException
-            fMainForm.dicErrCode.Item(0).ResultCode = CType(ex.ErrorCode, ErrorCode)
+            fMainForm.dicErrCode.Item(0).ResultCode = ex.ErrorCode
             fMainForm.dicErrCode.Item(0).ResultCodeExtended = ex.ErrorCodeExtended
         End Try
         OposResult("PRN", "PrinterClearOutput", fMainForm.dicErrCode.Item(0).ResultCode, 1)

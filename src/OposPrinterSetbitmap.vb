@@ -109,10 +109,9 @@ Module OposPrinterSetbitmap
                         Exit For
                     End If
                 End If
-                ' The combo index is zero-based, so bitmap n selects index n - 1. Str adds a
-                ' leading space for positive numbers, which CInt and CShort accept.
-                fMainForm.frmOposPrinter.cmbSetBitmapNumber.SelectedIndex = CInt(Str(shtCount - 1))
-                shtSetBitmapNumber = CShort(Str(shtCount))
+                ' The combo index is zero-based, so bitmap n selects index n - 1.
+                fMainForm.frmOposPrinter.cmbSetBitmapNumber.SelectedIndex = shtCount - 1
+                shtSetBitmapNumber = shtCount
 
                 'SetBitmap(ビットマップの設定)
                 Try
@@ -135,7 +134,7 @@ Module OposPrinterSetbitmap
             ' Only the last SetBitmap result is checked; an earlier failure does not stop the
             ' print prompt.
             If fMainForm.dicErrCode(0).ResultCode = 0 Then
-                shtMax = CShort(Str(shtCount))
+                shtMax = shtCount
                 'PrintNormal(標準印字)
                 intRC = MsgBox(My.Resources.str2002, MsgBoxStyle.YesNo, My.Application.Info.Title)
                 If intRC = vbYes Then

@@ -30,7 +30,7 @@ Module OposReleaseDevice
         Catch ex As PosControlException
             ' Only PosControlException is caught. Any other exception leaves this sub before
             ' OposResult, so nothing is listed or logged.
-            fMainForm.dicErrCode.Item(0).ResultCode = CType(ex.ErrorCode, ErrorCode)
+            fMainForm.dicErrCode.Item(0).ResultCode = ex.ErrorCode
             fMainForm.dicErrCode.Item(0).ResultCodeExtended = ex.ErrorCodeExtended
         End Try
         ' Notify mode 1 makes OposResult add the EC and EX values from slot 0.
@@ -57,7 +57,7 @@ Module OposReleaseDevice
             fMainForm.dicErrCode.Item(1).ResultCodeExtended = 0
             objCashDrawer.Release()
         Catch ex As PosControlException
-            fMainForm.dicErrCode.Item(1).ResultCode = CType(ex.ErrorCode, ErrorCode)
+            fMainForm.dicErrCode.Item(1).ResultCode = ex.ErrorCode
             fMainForm.dicErrCode.Item(1).ResultCodeExtended = ex.ErrorCodeExtended
         End Try
         OposResult("DRW", "DrawerReleaseDevice", fMainForm.dicErrCode.Item(1).ResultCode, 1)
@@ -83,7 +83,7 @@ Module OposReleaseDevice
             fMainForm.dicErrCode.Item(2).ResultCodeExtended = 0
             objDisplay.Release()
         Catch ex As PosControlException
-            fMainForm.dicErrCode.Item(2).ResultCode = CType(ex.ErrorCode, ErrorCode)
+            fMainForm.dicErrCode.Item(2).ResultCode = ex.ErrorCode
             fMainForm.dicErrCode.Item(2).ResultCodeExtended = ex.ErrorCodeExtended
         End Try
         OposResult("DSP", "LDisplayReleaseDevice", fMainForm.dicErrCode.Item(2).ResultCode, 1)

@@ -26,10 +26,8 @@ Friend Class fMain
     Public dicErrCode As New Dictionary(Of Integer, ErrorInfo)
 
     Public Sub mCloseLog_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mCloseLog.Click
-        Dim strFileName As String
-        strFileName = ""
         ' An empty file name is the same call the error path of mOpenLog uses to reset logging.
-        comSetLogFile(strFileName, 1)
+        comSetLogFile("", 1)
         MsgBox("LogFile Clear", MsgBoxStyle.Information, "LOG FILE")
     End Sub
     Private Sub fMain_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
@@ -100,9 +98,9 @@ Friend Class fMain
         With frmOposEvents
             .Show()
             If OptionMode = 1 Then
-                .SetBounds(CInt(VB6.TwipsToPixelsX(VB6.PixelsToTwipsX(frmOposDrawer.Width) + 5)), CInt(VB6.TwipsToPixelsY(VB6.PixelsToTwipsY(frmOposPrinter.Height) + 5)), CInt(VB6.TwipsToPixelsX(5200)), CInt(frmOposDrawer.Height))
+                .SetBounds(CInt(VB6.TwipsToPixelsX(VB6.PixelsToTwipsX(frmOposDrawer.Width) + 5)), CInt(VB6.TwipsToPixelsY(VB6.PixelsToTwipsY(frmOposPrinter.Height) + 5)), CInt(VB6.TwipsToPixelsX(5200)), frmOposDrawer.Height)
             Else
-                .SetBounds(CInt(VB6.TwipsToPixelsX(VB6.PixelsToTwipsX(frmOposDrawer.Width) + 5)), CInt(VB6.TwipsToPixelsY(VB6.PixelsToTwipsY(frmOposPrinter.Height) + 5)), CInt(VB6.TwipsToPixelsX(4890)), CInt(frmOposDrawer.Height))
+                .SetBounds(CInt(VB6.TwipsToPixelsX(VB6.PixelsToTwipsX(frmOposDrawer.Width) + 5)), CInt(VB6.TwipsToPixelsY(VB6.PixelsToTwipsY(frmOposPrinter.Height) + 5)), CInt(VB6.TwipsToPixelsX(4890)), frmOposDrawer.Height)
             End If
         End With
 
@@ -112,18 +110,18 @@ Friend Class fMain
             If OptionMode = 1 Then
                 ' This branch mixes pixel values (the height 260 and the summed heights) with the
                 ' twip-converted values used elsewhere.
-                .SetBounds(0, CInt(frmOposPrinter.Height + frmOposDrawer.Height), frmOposPrinter.Width, 260)
+                .SetBounds(0, frmOposPrinter.Height + frmOposDrawer.Height, frmOposPrinter.Width, 260)
             Else
-                .SetBounds(CInt(VB6.TwipsToPixelsX(VB6.PixelsToTwipsX(frmOposDrawer.Width) + VB6.PixelsToTwipsX(frmOposEvents.Width) + 5)), CInt(VB6.TwipsToPixelsY(VB6.PixelsToTwipsY(frmOposPrinter.Height) + 5)), CInt(VB6.TwipsToPixelsX(4890)), CInt(frmOposDrawer.Height))
+                .SetBounds(CInt(VB6.TwipsToPixelsX(VB6.PixelsToTwipsX(frmOposDrawer.Width) + VB6.PixelsToTwipsX(frmOposEvents.Width) + 5)), CInt(VB6.TwipsToPixelsY(VB6.PixelsToTwipsY(frmOposPrinter.Height) + 5)), CInt(VB6.TwipsToPixelsX(4890)), frmOposDrawer.Height)
             End If
         End With
 
         With frmOposProp
             .Show()
             If OptionMode = 1 Then
-                .SetBounds(CInt(VB6.TwipsToPixelsX(VB6.PixelsToTwipsX(frmOposPrinter.Width) + 5)), CInt(VB6.TwipsToPixelsY(5)), CInt(VB6.TwipsToPixelsX(4510)), CInt(frmOposPrinter.Height + frmOposDrawer.Height))
+                .SetBounds(CInt(VB6.TwipsToPixelsX(VB6.PixelsToTwipsX(frmOposPrinter.Width) + 5)), CInt(VB6.TwipsToPixelsY(5)), CInt(VB6.TwipsToPixelsX(4510)), frmOposPrinter.Height + frmOposDrawer.Height)
             Else
-                .SetBounds(CInt(VB6.TwipsToPixelsX(VB6.PixelsToTwipsX(frmOposPrinter.Width) + 5)), CInt(VB6.TwipsToPixelsY(5)), CInt(VB6.TwipsToPixelsX(4510)), CInt(frmOposPrinter.Height))
+                .SetBounds(CInt(VB6.TwipsToPixelsX(VB6.PixelsToTwipsX(frmOposPrinter.Width) + 5)), CInt(VB6.TwipsToPixelsY(5)), CInt(VB6.TwipsToPixelsX(4510)), frmOposPrinter.Height)
             End If
         End With
 
@@ -132,11 +130,11 @@ Friend Class fMain
         If OptionMode = 1 Then
             With frmMacro
                 .Show()
-                .SetBounds(CInt(frmOposPrinter.Width + frmOposProp.Width), 0, 260, CInt(frmOposPrinter.Height + frmOposDrawer.Height))
+                .SetBounds(frmOposPrinter.Width + frmOposProp.Width, 0, 260, frmOposPrinter.Height + frmOposDrawer.Height)
             End With
             With frmMacroLog
                 .Show()
-                .SetBounds(CInt(frmOposPrinter.Width), CInt(frmOposPrinter.Height + frmOposDrawer.Height), CInt(frmOposProp.Width + frmMacro.Width), CInt(frmOposResults.Height))
+                .SetBounds(frmOposPrinter.Width, frmOposPrinter.Height + frmOposDrawer.Height, frmOposProp.Width + frmMacro.Width, frmOposResults.Height)
             End With
         End If
 
@@ -360,31 +358,23 @@ L1:
     End Sub
 
     Public Sub mnuPrinterFreezeEventsFalse_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrinterFreezeEventsFalse.Click
-        Dim blnFreez As Boolean
-        blnFreez = False
         ' Each of the four freeze items passes a fixed value. The menu itself does not show the
         ' current freeze state.
-        OPOS_PRINTER_FREEZEEVENTS_RW(blnFreez)
+        OPOS_PRINTER_FREEZEEVENTS_RW(False)
         ResultsListNewIndex()
     End Sub
 
     Public Sub mnuPrinterFreezeEventsTrue_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrinterFreezeEventsTrue.Click
-        Dim blnFreez As Boolean
-        blnFreez = True
-        OPOS_PRINTER_FREEZEEVENTS_RW(blnFreez)
+        OPOS_PRINTER_FREEZEEVENTS_RW(True)
         ResultsListNewIndex()
     End Sub
     Public Sub mnuDrawerFreezeEventsFalse_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuDrawerFreezeEventsFalse.Click
-        Dim blnFreez As Boolean
-        blnFreez = False
-        OPOS_DRAWER_FREEZEEVENTS_RW(blnFreez)
+        OPOS_DRAWER_FREEZEEVENTS_RW(False)
         ResultsListNewIndex()
     End Sub
 
     Public Sub mnuDrawerFreezeEventsTrue_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuDrawerFreezeEventsTrue.Click
-        Dim blnFreez As Boolean
-        blnFreez = True
-        OPOS_DRAWER_FREEZEEVENTS_RW(blnFreez)
+        OPOS_DRAWER_FREEZEEVENTS_RW(True)
         ResultsListNewIndex()
     End Sub
 
@@ -446,7 +436,7 @@ L1:
 
                 frmOposEvents.MdiParent = Me
                 frmOposEvents.Show()
-                frmOposEvents.SetBounds(CInt(VB6.TwipsToPixelsX(VB6.PixelsToTwipsX(frmOposDrawer.Width) + 5)), CInt(VB6.TwipsToPixelsY(VB6.PixelsToTwipsY(frmOposPrinter.Height) + 5)), CInt(VB6.TwipsToPixelsX(4890)), CInt(frmOposDrawer.Height))
+                frmOposEvents.SetBounds(CInt(VB6.TwipsToPixelsX(VB6.PixelsToTwipsX(frmOposDrawer.Width) + 5)), CInt(VB6.TwipsToPixelsY(VB6.PixelsToTwipsY(frmOposPrinter.Height) + 5)), CInt(VB6.TwipsToPixelsX(4890)), frmOposDrawer.Height)
             End If
     End Sub
 
@@ -481,7 +471,7 @@ L1:
 
             frmOposProp.MdiParent = Me
             frmOposProp.Show()
-            frmOposProp.SetBounds(CInt(VB6.TwipsToPixelsX(VB6.PixelsToTwipsX(frmOposPrinter.Width) + 5)), CInt(VB6.TwipsToPixelsY(5)), CInt(VB6.TwipsToPixelsX(4510)), CInt(frmOposPrinter.Height))
+            frmOposProp.SetBounds(CInt(VB6.TwipsToPixelsX(VB6.PixelsToTwipsX(frmOposPrinter.Width) + 5)), CInt(VB6.TwipsToPixelsY(5)), CInt(VB6.TwipsToPixelsX(4510)), frmOposPrinter.Height)
         End If
     End Sub
 
@@ -494,7 +484,7 @@ L1:
 			frmOposResults.Show()
 			' The position depends on the current drawer and events windows, so it follows them if
 			' they were moved or resized.
-			frmOposResults.SetBounds(CInt(VB6.TwipsToPixelsX(VB6.PixelsToTwipsX(frmOposDrawer.Width) + VB6.PixelsToTwipsX(frmOposEvents.Width) + 5)), CInt(VB6.TwipsToPixelsY(VB6.PixelsToTwipsY(frmOposPrinter.Height) + 5)), CInt(VB6.TwipsToPixelsX(4890)), CInt(frmOposDrawer.Height))
+			frmOposResults.SetBounds(CInt(VB6.TwipsToPixelsX(VB6.PixelsToTwipsX(frmOposDrawer.Width) + VB6.PixelsToTwipsX(frmOposEvents.Width) + 5)), CInt(VB6.TwipsToPixelsY(VB6.PixelsToTwipsY(frmOposPrinter.Height) + 5)), CInt(VB6.TwipsToPixelsX(4890)), frmOposDrawer.Height)
 		End If
 	End Sub
 

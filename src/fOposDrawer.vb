@@ -79,16 +79,12 @@ Friend Class fOposDrawer
     End Sub
 
     Private Sub cmdEnable_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdEnable.Click
-        Dim blnEnabled As Boolean
-        blnEnabled = True
-        OPOS_DRAWER_DEVICEENABLED_RW(blnEnabled)
+        OPOS_DRAWER_DEVICEENABLED_RW(True)
         ResultsListNewIndex()
     End Sub
 
     Private Sub cmdDisable_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdDisable.Click
-        Dim blnEnabled As Boolean
-        blnEnabled = False
-        OPOS_DRAWER_DEVICEENABLED_RW(blnEnabled)
+        OPOS_DRAWER_DEVICEENABLED_RW(False)
         ResultsListNewIndex()
     End Sub
 
