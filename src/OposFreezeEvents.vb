@@ -9,7 +9,7 @@ Module OposFreezeEvents
         Dim objPOSPrinter As Microsoft.PointOfService.PosPrinter = SelectedPrinter()
 
         Try
-            fMainForm.dicErrCode(0).ResultCode = 0
+            fMainForm.dicErrCode(0).ResultCode = Microsoft.PointOfService.ErrorCode.Success
             fMainForm.dicErrCode(0).ResultCodeExtended = 0
 
             objPOSPrinter.FreezeEvents = blnFreez
@@ -27,7 +27,7 @@ Module OposFreezeEvents
         Dim objCashDrawer As Microsoft.PointOfService.CashDrawer = SelectedDrawer()
 
         Try
-            fMainForm.dicErrCode(1).ResultCode = 0
+            fMainForm.dicErrCode(1).ResultCode = Microsoft.PointOfService.ErrorCode.Success
             fMainForm.dicErrCode(1).ResultCodeExtended = 0
 
             objCashDrawer.FreezeEvents = blnFreez

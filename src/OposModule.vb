@@ -382,10 +382,10 @@ Module OposModule
     End Sub
 
     Public Sub CheckKeyCode(ByRef KeyAscii As Short)
-        ' Only digits and Backspace (8) pass. Any other key beeps and is zeroed through the ByRef
+        ' Only digits and Backspace pass. Any other key beeps and is zeroed through the ByRef
         ' argument, which the caller must apply.
         If KeyAscii < Convert.ToInt16("0"c) OrElse KeyAscii > Convert.ToInt16("9"c) Then
-            If KeyAscii <> 8 Then
+            If KeyAscii <> Keys.Back Then
                 Beep()
                 KeyAscii = 0
             End If

@@ -26,7 +26,7 @@ Module OposPrinterRotateSpecial
         Try
             ' Clearing both codes first makes a successful call log 0 rather than the previous
             ' call's code.
-            fMainForm.dicErrCode(0).ResultCode = 0
+            fMainForm.dicErrCode(0).ResultCode = Microsoft.PointOfService.ErrorCode.Success
             fMainForm.dicErrCode(0).ResultCodeExtended = 0
 
             objPOSPrinter.RotateSpecial = CType(intRotation, Microsoft.PointOfService.Rotation)

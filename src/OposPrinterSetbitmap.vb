@@ -52,7 +52,7 @@ Module OposPrinterSetbitmap
 
             'SetBitmap(ビットマップの設定)
             Try
-                fMainForm.dicErrCode(0).ResultCode = 0
+                fMainForm.dicErrCode(0).ResultCode = Microsoft.PointOfService.ErrorCode.Success
                 fMainForm.dicErrCode(0).ResultCodeExtended = 0
 
                 objPOSPrinter.SetBitmap(shtSetBitmapNumber, PrintStation, strDataPath, -11, CInt(strAlignment))
@@ -64,13 +64,13 @@ Module OposPrinterSetbitmap
 
             intRC = 0
 
-            ' Printing is offered only when SetBitmap returned 0.
-            If fMainForm.dicErrCode(0).ResultCode = 0 Then
+            ' Printing is offered only when SetBitmap returned Success.
+            If fMainForm.dicErrCode(0).ResultCode = Microsoft.PointOfService.ErrorCode.Success Then
                 'PrintNormal(標準印字)
                 intRC = MsgBox(My.Resources.str2002, MsgBoxStyle.YesNo, My.Application.Info.Title)
                 If intRC = vbYes Then
                     Try
-                        fMainForm.dicErrCode(0).ResultCode = 0
+                        fMainForm.dicErrCode(0).ResultCode = Microsoft.PointOfService.ErrorCode.Success
                         fMainForm.dicErrCode(0).ResultCodeExtended = 0
 
                         ' ESC "|nB" prints stored bitmap n; for slot 3 the data is ESC "|3B"
@@ -115,7 +115,7 @@ Module OposPrinterSetbitmap
 
                 'SetBitmap(ビットマップの設定)
                 Try
-                    fMainForm.dicErrCode(0).ResultCode = 0
+                    fMainForm.dicErrCode(0).ResultCode = Microsoft.PointOfService.ErrorCode.Success
                     fMainForm.dicErrCode(0).ResultCodeExtended = 0
 
                     objPOSPrinter.SetBitmap(shtSetBitmapNumber, PrintStation, strDataPath, -11, CInt(strAlignment))
@@ -133,7 +133,7 @@ Module OposPrinterSetbitmap
             intRC = 0
             ' Only the last SetBitmap result is checked; an earlier failure does not stop the
             ' print prompt.
-            If fMainForm.dicErrCode(0).ResultCode = 0 Then
+            If fMainForm.dicErrCode(0).ResultCode = Microsoft.PointOfService.ErrorCode.Success Then
                 shtMax = shtCount
                 'PrintNormal(標準印字)
                 intRC = MsgBox(My.Resources.str2002, MsgBoxStyle.YesNo, My.Application.Info.Title)
@@ -144,7 +144,7 @@ Module OposPrinterSetbitmap
                         'KeepAlive機能実行
                         Application.DoEvents()
                         Try
-                            fMainForm.dicErrCode(0).ResultCode = 0
+                            fMainForm.dicErrCode(0).ResultCode = Microsoft.PointOfService.ErrorCode.Success
                             fMainForm.dicErrCode(0).ResultCodeExtended = 0
 
                             objPOSPrinter.PrintNormal(PrintStation, Chr(&H1B) & "|" & CStr(shtSetBitmapNumber) & "B" & vbCrLf)

@@ -18,7 +18,7 @@ Friend Class fMain
     Public frmMacroLog As fMacroLog
 
 	''' <summary>
-	''' Only fMain_Load reads this. A value of 1 gives the wide layout, with results below the
+	''' Only fMain_Load reads this. EnumMode.FullScreen gives the wide layout, with results below the
 	''' drawer and the macro windows shown; any other value leaves results beside events and the
 	''' macro windows hidden. Changing it later does not move windows that are already open.
 	''' </summary>
@@ -97,7 +97,7 @@ Friend Class fMain
 
         With frmOposEvents
             .Show()
-            If OptionMode = 1 Then
+            If OptionMode = EnumMode.FullScreen Then
                 .SetBounds(CInt(VB6.TwipsToPixelsX(VB6.PixelsToTwipsX(frmOposDrawer.Width) + 5)), CInt(VB6.TwipsToPixelsY(VB6.PixelsToTwipsY(frmOposPrinter.Height) + 5)), CInt(VB6.TwipsToPixelsX(5200)), frmOposDrawer.Height)
             Else
                 .SetBounds(CInt(VB6.TwipsToPixelsX(VB6.PixelsToTwipsX(frmOposDrawer.Width) + 5)), CInt(VB6.TwipsToPixelsY(VB6.PixelsToTwipsY(frmOposPrinter.Height) + 5)), CInt(VB6.TwipsToPixelsX(4890)), frmOposDrawer.Height)
@@ -107,7 +107,7 @@ Friend Class fMain
         'resultslist position change
         With frmOposResults
             .Show()
-            If OptionMode = 1 Then
+            If OptionMode = EnumMode.FullScreen Then
                 ' This branch mixes pixel values (the height 260 and the summed heights) with the
                 ' twip-converted values used elsewhere.
                 .SetBounds(0, frmOposPrinter.Height + frmOposDrawer.Height, frmOposPrinter.Width, 260)
@@ -118,7 +118,7 @@ Friend Class fMain
 
         With frmOposProp
             .Show()
-            If OptionMode = 1 Then
+            If OptionMode = EnumMode.FullScreen Then
                 .SetBounds(CInt(VB6.TwipsToPixelsX(VB6.PixelsToTwipsX(frmOposPrinter.Width) + 5)), CInt(VB6.TwipsToPixelsY(5)), CInt(VB6.TwipsToPixelsX(4510)), frmOposPrinter.Height + frmOposDrawer.Height)
             Else
                 .SetBounds(CInt(VB6.TwipsToPixelsX(VB6.PixelsToTwipsX(frmOposPrinter.Width) + 5)), CInt(VB6.TwipsToPixelsY(5)), CInt(VB6.TwipsToPixelsX(4510)), frmOposPrinter.Height)
@@ -127,7 +127,7 @@ Friend Class fMain
 
         ' In wide mode the macro window is placed after the properties window because it reads
         ' frmOposProp.Width. The macro log is placed last because it reads frmMacro.Width.
-        If OptionMode = 1 Then
+        If OptionMode = EnumMode.FullScreen Then
             With frmMacro
                 .Show()
                 .SetBounds(frmOposPrinter.Width + frmOposProp.Width, 0, 260, frmOposPrinter.Height + frmOposDrawer.Height)
@@ -238,10 +238,9 @@ L1:
         If varinput = 0 Then     'if cancel
             lngClaimTimeOut = lngOldTimeOut
         Else
-            ' The upper bound is Integer.MaxValue, so any accepted value fits the Integer field. A
-            ' fractional entry such as 1500.5 passes and CInt rounds it, to even on .5, giving
+            ' A fractional entry such as 1500.5 passes and CInt rounds it, to even on .5, giving
             ' 1500.
-            If varinput >= 1 AndAlso varinput <= 2147483647 Then
+            If varinput >= 1 AndAlso varinput <= Integer.MaxValue Then
                 lngClaimTimeOut = CInt(varinput)
             Else
                 MsgBox(My.Resources.str2014, MsgBoxStyle.Critical + MsgBoxStyle.OKOnly, My.Application.Info.DirectoryPath)
@@ -441,8 +440,8 @@ L1:
     End Sub
 
     Public Sub mnuViewOposDrawerCtl_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuViewOposDrawerCtl.Click
-        ' The recreated window always uses the layout for OptionMode other than 1, whatever the
-        ' startup mode was.
+        ' The recreated window always uses the layout for OptionMode other than
+        ' EnumMode.FullScreen, whatever the startup mode was.
         If frmOposDrawer.Visible = False Then
             frmOposDrawer.Close()
             frmOposDrawer = New fOposDrawer

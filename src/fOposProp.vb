@@ -127,8 +127,8 @@ Friend Class fOposProp
 
     Private Sub lstProperties_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles lstProperties.KeyPress
         Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
-        ' Enter (13) acts the same as a double-click.
-        If KeyAscii = 13 Then
+        ' Enter acts the same as a double-click.
+        If KeyAscii = Keys.Enter Then
             Call OposModule.EditlstProperties(lstProperties.SelectedIndex, (lstProperties.Text))
             Call OposModule.ResultsListNewIndex()
         End If
