@@ -532,7 +532,7 @@ L0:
             Case "Bold"
                 ' The new state is the opposite of txtPrint's current font. If the text is already
                 ' bold, the button, chkBold and the menu item all become unchecked.
-                _tbToolBar_Button5.Checked = IIf(frmOposPrinter.txtPrint.Font.Bold, False, True)
+                _tbToolBar_Button5.Checked = Not frmOposPrinter.txtPrint.Font.Bold
                 If _tbToolBar_Button5.Checked Then
                     frmOposPrinter.chkBold.Checked = True
                     mnuEditBold.Checked = True
@@ -541,7 +541,7 @@ L0:
                     mnuEditBold.Checked = False
                 End If
             Case "Italic"
-                _tbToolBar_Button6.Checked = IIf(frmOposPrinter.txtPrint.Font.Italic, False, True)
+                _tbToolBar_Button6.Checked = Not frmOposPrinter.txtPrint.Font.Italic
                 If _tbToolBar_Button6.Checked Then
                     frmOposPrinter.chkItalic.Checked = True
                     mnuEditItalic.Checked = True
@@ -550,7 +550,7 @@ L0:
                     mnuEditItalic.Checked = False
                 End If
             Case "Underline"
-                _tbToolBar_Button7.Checked = IIf(frmOposPrinter.txtPrint.Font.Underline, False, True)
+                _tbToolBar_Button7.Checked = Not frmOposPrinter.txtPrint.Font.Underline
                 If _tbToolBar_Button7.Checked Then
                     frmOposPrinter.chkUnderLine.Checked = True
                     mnuEditUnderline.Checked = True
@@ -561,14 +561,9 @@ L0:
             Case "Align Left"
                 fMainForm.frmOposPrinter.txtPrint.TextAlign = HorizontalAlignment.Left
                 fMainForm.frmOposPrinter.optLeftEndAlignment.Checked = True
-                ' Each alignment button's Checked is assigned twice. The second assignment, taken
-                ' from the option buttons, is the one that stays.
-                fMainForm._tbToolBar_Button9.Checked = IIf(fMainForm.frmOposPrinter.txtPrint.TextAlign = HorizontalAlignment.Left, True, False)
-                fMainForm._tbToolBar_Button9.Checked = IIf(fMainForm.frmOposPrinter.optLeftEndAlignment.Checked, True, False)
-                fMainForm._tbToolBar_Button10.Checked = IIf(fMainForm.frmOposPrinter.txtPrint.TextAlign = HorizontalAlignment.Center, True, False)
-                fMainForm._tbToolBar_Button10.Checked = IIf(fMainForm.frmOposPrinter.optCentering.Checked, True, False)
-                fMainForm._tbToolBar_Button11.Checked = IIf(fMainForm.frmOposPrinter.txtPrint.TextAlign = HorizontalAlignment.Right, True, False)
-                fMainForm._tbToolBar_Button11.Checked = IIf(fMainForm.frmOposPrinter.optRightEndAlignment.Checked, True, False)
+                fMainForm._tbToolBar_Button9.Checked = fMainForm.frmOposPrinter.optLeftEndAlignment.Checked
+                fMainForm._tbToolBar_Button10.Checked = fMainForm.frmOposPrinter.optCentering.Checked
+                fMainForm._tbToolBar_Button11.Checked = fMainForm.frmOposPrinter.optRightEndAlignment.Checked
                 ' The menu alignment items are updated here as well, so the toolbar, menu and
                 ' printer option buttons agree.
                 mnuEditLeft.Checked = True
@@ -577,24 +572,18 @@ L0:
             Case "Center"
                 fMainForm.frmOposPrinter.txtPrint.TextAlign = HorizontalAlignment.Center
                 fMainForm.frmOposPrinter.optCentering.Checked = True
-                fMainForm._tbToolBar_Button9.Checked = IIf(fMainForm.frmOposPrinter.txtPrint.TextAlign = HorizontalAlignment.Left, True, False)
-                fMainForm._tbToolBar_Button9.Checked = IIf(fMainForm.frmOposPrinter.optLeftEndAlignment.Checked, True, False)
-                fMainForm._tbToolBar_Button10.Checked = IIf(fMainForm.frmOposPrinter.txtPrint.TextAlign = HorizontalAlignment.Center, True, False)
-                fMainForm._tbToolBar_Button10.Checked = IIf(fMainForm.frmOposPrinter.optCentering.Checked, True, False)
-                fMainForm._tbToolBar_Button11.Checked = IIf(fMainForm.frmOposPrinter.txtPrint.TextAlign = HorizontalAlignment.Right, True, False)
-                fMainForm._tbToolBar_Button11.Checked = IIf(fMainForm.frmOposPrinter.optRightEndAlignment.Checked, True, False)
+                fMainForm._tbToolBar_Button9.Checked = fMainForm.frmOposPrinter.optLeftEndAlignment.Checked
+                fMainForm._tbToolBar_Button10.Checked = fMainForm.frmOposPrinter.optCentering.Checked
+                fMainForm._tbToolBar_Button11.Checked = fMainForm.frmOposPrinter.optRightEndAlignment.Checked
                 mnuEditLeft.Checked = False
                 mnuEditCenter.Checked = True
                 mnuEditRight.Checked = False
             Case "Align Right"
                 fMainForm.frmOposPrinter.txtPrint.TextAlign = HorizontalAlignment.Right
                 fMainForm.frmOposPrinter.optRightEndAlignment.Checked = True
-                fMainForm._tbToolBar_Button9.Checked = IIf(fMainForm.frmOposPrinter.txtPrint.TextAlign = HorizontalAlignment.Left, True, False)
-                fMainForm._tbToolBar_Button9.Checked = IIf(fMainForm.frmOposPrinter.optLeftEndAlignment.Checked, True, False)
-                fMainForm._tbToolBar_Button10.Checked = IIf(fMainForm.frmOposPrinter.txtPrint.TextAlign = HorizontalAlignment.Center, True, False)
-                fMainForm._tbToolBar_Button10.Checked = IIf(fMainForm.frmOposPrinter.optCentering.Checked, True, False)
-                fMainForm._tbToolBar_Button11.Checked = IIf(fMainForm.frmOposPrinter.txtPrint.TextAlign = HorizontalAlignment.Right, True, False)
-                fMainForm._tbToolBar_Button11.Checked = IIf(fMainForm.frmOposPrinter.optRightEndAlignment.Checked, True, False)
+                fMainForm._tbToolBar_Button9.Checked = fMainForm.frmOposPrinter.optLeftEndAlignment.Checked
+                fMainForm._tbToolBar_Button10.Checked = fMainForm.frmOposPrinter.optCentering.Checked
+                fMainForm._tbToolBar_Button11.Checked = fMainForm.frmOposPrinter.optRightEndAlignment.Checked
                 mnuEditLeft.Checked = False
                 mnuEditCenter.Checked = False
                 mnuEditRight.Checked = True
@@ -617,8 +606,6 @@ L0:
     End Sub
 
     Public Sub mnuEditPaste_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuEditPaste.Click
-        Dim strClip As New VB6.FixedLengthString(3)
-        Dim lim As New VB6.FixedLengthString(1)
 
         ' Only the focused control is examined. Each control matches at most one test, and focus
         ' on any other control does nothing.
@@ -646,8 +633,6 @@ L0:
 
 
 	Public Sub mnuEditCopy_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuEditCopy.Click
-		Dim strClip As New VB6.FixedLengthString(3)
-        Dim lim As New VB6.FixedLengthString(1)
         Dim i As Short
         Dim StrCopyData As String
 
@@ -655,37 +640,31 @@ L0:
 		If ActiveMdiChild Is Nothing Then Exit Sub
 		If ActiveMdiChild.ActiveControl Is frmOposPrinter.txtPrint Then
             My.Computer.Clipboard.Clear()
-            StrCopyData = ""
             StrCopyData = frmOposPrinter.txtPrint.SelectedText
             If StrCopyData <> "" Then My.Computer.Clipboard.SetText(StrCopyData)
         End If
 		If ActiveMdiChild.ActiveControl Is frmOposPrinter.cmbDeviceName(0) Then
             My.Computer.Clipboard.Clear()
-            StrCopyData = ""
             StrCopyData = frmOposPrinter.cmbDeviceName(0).SelectedText
             If StrCopyData <> "" Then My.Computer.Clipboard.SetText(StrCopyData)
         End If
 		If ActiveMdiChild.ActiveControl Is frmOposPrinter.txtColumn Then
             My.Computer.Clipboard.Clear()
-            StrCopyData = ""
             StrCopyData = frmOposPrinter.txtColumn.SelectedText
             If StrCopyData <> "" Then My.Computer.Clipboard.SetText(StrCopyData)
         End If
         If ActiveMdiChild.ActiveControl Is frmOposDrawer.cmbDeviceName(1) Then
             My.Computer.Clipboard.Clear()
-            StrCopyData = ""
             StrCopyData = frmOposDrawer.cmbDeviceName(1).SelectedText
             If StrCopyData <> "" Then My.Computer.Clipboard.SetText(StrCopyData)
         End If
         If ActiveMdiChild.ActiveControl Is frmOposLDisplay.txtDisplayText Then
             My.Computer.Clipboard.Clear()
-            StrCopyData = ""
             StrCopyData = frmOposLDisplay.txtDisplayText.SelectedText
             If StrCopyData <> "" Then My.Computer.Clipboard.SetText(StrCopyData)
         End If
         If ActiveMdiChild.ActiveControl Is frmOposLDisplay.cmbDeviceName(2) Then
             My.Computer.Clipboard.Clear()
-            StrCopyData = ""
             StrCopyData = frmOposLDisplay.cmbDeviceName(2).SelectedText
             If StrCopyData <> "" Then My.Computer.Clipboard.SetText(StrCopyData)
         End If
@@ -725,8 +704,6 @@ L0:
     End Sub
 
     Public Sub mnuEditCut_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuEditCut.Click
-        Dim strClip As New VB6.FixedLengthString(3)
-        Dim lim As New VB6.FixedLengthString(1)
         ' The text is copied before the selection is cleared, so the clipboard holds what was
         ' removed.
         ' With every child window closed there is nothing to work on.
