@@ -71,7 +71,7 @@ Friend Class fOposResults
     End Sub
 
     ''' <summary>
-    ''' Same rule as above: at 96 DPI, 4890 x 2820 twips is 326 x 188 pixels.
+    ''' Sizes are in twips: at 96 DPI, 4890 x 2820 twips is 326 x 188 pixels.
     ''' </summary>
     Private Sub fOposResults_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Load
         'Win32 Port 2003/12/4
