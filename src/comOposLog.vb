@@ -893,8 +893,8 @@ Module comOposLog
             intLabelLength = ResultData.Length
             ' PageModeDescriptor is a bit set, so each flag is tested on its own and every match
             ' is appended. intLabelLength holds the text length just after the label, and once
-            ' the text has grown past it a " | " goes before the
-            ' next name. Example: with Barcode and Bitmap set the line reads
+            ' the text has grown past it a " | " goes before the next name. Example: with Barcode
+            ' and Bitmap set the line reads
             ' "PageModeDescriptors.Barcode | PageModeDescriptors.Bitmap". Bits other than these
             ' five are not shown, and if only such bits are set the value after the colon stays
             ' empty.
