@@ -55,7 +55,7 @@ Module OposPrinterSetbitmap
                 fMainForm.dicErrCode(0).ResultCode = Microsoft.PointOfService.ErrorCode.Success
                 fMainForm.dicErrCode(0).ResultCodeExtended = 0
 
-                objPOSPrinter.SetBitmap(shtSetBitmapNumber, PrintStation, strDataPath, -11, CInt(strAlignment))
+                objPOSPrinter.SetBitmap(shtSetBitmapNumber, PrintStation, strDataPath, Microsoft.PointOfService.PosPrinter.PrinterBitmapAsIs, CInt(strAlignment))
             Catch pose As Microsoft.PointOfService.PosControlException
                 fMainForm.dicErrCode(0).ResultCode = pose.ErrorCode
                 fMainForm.dicErrCode(0).ResultCodeExtended = pose.ErrorCodeExtended
@@ -118,7 +118,7 @@ Module OposPrinterSetbitmap
                     fMainForm.dicErrCode(0).ResultCode = Microsoft.PointOfService.ErrorCode.Success
                     fMainForm.dicErrCode(0).ResultCodeExtended = 0
 
-                    objPOSPrinter.SetBitmap(shtSetBitmapNumber, PrintStation, strDataPath, -11, CInt(strAlignment))
+                    objPOSPrinter.SetBitmap(shtSetBitmapNumber, PrintStation, strDataPath, Microsoft.PointOfService.PosPrinter.PrinterBitmapAsIs, CInt(strAlignment))
                 Catch pose As Microsoft.PointOfService.PosControlException
                     fMainForm.dicErrCode(0).ResultCode = pose.ErrorCode
                     fMainForm.dicErrCode(0).ResultCodeExtended = pose.ErrorCodeExtended
